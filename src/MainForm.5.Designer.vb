@@ -1,0 +1,71 @@
+Partial Class MainForm
+    Inherits FormBase
+
+    Friend WithEvents uiCalendarNavigator As CalendarNavigator
+    Friend WithEvents uiTaskPane As TaskPaneControl
+    Friend WithEvents PopupMenuAttachmentsShowingMode As PopupMenu
+    Friend WithEvents mnuAttachmentsPanelAlwaysShow As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents mnuAttachmentsPanelHideIfEmpty As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents mnuAttachmentsPanelAlwaysHide As DevExpress.XtraBars.BarButtonItem
+
+    Friend WithEvents ToolTipControllerMain As DevExpress.Utils.ToolTipController
+    Friend WithEvents btnCutTree As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents btnCopyTree As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents btnPasteTree As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents btnAddAttachmentFileShortcut As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents btnAddAttachmentFolder As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents btnAddAttachmentEmailAddress As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents btnAddAttachmentPaste As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents mnuOptions As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents btnAddSpreadsheet As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents btnAddSubSpreadsheet As DevExpress.XtraBars.BarButtonItem
+
+    Friend WithEvents uiSpreadsheet As SpreadsheetControl2
+    Friend WithEvents pnlWrapNotesSpreadsheet As Panel
+    Friend WithEvents btnSpreadsheetPaste As BarButton
+    Friend WithEvents btnSpreadsheetCopy As BarButton
+    Friend WithEvents btnSpreadsheetIncreaseFontSize As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarButtonItem
+    Friend WithEvents btnSpreadsheetDecreaseFontSize As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarButtonItem
+    Friend WithEvents btngroupSpreadsheetFontStyles As DevExpress.XtraBars.BarButtonGroup
+    Friend WithEvents btnSpreadsheetItalic As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarCheckItem
+    Friend WithEvents btnSpreadsheetUnderline As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarCheckItem
+    Friend WithEvents SpreadsheetCommandBarSubItem1 As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarSubItem
+    Friend WithEvents SpreadsheetCommandBarButtonItem7 As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarButtonItem
+    Friend WithEvents SpreadsheetCommandBarButtonItem8 As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarButtonItem
+    Friend WithEvents SpreadsheetCommandBarButtonItem11 As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarButtonItem
+    Friend WithEvents SpreadsheetCommandBarButtonItem12 As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarButtonItem
+    Friend WithEvents SpreadsheetCommandBarButtonItem13 As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarButtonItem
+    Friend WithEvents SpreadsheetCommandBarButtonItem14 As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarButtonItem
+    Friend WithEvents SpreadsheetCommandBarButtonItem16 As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarButtonItem
+    Friend WithEvents SpreadsheetCommandBarButtonItem17 As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarButtonItem
+    Friend WithEvents SpreadsheetCommandBarButtonItem18 As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarButtonItem
+    Friend WithEvents SpreadsheetCommandBarButtonItem19 As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarButtonItem
+    Friend WithEvents ChangeBorderLineColorItem1 As DevExpress.XtraSpreadsheet.UI.ChangeBorderLineColorItem
+    Friend WithEvents ChangeBorderLineStyleItem1 As DevExpress.XtraSpreadsheet.UI.ChangeBorderLineStyleItem
+    Friend WithEvents GalleryDropDown1 As DevExpress.XtraBars.Ribbon.GalleryDropDown
+    Friend WithEvents btngroupSpreadsheetColors As DevExpress.XtraBars.BarButtonGroup
+    Friend WithEvents btnSpreadsheetChangeCellFillColor As DevExpress.XtraSpreadsheet.UI.ChangeCellFillColorItem
+    Friend WithEvents btnSpreadsheetChangeFontColorItem As DevExpress.XtraSpreadsheet.UI.ChangeFontColorItem
+    Friend WithEvents btngroupSpreadsheetParagraphAlignmentVertical As DevExpress.XtraBars.BarButtonGroup
+    Friend WithEvents btnSpreadsheetAlignTop As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarCheckItem
+    Friend WithEvents btnSpreadsheetAlignMiddle As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarCheckItem
+    Friend WithEvents btnSpreadsheetAlignBottom As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarCheckItem
+    Friend WithEvents btnSpreadsheetAlignLeft As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarCheckItem
+    Friend WithEvents btnSpreadsheetAlignCenter As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarCheckItem
+    Friend WithEvents btnSpreadsheetAlignRight As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarCheckItem
+    Friend WithEvents btnSpreadsheetDecreaseIndent As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarButtonItem
+    Friend WithEvents btnSpreadsheetIncreaseIndent As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarButtonItem
+    Friend WithEvents btnSpreadsheetWrapText As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarCheckItem
+    Friend WithEvents btnSpreadSheetMergeCellsDropdown As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarSubItem
+    Friend WithEvents SpreadsheetCommandBarCheckItem12 As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarCheckItem
+    Friend WithEvents SpreadsheetCommandBarButtonItem22 As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarButtonItem
+    Friend WithEvents SpreadsheetCommandBarButtonItem23 As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarButtonItem
+    Friend WithEvents SpreadsheetCommandBarButtonItem24 As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarButtonItem
+    Friend WithEvents btngroupSpreadsheetCellFormatting As DevExpress.XtraBars.BarButtonGroup
+    Friend WithEvents btnSpreadsheetFormatAccounting As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarSubItem
+    Friend WithEvents SpreadsheetCommandBarButtonItem25 As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarButtonItem
+    Friend WithEvents SpreadsheetCommandBarButtonItem26 As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarButtonItem
+    Friend WithEvents SpreadsheetCommandBarButtonItem27 As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarButtonItem
+    Friend WithEvents SpreadsheetCommandBarButtonItem28 As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarButtonItem
+    Friend WithEvents SpreadsheetCommandBarButtonItem29 As DevExpress.XtraSpreadsheet.UI.SpreadsheetCommandBarButtonItem
+End Class

@@ -1,0 +1,4 @@
+Partial Class TaskFilterForm
+    Inherits DesignerFormBase
+
+End Class
