@@ -63,7 +63,7 @@ Friend Class PrioritizedItem(Of f)
         Me.hash = hash
         '
         ' Without a comparer, the default sort order of the values is used.
-        If (valueComparer Is Nothing) Then valueComparer = Comparer(Of f).Default
+        If (valueComparer Is Nothing) Then valueComparer = System.Collections.Generic.Comparer(Of f).Default
         ' With the index as priority, comparing values first and priorities second gives a stable
         ' sort, because equal values keep their original order. With "unstable" True and unique
         ' priorities, the values are never compared.

@@ -86,7 +86,7 @@ Friend Class FilterDataDatetimeValueTable
     Get
       ' This table has no position columns, so an empty read-only list is created once and reused.
       If m_PositionColumns Is Nothing Then
-        m_PositionColumns = New List(Of IColumn).AsReadOnly
+        m_PositionColumns = (New List(Of IColumn)).AsReadOnly()
       End If
       Return m_PositionColumns
     End Get

@@ -85,7 +85,7 @@ Friend Class FilterForeignKeyTable
     Get
       If m_PositionColumns Is Nothing Then
         ' No position columns: an empty read-only list, created once and reused.
-        m_PositionColumns = New List(Of IColumn).AsReadOnly
+        m_PositionColumns = (New List(Of IColumn)).AsReadOnly()
       End If
       Return m_PositionColumns
     End Get

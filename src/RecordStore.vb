@@ -102,7 +102,7 @@ Friend MustInherit Class RecordStore(Of T0 As EntityBase)
     ''' </summary>
     ''' <param name="uid">The ID of the <see cref="EntityBase" /> item to be returned.</param>
     ''' -----------------------------------------------------------------------------------------------------
-    Private Function GetTask(uid As Guid) As EntityBase Implements ITaskTable.he
+    Private Function GetTask(uid As Guid) As EntityBase Implements ITaskTable.GetTask
         Return Me.GetById(uid)
     End Function
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
@@ -321,7 +321,7 @@ Friend MustInherit Class RecordStore(Of T0 As EntityBase)
     ''' -----------------------------------------------------------------------------------------------------
     <Obsolete("Use FindAll(where).Ids instead.")>
     Private Function GetTaskIds(Optional where As Expression2 = Nothing) As IEnumerable(Of Guid) _
-      Implements ITaskTable.hd
+      Implements ITaskTable.GetTaskIds
 
         Return Me.DbTable.j(where).j().Ids
 
@@ -336,7 +336,7 @@ Friend MustInherit Class RecordStore(Of T0 As EntityBase)
     ''' </summary>
     ''' <param name="uid">ID of the business item whose existence is being tested or null.</param>
     ''' -----------------------------------------------------------------------------------------------------
-    Public Function HasTask(uid As Guid?) As Boolean Implements ITaskTable.gm
+    Public Function HasTask(uid As Guid?) As Boolean Implements ITaskTable.HasTask
 
         ' Nothing gives False. Because the lookup goes through FindById, a trashed item also
         ' counts as absent.
@@ -574,7 +574,7 @@ Friend MustInherit Class RecordStore(Of T0 As EntityBase)
     ''' ItemsChanged.
     ''' </summary>
     Public Overridable Sub AddTask(e As ChangeSet3) _
-      Implements ITaskTable.gq
+      Implements ITaskTable.AddTask
         Me.suspendHelper.a(e)
     End Sub
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
@@ -712,7 +712,7 @@ Friend MustInherit Class RecordStore(Of T0 As EntityBase)
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 
     Public Overridable Sub Refresh() _
-      Implements ITaskTable.fa
+      Implements ITaskTable.Refresh
         ReadOnlyTableFactory.o(Of Guid, T0)(Me.DbTable.InternalTable, Me.DbTable.InternalTable.co(Me.DbTable.CND.Trashed))
     End Sub
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
