@@ -309,7 +309,7 @@ Partial Friend NotInheritable Class DataMigrator
     ''' </summary>
     Private Shared Sub SyncWithTemplate(ByVal editor As SchemaEditor, ByVal tableName As String, ByVal sourceColumn As String, ByVal targetColumn As String)
         Dim state As New DocumentTextMapper()
-        state.aaro = sourceColumn
+        state.OpenXmlColumn = sourceColumn
         state.TextColumn = targetColumn
         Dim mapper As New DocumentTextMapper.DocumentTextRowMapper()
         mapper.Owner = state
@@ -332,17 +332,17 @@ Partial Friend NotInheritable Class DataMigrator
     Private Shared Sub SyncWithTemplateB(ByVal editor As SchemaEditor, ByVal tableName As String, ByVal sourceColumn As String, ByVal targetColumn As String)
         Dim state As New TemplateStateB()
         state.BytesColumn = sourceColumn
-        state.aarr = targetColumn
+        state.TextColumn = targetColumn
         Dim mapper As New TemplateStateB.TemplateClosureB()
         mapper.Owner = state
-        mapper.aars = New OpenXmlTextExtractor()
+        mapper.Extractor = New OpenXmlTextExtractor()
         Try
             Dim filterStep As New FilteredStep(tableName, Nothing)
             filterStep.RowFactory = AddressOf mapper.MapRow
             filterStep.Apply(editor)
         Finally
-            If mapper.aars IsNot Nothing Then
-                DirectCast(mapper.aars, IDisposable).Dispose()
+            If mapper.Extractor IsNot Nothing Then
+                DirectCast(mapper.Extractor, IDisposable).Dispose()
             End If
         End Try
     End Sub
@@ -397,13 +397,13 @@ Partial Friend NotInheritable Class DataMigrator
         filterStep.FilterColumn = String.Format(StringTable.a(13789), state.BytesColumn)
         Dim mapper As New DualState.DualClosure()
         mapper.Owner = state
-        mapper.aary = New NoteDocument2()
+        mapper.Document = New NoteDocument2()
         Try
             filterStep.RowFactory = AddressOf mapper.MapRow
             filterStep.Apply(editor)
         Finally
-            If mapper.aary IsNot Nothing Then
-                DirectCast(mapper.aary, IDisposable).Dispose()
+            If mapper.Document IsNot Nothing Then
+                DirectCast(mapper.Document, IDisposable).Dispose()
             End If
         End Try
     End Sub

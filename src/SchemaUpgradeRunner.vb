@@ -1,0 +1,106 @@
+Imports System.Reflection
+Imports VistaDB.Provider
+
+''' <summary>
+''' Brings a database file to the newest schema version. It reads the version stored in the file
+''' and applies every upgrade step from there to the newest, each in a transaction of its own that
+''' also stores the step's VersionTo: a step that fails is undone whole and leaves the file at the
+''' version before it. A new file (version 0) is built in one step by the step whose constructor
+''' takes the version to build (TaskSchemaUpgrade), with its seed rows.
+''' </summary>
+Friend NotInheritable Class SchemaUpgradeRunner
+
+	Private Shared ReadOnly StepsLock As New Object()
+	Private Shared _steps As List(Of UpgradeStep)
+
+	Private Sub New()
+	End Sub
+
+	''' <summary>
+	''' The upgrade steps of the program in version order: every concrete UpgradeStep class with a
+	''' constructor that takes nothing.
+	''' </summary>
+	Public Shared ReadOnly Property Steps As IList(Of UpgradeStep)
+		Get
+			SyncLock StepsLock
+				If _steps Is Nothing Then
+					_steps = GetType(UpgradeStep).Assembly.GetTypes() _
+						.Where(Function(t) GetType(UpgradeStep).IsAssignableFrom(t) AndAlso Not t.IsAbstract AndAlso t.GetConstructor(BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, Type.EmptyTypes, Nothing) IsNot Nothing) _
+						.Select(Function(t) DirectCast(Activator.CreateInstance(t, True), UpgradeStep)) _
+						.OrderBy(Function(s) s.VersionFrom.Number).ToList()
+				End If
+				Return _steps.AsReadOnly()
+			End SyncLock
+		End Get
+	End Property
+
+	''' <summary>The newest schema version: the highest VersionTo of the steps.</summary>
+	Public Shared ReadOnly Property NewestVersion As SchemaVersion
+		Get
+			Return Steps.Select(Function(s) s.VersionTo).Max()
+		End Get
+	End Property
+
+	''' <summary>Creates a new database file at the newest version, with its seed rows.</summary>
+	Public Shared Sub CreateDatabase(ByVal fileName As String, ByVal log As IMigrationLog)
+		Using connection As VistaDBConnection = VistaDBConnection.CreateDatabase(fileName)
+			Upgrade(connection, log)
+		End Using
+	End Sub
+
+	''' <summary>Upgrades an existing database file to the newest version; returns that version.</summary>
+	Public Shared Function Upgrade(ByVal fileName As String, ByVal log As IMigrationLog) As SchemaVersion
+		Using connection As VistaDBConnection = VistaDBConnection.OpenDatabase(fileName)
+			Return Upgrade(connection, log)
+		End Using
+	End Function
+
+	''' <summary>Upgrades an open database file to the newest version; returns that version.</summary>
+	Public Shared Function Upgrade(ByVal connection As VistaDBConnection, ByVal log As IMigrationLog) As SchemaVersion
+		ArgumentGuard.c(connection, "connection")
+		ArgumentGuard.c(log, "log")
+		Dim editor As New SchemaEditor(connection)
+		Dim newest As SchemaVersion = NewestVersion
+		Dim current As SchemaVersion = editor.StoredVersion
+		If current > newest Then
+			Throw New InvalidOperationException(String.Format(Globalization.CultureInfo.InvariantCulture, "The database is at version {0}, newer than this program's {1}.", current, newest))
+		End If
+		While current < newest
+			Dim upgradeStep As UpgradeStep = FindStep(current, newest)
+			RunStep(editor, upgradeStep, log)
+			current = editor.StoredVersion
+		End While
+		Return current
+	End Function
+
+	''' <summary>The step that starts at the version; from 0, the one that builds a new file.</summary>
+	Private Shared Function FindStep(ByVal current As SchemaVersion, ByVal newest As SchemaVersion) As UpgradeStep
+		If current.Number = 0 Then
+			Dim builder As Type = GetType(UpgradeStep).Assembly.GetTypes().FirstOrDefault(Function(t) GetType(UpgradeStep).IsAssignableFrom(t) AndAlso Not t.IsAbstract AndAlso t.GetConstructor(New Type() {GetType(SchemaVersion)}) IsNot Nothing)
+			If builder IsNot Nothing Then Return DirectCast(Activator.CreateInstance(builder, newest), UpgradeStep)
+		End If
+		Dim found As UpgradeStep = Steps.FirstOrDefault(Function(s) s.VersionFrom = current)
+		If found Is Nothing OrElse found.VersionTo <= current Then
+			Throw New InvalidOperationException(String.Format(Globalization.CultureInfo.InvariantCulture, "No upgrade step starts at version {0}.", current))
+		End If
+		Return found
+	End Function
+
+	''' <summary>Runs one step and stores its VersionTo, all in one transaction.</summary>
+	Private Shared Sub RunStep(ByVal editor As SchemaEditor, ByVal upgradeStep As UpgradeStep, ByVal log As IMigrationLog)
+		Dim migrationLog As MigrationLog = TryCast(log, MigrationLog)
+		If migrationLog IsNot Nothing Then migrationLog.StepStarted(upgradeStep.VersionFrom, upgradeStep.VersionTo)
+		Using transaction As VistaDBTransaction = editor.Connection.BeginTransaction()
+			Try
+				upgradeStep.Run(editor, log)
+				editor.StoredVersion = upgradeStep.VersionTo
+				transaction.Commit()
+			Catch ex As Exception
+				transaction.Rollback()
+				Logger.LogError(String.Format(Globalization.CultureInfo.InvariantCulture, "Schema upgrade {0} -> {1} failed", upgradeStep.VersionFrom, upgradeStep.VersionTo), ex)
+				Throw
+			End Try
+		End Using
+	End Sub
+
+End Class
