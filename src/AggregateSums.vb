@@ -85,7 +85,7 @@ Friend Class AggregateSums : Implements IAggregate
     ''' Returns True only when every entry of every list and all four totals are zero. A size of 0
     ''' leaves the lists empty, which All treats as all zero.
     ''' </summary>
-    Public ReadOnly Property IsEmpty As Boolean
+    Public ReadOnly Property IsEmpty As Boolean Implements IAggregate.IsEmpty
         Get
             If _allDescendantValues.All(AddressOf IsZero) AndAlso
                _directChildrenValues.All(AddressOf IsZero) AndAlso
@@ -183,7 +183,7 @@ Friend Class AggregateSums : Implements IAggregate
     ''' other must be an AggregateSums or DirectCast throws InvalidCastException. The result is this
     ''' instance, changed in place.
     ''' </summary>
-    Private Function Accumulate(other As IAggregate) As IAggregate Implements IAggregate.Accumulate
+    Private Function Accumulate(other As IAggregate) As IAggregate Implements IAggregate.Add
         AccumulateFrom(DirectCast(other, AggregateSums))
         Return Me
     End Function

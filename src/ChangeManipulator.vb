@@ -68,7 +68,7 @@ Friend Class ChangeManipulator(Of T)
         _predicate = CollectionHelper.m(Of AggregateSums)(checks, True, False)
     End Sub
 
-    Public Function ApplyChange(node As ChangeSet, change As AggregateSums, kind As ChangeKind) As Tuple(Of ChangeSet, AggregateSums, BeforeAfter(Of T)) Implements ITripleOps(Of ChangeSet, AggregateSums, BeforeAfter(Of T)).hg
+    Public Function ApplyChange(node As ChangeSet, change As AggregateSums, kind As ChangeKind) As Tuple(Of ChangeSet, AggregateSums, BeforeAfter(Of T)) Implements ITripleOps(Of ChangeSet, AggregateSums, BeforeAfter(Of T)).ApplyChange
         ' Before values are captured in a list first, because Accumulate changes the node that the
         ' step functions read.
         Dim beforeValues = CollectionHelper.q(Of T)(_steps.Select(Function(item) item._apply.Invoke(node)))
@@ -85,21 +85,21 @@ Friend Class ChangeManipulator(Of T)
         Return New Tuple(Of ChangeSet, AggregateSums, BeforeAfter(Of T))(node, change, result)
     End Function
 
-    Public Function CreateNegative(node As ChangeSet) As Tuple(Of ChangePair(Of AggregateSums), BeforeAfter(Of T)) Implements ITripleOps(Of ChangeSet, AggregateSums, BeforeAfter(Of T)).hh
+    Public Function CreateNegative(node As ChangeSet) As Tuple(Of ChangePair(Of AggregateSums), BeforeAfter(Of T)) Implements ITripleOps(Of ChangeSet, AggregateSums, BeforeAfter(Of T)).GetInverse
         Dim pair = node.ResetDirectChildrenSums()
         ' Removal has only before values; After is Nothing.
         Dim result = New BeforeAfter(Of T)(_steps.Select(Function(item) item._apply.Invoke(node)), Nothing)
         Return New Tuple(Of ChangePair(Of AggregateSums), BeforeAfter(Of T))(pair, result)
     End Function
 
-    Public Function CreatePositive(node As ChangeSet) As Tuple(Of ChangePair(Of AggregateSums), BeforeAfter(Of T)) Implements ITripleOps(Of ChangeSet, AggregateSums, BeforeAfter(Of T)).hi
+    Public Function CreatePositive(node As ChangeSet) As Tuple(Of ChangePair(Of AggregateSums), BeforeAfter(Of T)) Implements ITripleOps(Of ChangeSet, AggregateSums, BeforeAfter(Of T)).GetForward
         Dim pair = node.GetPositiveChanges()
         ' Insertion has only after values; Before is Nothing.
         Dim result = New BeforeAfter(Of T)(Nothing, _steps.Select(Function(item) item._apply.Invoke(node)))
         Return New Tuple(Of ChangePair(Of AggregateSums), BeforeAfter(Of T))(pair, result)
     End Function
 
-    Public Function CreateDifference(current As ChangeSet, target As ChangeSet) As Tuple(Of ChangeSet, ChangePair(Of AggregateSums), BeforeAfter(Of T)) Implements ITripleOps(Of ChangeSet, AggregateSums, BeforeAfter(Of T)).hj
+    Public Function CreateDifference(current As ChangeSet, target As ChangeSet) As Tuple(Of ChangeSet, ChangePair(Of AggregateSums), BeforeAfter(Of T)) Implements ITripleOps(Of ChangeSet, AggregateSums, BeforeAfter(Of T)).GetBetween
         ' Captured before GetChangeTo replaces the current node's values; after values are read
         ' from the target.
         Dim beforeValues = CollectionHelper.q(Of T)(_steps.Select(Function(item) item._apply.Invoke(current)))
@@ -108,11 +108,11 @@ Friend Class ChangeManipulator(Of T)
         Return New Tuple(Of ChangeSet, ChangePair(Of AggregateSums), BeforeAfter(Of T))(current, pair, result)
     End Function
 
-    Public Function Matches(change As AggregateSums) As Boolean Implements ITripleOps(Of ChangeSet, AggregateSums, BeforeAfter(Of T)).hk
+    Public Function Matches(change As AggregateSums) As Boolean Implements ITripleOps(Of ChangeSet, AggregateSums, BeforeAfter(Of T)).IsEmptyValue
         Return _predicate.Invoke(change)
     End Function
 
-    Public Function Matches(values As BeforeAfter(Of T)) As Boolean Implements ITripleOps(Of ChangeSet, AggregateSums, BeforeAfter(Of T)).hk
+    Public Function Matches(values As BeforeAfter(Of T)) As Boolean Implements ITripleOps(Of ChangeSet, AggregateSums, BeforeAfter(Of T)).IsEmptySummary
         ' An insertion or removal, with one side only, never matches.
         Dim oneSideOnly = (values.Before Is Nothing) Xor (values.After Is Nothing)
         If oneSideOnly Then
@@ -142,13 +142,13 @@ Friend Class ChangeManipulator(Of T)
         End Using
     End Function
 
-    Public Function Merge(first As AggregateSums, second As AggregateSums) As AggregateSums Implements ITripleOps(Of ChangeSet, AggregateSums, BeforeAfter(Of T)).hl
+    Public Function Merge(first As AggregateSums, second As AggregateSums) As AggregateSums Implements ITripleOps(Of ChangeSet, AggregateSums, BeforeAfter(Of T)).CombineValues
         ' The first argument is mutated and returned.
         first.AccumulateFrom(second)
         Return first
     End Function
 
-    Public Function Merge(first As BeforeAfter(Of T), second As BeforeAfter(Of T)) As BeforeAfter(Of T) Implements ITripleOps(Of ChangeSet, AggregateSums, BeforeAfter(Of T)).hl
+    Public Function Merge(first As BeforeAfter(Of T), second As BeforeAfter(Of T)) As BeforeAfter(Of T) Implements ITripleOps(Of ChangeSet, AggregateSums, BeforeAfter(Of T)).CombineSummaries
         ArgumentGuard.c(first, StringTable.a(322927))
         ArgumentGuard.c(second, StringTable.a(322913))
         ' Keeps the earliest before and the latest after; 1 to 4 followed by 4 to 6 gives 1 to 6.

@@ -37,7 +37,7 @@ Partial Friend Class ChangeSet
     ''' <summary>
     ''' Same flow as ChangeManipulator.ApplyChange, but without before and after figures.
     ''' </summary>
-    Public Function Apply(change As IAggregate, kind As ChangeKind) As Tuple(Of ISummaryNode, IAggregate, IChangeDelta) Implements ISummaryNode.pl
+    Public Function Apply(change As IAggregate, kind As ChangeKind) As Tuple(Of ISummaryNode, IAggregate, IChangeDelta) Implements ISummaryNode.ApplyDelta
         Dim sums = DirectCast(change, AggregateSums)
         Accumulate(sums)
         If kind = ChangeKind.Forward Then
@@ -114,15 +114,15 @@ Partial Friend Class ChangeSet
     ''' <summary>
     ''' No scalar delta; EmptySummary stands in the delta slot.
     ''' </summary>
-    Private Function NegativeChanges() As Tuple(Of ChangePair(Of IAggregate), IChangeDelta) Implements ISummaryNode.pr
+    Private Function NegativeChanges() As Tuple(Of ChangePair(Of IAggregate), IChangeDelta) Implements ISummaryNode.Negated
         Return New Tuple(Of ChangePair(Of IAggregate), IChangeDelta)(ResetDirectChildrenSums().a(Of IAggregate)(), New EmptySummary())
     End Function
 
-    Private Function PositiveChanges() As Tuple(Of ChangePair(Of IAggregate), IChangeDelta) Implements ISummaryNode.ps
+    Private Function PositiveChanges() As Tuple(Of ChangePair(Of IAggregate), IChangeDelta) Implements ISummaryNode.Incremented
         Return New Tuple(Of ChangePair(Of IAggregate), IChangeDelta)(GetPositiveChanges().a(Of IAggregate)(), New EmptySummary())
     End Function
 
-    Private Function ChangeTo(target As ISummaryNode) As Tuple(Of ISummaryNode, ChangePair(Of IAggregate), IChangeDelta) Implements ISummaryNode.pt
+    Private Function ChangeTo(target As ISummaryNode) As Tuple(Of ISummaryNode, ChangePair(Of IAggregate), IChangeDelta) Implements ISummaryNode.SetTo
         Return New Tuple(Of ISummaryNode, ChangePair(Of IAggregate), IChangeDelta)(Me, GetChangeTo(DirectCast(target, ChangeSet)).a(Of IAggregate)(), New EmptySummary())
     End Function
 End Class

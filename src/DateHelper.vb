@@ -142,7 +142,7 @@ Friend MustInherit Class DateHelper
         ' The group values return here before the single-day set is built, so the second Select
         ' never sees them.
         Select Case vrw
-            Case Tellenia.Stdlw.Recurrences.RecurrenceWeekday.WorkDay
+            Case Tellenia.Stdlw.Recurrences.RecurrenceWeekday.Weekday
                 Return CollectionHelper.x(Of DayOfWeek)(New DayOfWeek() {DayOfWeek.Monday, DayOfWeek.Tuesday, DayOfWeek.Wednesday, DayOfWeek.Thursday, DayOfWeek.Friday})
             Case Tellenia.Stdlw.Recurrences.RecurrenceWeekday.WeekendDay
                 Return CollectionHelper.x(Of DayOfWeek)(New DayOfWeek() {DayOfWeek.Saturday, DayOfWeek.Sunday})

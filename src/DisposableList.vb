@@ -23,7 +23,7 @@ Friend Class DisposableList
                     Dim items = CollectionHelper.CreateList(ListHelpers.AsReversed(Me._decorated))
                     Me._decorated.Clear()
 
-                    For Each item In items
+                    For Each item As IDisposable In items
                         item.Dispose()
                     Next
                 End While

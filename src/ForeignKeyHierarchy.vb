@@ -26,7 +26,7 @@ Friend Class ForeignKeyHierarchy(Of ChildID As Structure, RowID)
         End Get
     End Property
 
-    Public ReadOnly Property RootNodes As IEnumerable(Of RowID)
+    Public ReadOnly Property RootNodes As IEnumerable(Of RowID) Implements IChildrenSource(Of RowID).RootNodes
         Get
             Return Me._rootNodes
         End Get

@@ -22,7 +22,7 @@ Friend Class IntDelta
     ''' <summary>
     ''' True whenever the end value equals the start value, even if intermediate steps differed.
     ''' </summary>
-    Public ReadOnly Property IsEmpty As Boolean
+    Public ReadOnly Property IsEmpty As Boolean Implements IChangeDelta.IsEmpty
         Get
             Return _before = _after
         End Get
@@ -37,7 +37,7 @@ Friend Class IntDelta
     ''' Keeps this Before and takes the other's After; (3,5) then (5,9) gives (3,9). Nothing leaves
     ''' it unchanged.
     ''' </summary>
-    Public Function Accumulate(other As IChangeDelta) As IChangeDelta Implements IChangeDelta.pq
+    Public Function Accumulate(other As IChangeDelta) As IChangeDelta Implements IChangeDelta.Combine
         If other IsNot Nothing Then
             _after = DirectCast(other, IntDelta)._after
         End If

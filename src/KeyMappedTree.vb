@@ -159,7 +159,7 @@ Friend Class KeyMappedTree(Of K1, K2, TData, TValue) : Implements IMapping(Of K2
     ''' converter1; the values and the action pass through unchanged.
     ''' </summary>
     Private Sub OnTreeNodeChanged(sender As Object, e As MappingEntry(Of K1, TValue)) Handles tree.NodeChanged
-        RaiseEvent NodeChanged(Me, New MappingEntry(Of K2, TValue)(ConvKey1(e.Key), ConvKey1(e.NewParentKey), ConvKey1(e.OldParentKey), e.NewValue, e.OldValue, e.Action))
+        RaiseEvent NodeChanged(Me, New MappingEntry(Of K2, TValue)(ConvKey1(e.Key), ConvKey1(e.OldParentKey), ConvKey1(e.NewParentKey), e.OldValue, e.NewValue, e.Action))
     End Sub
 
 End Class

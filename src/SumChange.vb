@@ -12,7 +12,7 @@ Friend Class SumChange
         End Get
     End Property
 
-    Public ReadOnly Property IsEmpty As Boolean
+    Public ReadOnly Property IsEmpty As Boolean Implements IAggregate.IsEmpty
         Get
             Return _sum = 0
         End Get
@@ -37,7 +37,7 @@ Friend Class SumChange
     Public Sub Commit()
     End Sub
 
-    Public Function Accumulate(other As IAggregate) As IAggregate Implements IAggregate.pp
+    Public Function Accumulate(other As IAggregate) As IAggregate Implements IAggregate.Add
         If other IsNot Nothing Then
             ' Nothing adds nothing. Any other argument must be a SumChange, or the cast throws.
             _sum += DirectCast(other, SumChange)._sum

@@ -15,9 +15,9 @@ Friend NotInheritable Class SuspendableSubscriptions
 	Private ReadOnly _children As HashSet(Of ISuspendable2)
 	Private ReadOnly _suspensions As Dictionary(Of ISuspendable2, IDisposable)
 
-	Public Event StateChanged As ChangeEventHandler Implements ISuspendable.StateChanged
-	Public Event Resumed As EventHandler Implements ISuspendable.Resumed
-	Public Event Suspended As EventHandler Implements ISuspendable.Suspended
+	Public Event p As ChangeEventHandler Implements ISuspendable.p
+	Public Event r As EventHandler Implements ISuspendable.r
+	Public Event q As EventHandler Implements ISuspendable.q
 
 	Private _disposed As Boolean
 
@@ -82,9 +82,9 @@ Friend NotInheritable Class SuspendableSubscriptions
 		If Not _children.Add(item) Then
 			Throw New ArgumentException(StringTable.GetString(299417), StringTable.GetString(641))
 		End If
-		AddHandler item.StateChanged, AddressOf HandleStateChanged
-		AddHandler item.Suspended, AddressOf HandleSuspended
-		AddHandler item.Resumed, AddressOf HandleResumed
+		AddHandler item.p, AddressOf HandleStateChanged
+		AddHandler item.q, AddressOf HandleSuspended
+		AddHandler item.r, AddressOf HandleResumed
 		' A child that is already suspended when added raises no Suspending transition. Its level
 		' is taken here instead.
 		If item.IsSuspended Then
@@ -96,9 +96,9 @@ Friend NotInheritable Class SuspendableSubscriptions
 		ThrowIfDisposed()
 		ArgumentGuard.NotNull(item, StringTable.GetString(641))
 		If _children.Remove(item) Then
-			RemoveHandler item.StateChanged, AddressOf HandleStateChanged
-			RemoveHandler item.Suspended, AddressOf HandleSuspended
-			RemoveHandler item.Resumed, AddressOf HandleResumed
+			RemoveHandler item.p, AddressOf HandleStateChanged
+			RemoveHandler item.q, AddressOf HandleSuspended
+			RemoveHandler item.r, AddressOf HandleResumed
 			' The child's held level is released, so removing a suspended child can end this
 			' object's suspension.
 			ReleaseSuspension(item)
@@ -108,11 +108,11 @@ Friend NotInheritable Class SuspendableSubscriptions
 	End Function
 
 	Protected Sub OnStateChanged(ByVal e As SuspendStateEventArgs)
-		RaiseEvent StateChanged(Me, e)
+		RaiseEvent p(Me, e)
 	End Sub
 
 	Protected Sub OnResumed(ByVal e As EventArgs)
-		RaiseEvent Resumed(Me, e)
+		RaiseEvent r(Me, e)
 	End Sub
 
 	Public Sub NotifyResumed()
@@ -120,7 +120,7 @@ Friend NotInheritable Class SuspendableSubscriptions
 	End Sub
 
 	Protected Sub OnSuspended(ByVal e As EventArgs)
-		RaiseEvent Suspended(Me, e)
+		RaiseEvent q(Me, e)
 	End Sub
 
 	Public Sub NotifySuspended()

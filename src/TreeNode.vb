@@ -14,7 +14,7 @@ Friend Class TreeNodeSource(Of T)
         End Get
     End Property
 
-    Public ReadOnly Property RootNodes As IEnumerable(Of TreeNode(Of T))
+    Public ReadOnly Property RootNodes As IEnumerable(Of TreeNode(Of T)) Implements IChildrenSource(Of TreeNode(Of T)).RootNodes
         Get
             ' The sequence is created once and cached. _root is ReadOnly, so every enumeration
             ' gives either nothing or the single root.

@@ -35,7 +35,7 @@ Namespace Tellenia.Collections.Tree.Manipulator.SubtreeSum
         ''' Folds a descendant's pending change into this node's total and reports the subtree sum
         ''' before and after.
         ''' </summary>
-        Public Function Apply(before As IAggregate, moveMode As ChangeKind) As Tuple(Of ISummaryNode, IAggregate, IChangeDelta) Implements ISummaryNode.pl
+        Public Function Apply(before As IAggregate, moveMode As ChangeKind) As Tuple(Of ISummaryNode, IAggregate, IChangeDelta) Implements ISummaryNode.ApplyDelta
             Dim oldSubtreeSum = Me.SubtreeSum
 
 
@@ -66,7 +66,7 @@ Namespace Tellenia.Collections.Tree.Manipulator.SubtreeSum
         ''' Removing the node takes its whole subtree sum away from its ancestors, so the delta runs
         ''' from SubtreeSum to 0.
         ''' </summary>
-        Public Function NegativeChanges() As Tuple(Of ChangePair(Of IAggregate), IChangeDelta) Implements ISummaryNode.pr
+        Public Function NegativeChanges() As Tuple(Of ChangePair(Of IAggregate), IChangeDelta) Implements ISummaryNode.Negated
             Dim change = New ChangePair(Of IAggregate)(
                 New SumChange(-Me.SubtreeSum),
                 Nothing
@@ -78,7 +78,7 @@ Namespace Tellenia.Collections.Tree.Manipulator.SubtreeSum
         ''' <summary>
         ''' Inserting adds the whole subtree sum, so the delta runs from 0 to SubtreeSum.
         ''' </summary>
-        Public Function PositiveChanges() As Tuple(Of ChangePair(Of IAggregate), IChangeDelta) Implements ISummaryNode.ps
+        Public Function PositiveChanges() As Tuple(Of ChangePair(Of IAggregate), IChangeDelta) Implements ISummaryNode.Incremented
             Dim change = New ChangePair(Of IAggregate)(
                 New SumChange(Me.SubtreeSum),
                 Nothing
@@ -87,7 +87,7 @@ Namespace Tellenia.Collections.Tree.Manipulator.SubtreeSum
             Return New Tuple(Of ChangePair(Of IAggregate), IChangeDelta)(change, delta)
         End Function
 
-        Public Function ChangeTo(finalValue As ISummaryNode) As Tuple(Of ISummaryNode, ChangePair(Of IAggregate), IChangeDelta) Implements ISummaryNode.pt
+        Public Function ChangeTo(finalValue As ISummaryNode) As Tuple(Of ISummaryNode, ChangePair(Of IAggregate), IChangeDelta) Implements ISummaryNode.SetTo
             ArgumentGuard.c(finalValue, StringTable.a(322971))
             ' Only the own value is taken from the target; descendant totals stay as they are. A
             ' target that is not a Value throws InvalidCastException.

@@ -1,0 +1,30 @@
+Partial Friend MustInherit Class GroupViewBase(Of TPrimaryKey As Structure, TRow, TKey)
+
+	''' <summary>
+	''' The source whose rows are counted.
+	''' </summary>
+	Protected ReadOnly Property agcr As IObservableTable(Of TPrimaryKey, TRow)
+		Get
+			Return Me._source
+		End Get
+	End Property
+
+	''' <summary>
+	''' Compares the keys.
+	''' </summary>
+	Protected ReadOnly Property affa As IEqualityComparer(Of TKey)
+		Get
+			Return Me._keyComparer
+		End Get
+	End Property
+
+	''' <summary>
+	''' Gives the key of a row.
+	''' </summary>
+	Protected ReadOnly Property agcs As Func(Of TRow, TKey)
+		Get
+			Return Me._keySelector
+		End Get
+	End Property
+
+End Class
