@@ -23,5 +23,7 @@ Namespace Tellenia.Stdlw.Licensing
 		TreeNotes = 9
 		DailyToDoList = 10
 		MyTimeboxing = 11
+		Add2Do = 12
+		ToDoList = 13
 	End Enum
 End Namespace

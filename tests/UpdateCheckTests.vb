@@ -1,0 +1,46 @@
+Imports System.IO
+
+''' <summary>
+''' The update check offers the newest release of the update server only when it is newer than
+''' the running program.
+''' </summary>
+Public Class UpdateCheckTests
+	Implements IDisposable
+
+	Private ReadOnly _folder As String = Path.Combine(Path.GetTempPath(), "updates-" & Guid.NewGuid().ToString("N"))
+	Private ReadOnly _server As Servers.UpdateServer
+	Private ReadOnly _current As Version = GetType(UpdateCheck).Assembly.GetName().Version
+
+	Public Sub New()
+		SettingsStore.Folder = Me._folder
+		Global.AppContext.Settings.Store.Load()
+		Me._server = New Servers.UpdateServer(0, Path.Combine(Me._folder, "server"))
+		Me._server.Start()
+		Global.AppContext.Settings.Store.SetValue(Of String)("Servers.Update", Me._server.Url, False)
+	End Sub
+
+	Public Sub Dispose() Implements IDisposable.Dispose
+		Me._server.Dispose()
+		If Directory.Exists(Me._folder) Then Directory.Delete(Me._folder, True)
+	End Sub
+
+	<Fact>
+	Public Sub NewerReleaseIsOffered()
+		Dim newer As New Version(Me._current.Major + 1, 0, 0, 0)
+		Me._server.Publish(newer.ToString(), New Date(2030, 1, 15), "Faster start", "http://downloads.example/setup.exe")
+
+		Dim info As VersionUpdateInfo = UpdateCheck.FindNewerVersion(False)
+		Xunit.Assert.NotNull(info)
+		Xunit.Assert.Equal(newer.ToString(), info.Version)
+		Xunit.Assert.Equal(New Date(2030, 1, 15), info.ReleaseDate)
+		Xunit.Assert.Equal("Faster start", info.Changelog)
+	End Sub
+
+	<Fact>
+	Public Sub SameVersionIsNotOffered()
+		Me._server.Publish(Me._current.ToString(), Date.Today, "This release", "http://downloads.example/setup.exe")
+
+		Xunit.Assert.Null(UpdateCheck.FindNewerVersion(False))
+	End Sub
+
+End Class
