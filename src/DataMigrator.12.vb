@@ -182,12 +182,14 @@ Partial Friend NotInheritable Class DataMigrator
             Mode3 = 2
             Mode4 = 3
             Mode5 = 4
+            ColumnValue = Mode2
         End Enum
 
         Private Enum FilterOperator
             Step1 = 0
             Step2 = 1
             Step3 = 2
+            Equal = Step2
         End Enum
 
         Private Enum FilterDataKind
@@ -196,6 +198,8 @@ Partial Friend NotInheritable Class DataMigrator
             Group3 = 2
             Group4 = 3
             Group5 = 4
+            Primary = Group1
+            Secondary = Group2
         End Enum
 
         Private Enum FieldKind
@@ -223,6 +227,19 @@ Partial Friend NotInheritable Class DataMigrator
             Field21 = 21
             Field22 = 22
             Field23 = 23
+            LogicGuid = Field1
+            Column = Field2
+            Condition2 = Field3
+            Visible2 = Field4
+            Guid2 = Field5
+            Column2 = Field6
+            Editor2 = Field7
+            LogicOperator = Field8
+            TableName = Field9
+            Value2 = Field10
+            Type2 = Field11
+            Columns = Field12
+            Tag = Field13
         End Enum
 
         ''' <summary>
@@ -247,6 +264,21 @@ Partial Friend NotInheritable Class DataMigrator
             ColumnKind = 14
             Column1Kind = 15
             Item17 = 16
+            None2 = Item1
+            LogicGuid = Item2
+            Column = Item3
+            TableName = Item4
+            ForeignTable = GuidKind
+            Guid2 = LogicGuidKind
+            Tag = TagKind
+            [Operator] = LogicOperatorKind
+            Aggregate = ConditionValueKind
+            Columns = ColumnsKind
+            Condition2 = AggregateKind
+            Value2 = ConditionKind
+            Type2 = ValueKind
+            Column1 = ColumnKind
+            Column2 = Column1Kind
         End Enum
 
     End Class

@@ -120,9 +120,29 @@ Friend Class SchemaEditor
 		Return Me.QueryRows(tableName, where, orderBy, columns)
 	End Function
 
-	''' <summary>Reads rows; see GetRows.</summary>
-	Public Function [as](ByVal tableName As String, ByVal where As String, ByVal orderBy As String, ByVal columns As String()) As List(Of Dictionary(Of String, Object))
-		Return Me.GetRows(tableName, where, orderBy, columns)
+	''' <summary>Reads rows; see GetRows. The columns to read may come in any list.</summary>
+	Public Function [as](ByVal tableName As String, ByVal where As String, ByVal orderBy As String, ByVal columns As IEnumerable(Of String)) As List(Of Dictionary(Of String, Object))
+		Return Me.QueryRows(tableName, where, orderBy, columns)
+	End Function
+
+	''' <summary>
+	''' The rows with the given Guid keys, in the order of the keys, each as the list of its values
+	''' in the order of the columns (Nothing for all, in the table's order). A key with no row gives
+	''' no entry.
+	''' </summary>
+	Public Function ar(ByVal tableName As String, ByVal ids As IEnumerable(Of Guid), ByVal columns As String()) As List(Of List(Of Object))
+		ArgumentGuard.c(ids, "ids")
+		Dim result As New List(Of List(Of Object))
+		For Each id As Guid In ids
+			For Each row As Dictionary(Of String, Object) In Me.RowsByKey(tableName, KeyColumn, id)
+				If columns Is Nothing Then
+					result.Add(row.Values.ToList())
+				Else
+					result.Add(columns.Select(Function(column) row(column)).ToList())
+				End If
+			Next
+		Next
+		Return result
 	End Function
 
 	''' <summary>Reads rows; the columns to read follow the order (none for all).</summary>

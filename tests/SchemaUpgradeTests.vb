@@ -3,7 +3,8 @@ Imports VistaDB.Provider
 
 ''' <summary>
 ''' The schema upgrade runner on real database files: a new file built by TaskSchemaUpgrade, an old
-''' file carried to the newest version, and a failing step that leaves the file as it was.
+''' file carried to the newest version, a failing step that leaves the file as it was, and two
+''' older steps' data rewrites (DataMigrator) run on files written at their start version.
 ''' </summary>
 Public Class SchemaUpgradeTests
 	Implements IDisposable
@@ -73,6 +74,92 @@ Public Class SchemaUpgradeTests
 			Xunit.Assert.Equal(reached.Number, connection.DatabaseVersion)
 			Dim row = Me.Rows(connection, StringTable.a(4192)).Single()
 			Xunit.Assert.Equal(written, row)
+		End Using
+	End Sub
+
+	Private Shared Function S(ByVal index As Integer) As String
+		Return StringTable.a(index)
+	End Function
+
+	''' <summary>
+	''' Writes a file at version 74: the tables of the integer-keyed generation with the id links
+	''' the 74 to 75 step turns into Guid links. Task 2's parent is task 1; the attachment belongs
+	''' to task 2 through its parent-type column; the settings row holds the -1 marker in one column
+	''' and names list 1 in its id list.
+	''' </summary>
+	Private Sub WriteVersion74()
+		Using connection As VistaDBConnection = VistaDBConnection.CreateDatabase(Me._fileName)
+			Dim schema As New DatabaseSchema(connection)
+			For Each table As Integer In New Integer() {583, 632, 5142, 5744, 5782, 1624, 1495, 1461, 1588, 1571, 1713, 3400, 4396, 1342, 1484, 1150, 1509, 5369, 5983, 6440}
+				schema.CreateTable(S(table))
+			Next
+			Dim columns As New Dictionary(Of Integer, Integer()) From {
+				{583, {5832}}, {632, {6325, 6652, 6317, 6363, 6359, 6351, 6398, 5773}}, {5744, {5807}},
+				{5782, {5832, 5874, 6420, 5830}}, {4396, {7022}}, {5369, {5355}}, {5983, {5355}}, {6440, {6473, 6496}},
+				{3400, {6389, 6937, 6927, 6973, 5603, 6945, 6994, 6531, 6989, 6579, 7038}}}
+			For Each pair In columns
+				For Each column As Integer In pair.Value
+					schema.al(S(pair.Key), S(column), VistaDBType.Int, True, Nothing, False, False)
+				Next
+			Next
+			For Each pair In New Integer()() {New Integer() {3400, 3987}, New Integer() {3400, 6116}, New Integer() {3400, 5695}, New Integer() {1713, 6715},
+					New Integer() {5369, 1206}, New Integer() {5369, 1197}, New Integer() {5983, 1206}, New Integer() {6440, 1206}, New Integer() {6440, 1197}, New Integer() {6440, 6516}}
+				schema.al(S(pair(0)), S(pair(1)), VistaDBType.NText, True, Nothing, False, False)
+			Next
+			schema.al(S(3400), S(6107), VistaDBType.Bit, False, Nothing, False, False)
+			schema.InsertRows(S(632), {New Dictionary(Of String, Object) From {{S(7693), 1}},
+				New Dictionary(Of String, Object) From {{S(7693), 2}, {S(6652), 1}}})
+			schema.InsertRows(S(5782), {New Dictionary(Of String, Object) From {{S(7693), 1}, {S(5830), 1}, {S(5832), 2}}})
+			schema.InsertRows(S(1342), {New Dictionary(Of String, Object) From {{S(7693), 1}}})
+			schema.InsertRows(S(3400), {New Dictionary(Of String, Object) From {{S(7693), 1}, {S(6579), -1}, {S(3987), "1"}, {S(6107), False}}})
+			schema.StoredVersion = New SchemaVersion(74)
+		End Using
+	End Sub
+
+	<Fact>
+	Public Sub Upgrade74To75TurnsIdLinksIntoGuidLinks()
+		Me.WriteVersion74()
+
+		Using connection As VistaDBConnection = VistaDBConnection.OpenDatabase(Me._fileName)
+			SchemaUpgradeRunner.Steps.Single(Function(s) s.VersionFrom.Number = 74).Run(New SchemaEditor(connection), New MigrationLog())
+
+			Dim tasks = Me.Rows(connection, S(632))
+			Dim task1 = tasks.Single(Function(r) CInt(r(S(6231))) = 1)
+			Dim task2 = tasks.Single(Function(r) CInt(r(S(6231))) = 2)
+			Xunit.Assert.False(task1.ContainsKey(S(7693)))
+			Xunit.Assert.Equal(task1(S(995)), task2(S(2403)))
+			Xunit.Assert.Null(task1(S(2403)))
+			Xunit.Assert.Equal(task2(S(995)), Me.Rows(connection, S(5782)).Single()(S(696)))
+			Dim settings = Me.Rows(connection, S(3400)).Single()
+			Xunit.Assert.Equal(True, settings(S(3947)))
+			Xunit.Assert.Equal(Me.Rows(connection, S(1342)).Single()(S(995)).ToString(), settings(S(3987)))
+		End Using
+	End Sub
+
+	<Fact>
+	Public Sub Upgrade89To90TurnsAPriorityPairIntoAFilterRow()
+		Dim priority As Guid = Guid.NewGuid()
+		Dim record As Guid = Guid.NewGuid()
+		Using connection As VistaDBConnection = VistaDBConnection.CreateDatabase(Me._fileName)
+			Dim editor As New SchemaEditor(connection)
+			editor.CreateTable(S(1713))
+			editor.AddColumn(S(1713), S(6715), VistaDBType.NText, True, Nothing, False, False)
+			For Each column As Integer In New Integer() {6685, 5548, 7097}
+				editor.AddColumn(S(1713), S(column), VistaDBType.Bit, False, Nothing, False, False)
+			Next
+			' The pair as the 74 to 75 step writes it: key, colon, then kind, separator and Guid.
+			editor.InsertRow(S(1713), New Dictionary(Of String, Object) From {{S(995), record},
+				{S(6715), S(13192) & ":" & S(13857) & S(13928) & priority.ToString()}, {S(6685), False}, {S(5548), False}, {S(7097), False}})
+
+			SchemaUpgradeRunner.Steps.Single(Function(s) s.VersionFrom.Number = 89).Run(editor, New MigrationLog())
+
+			Dim logic As Object = Me.Rows(connection, S(1713)).Single()(S(7125))
+			Dim filterRow = Me.Rows(connection, S(2028)).Single()
+			Xunit.Assert.Equal(logic, filterRow(S(1861)))
+			Xunit.Assert.Equal(S(1588), filterRow(S(1556)))
+			Xunit.Assert.Equal(priority, filterRow(S(1595)))
+			' The second kind compares by the priorities' order column.
+			Xunit.Assert.Equal(S(1345), filterRow(S(1618)))
 		End Using
 	End Sub
 
