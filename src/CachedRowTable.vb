@@ -97,7 +97,7 @@ Partial Friend Class CachedRowTable(Of I As Structure, J)
                 UnsubscribeRowsChanged(AddressOf OnChildRowsChanged)
             End If
             Try
-                _decorated.bw(rows)
+                _decorated.AddRange(rows)
             Finally
                 If resubscribe Then
                     SubscribeRowsChanged(AddressOf OnChildRowsChanged)
@@ -107,7 +107,7 @@ Partial Friend Class CachedRowTable(Of I As Structure, J)
                 NotifyRowsChanged(changes)
             End If
         Else
-            _decorated.bw(rows)
+            _decorated.AddRange(rows)
         End If
     End Sub
 

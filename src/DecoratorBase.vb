@@ -33,7 +33,7 @@ Friend MustInherit Class DecoratorBase(Of T)
     ''' <summary>
     ''' Throws NotSupportedException while the wrapped object is hidden.
     ''' </summary>
-    Protected Sub EnsureAccessible()
+    Protected Friend Sub EnsureAccessible()
         If Not Me._isDecoratedAccessible Then
             Throw New NotSupportedException("The decorated object is not accessible.")
         End If

@@ -4,13 +4,13 @@
 ''' </summary>
 Friend Class TableCollection
 
-    Public ReadOnly Property Tree As TreeTable
+    Public ReadOnly Property Tree As TreeTableModel
         Get
-            If m_Tree Is Nothing Then m_Tree = New TreeTable(Me)
+            If m_Tree Is Nothing Then m_Tree = New TreeTableModel(Me)
             Return m_Tree
         End Get
     End Property
-    Private m_Tree As TreeTable
+    Private m_Tree As TreeTableModel
 
     Public ReadOnly Property Tasks As TasksTable
         Get
@@ -68,13 +68,13 @@ Friend Class TableCollection
     End Property
     Private m_Contexts As ContextsTable
 
-    Public ReadOnly Property Contacts As ContactsTable
+    Public ReadOnly Property Contacts As ContactsTableModel
         Get
-            If m_Contacts Is Nothing Then m_Contacts = New ContactsTable(Me)
+            If m_Contacts Is Nothing Then m_Contacts = New ContactsTableModel(Me)
             Return m_Contacts
         End Get
     End Property
-    Private m_Contacts As ContactsTable
+    Private m_Contacts As ContactsTableModel
 
     Public ReadOnly Property TasksContacts As TaskContactTable
         Get
@@ -180,13 +180,13 @@ Friend Class TableCollection
     End Property
     Private m_Columns As ColumnsTable
 
-    Public ReadOnly Property DatabaseMetadata As DatabaseMetadataTable
+    Public ReadOnly Property DatabaseMetadata As DatabaseMetadataTableModel
         Get
-            If m_DatabaseMetadata Is Nothing Then m_DatabaseMetadata = New DatabaseMetadataTable(Me)
+            If m_DatabaseMetadata Is Nothing Then m_DatabaseMetadata = New DatabaseMetadataTableModel(Me)
             Return m_DatabaseMetadata
         End Get
     End Property
-    Private m_DatabaseMetadata As DatabaseMetadataTable
+    Private m_DatabaseMetadata As DatabaseMetadataTableModel
 
     Public ReadOnly Property DatabaseUpgradeHistory As DatabaseUpgradeHistoryTable
         Get
@@ -204,13 +204,13 @@ Friend Class TableCollection
     End Property
     Private m_DatabaseOpenLog As DatabaseOpenLogTable
 
-    Public ReadOnly Property DirtyColumns As DirtyColumnsTable
+    Public ReadOnly Property DirtyColumns As DirtyColumnsTableModel
         Get
-            If m_DirtyColumns Is Nothing Then m_DirtyColumns = New DirtyColumnsTable(Me)
+            If m_DirtyColumns Is Nothing Then m_DirtyColumns = New DirtyColumnsTableModel(Me)
             Return m_DirtyColumns
         End Get
     End Property
-    Private m_DirtyColumns As DirtyColumnsTable
+    Private m_DirtyColumns As DirtyColumnsTableModel
 
     Public ReadOnly Property DirtyRows As TombstoneTable
         Get

@@ -641,7 +641,7 @@ Friend MustInherit Class KeyedCollection(Of K As FilterRecord)
 	''' The table is found by this collection's Name. Only its first record is returned.
 	''' </summary>
 	Protected Overrides Function FindFirstByName(ByVal dataSet As IDataSet(Of Guid, FilterRecord), ByRef found As Boolean) As K
-		Dim table As DataTable(Of Guid, FilterRecord) = dataSet(Name)
+		Dim table As DataTable(Of Guid, FilterRecord) = dataSet.Tables(Name)
 		found = False
 		' The cast goes through Object because K and FilterRecord are separate types to the
 		' compiler. If the first record isn't a K, DirectCast throws InvalidCastException.

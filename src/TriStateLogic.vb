@@ -38,7 +38,7 @@ Friend Module TriStateLogic
     Public Function [And](Of T)(tlo As ConditionQuery(Of [Nullable](Of Boolean), T, IConditionResult(Of T)), otlo As ConditionQuery(Of [Nullable](Of Boolean), T, IConditionResult(Of T))) As ConditionQuery(Of [Nullable](Of Boolean), T, IConditionResult(Of T))
         ' Only tlo's Source is kept, so both operands are expected to query the same source. No
         ' null result is passed.
-        Return New JoinedRowSource(Of T)(tlo.Source, LogicalOperators.a(Of T)(IfTrue(tlo), IfTrue(otlo), True), LogicalOperators.c(Of T)(IfFalse(tlo), IfFalse(otlo)), Nothing)
+        Return New JoinedRowSource(Of T)(tlo.Source, LogicalOperators.c(Of T)(IfTrue(tlo), IfTrue(otlo)), LogicalOperators.a(Of T)(IfFalse(tlo), IfFalse(otlo), True), Nothing)
     End Function
 
     ''' <summary>
@@ -47,7 +47,7 @@ Friend Module TriStateLogic
     Public Function [Or](Of T)(tlo As ConditionQuery(Of [Nullable](Of Boolean), T, IConditionResult(Of T)), otlo As ConditionQuery(Of [Nullable](Of Boolean), T, IConditionResult(Of T))) As ConditionQuery(Of [Nullable](Of Boolean), T, IConditionResult(Of T))
         ' Or is And with LogicalOperators.a and LogicalOperators.c exchanged between the True and
         ' False slots; keep the two in step.
-        Return New JoinedRowSource(Of T)(tlo.Source, LogicalOperators.c(Of T)(IfTrue(tlo), IfTrue(otlo)), LogicalOperators.a(Of T)(IfFalse(tlo), IfFalse(otlo), True), Nothing)
+        Return New JoinedRowSource(Of T)(tlo.Source, LogicalOperators.a(Of T)(IfTrue(tlo), IfTrue(otlo), True), LogicalOperators.c(Of T)(IfFalse(tlo), IfFalse(otlo)), Nothing)
     End Function
 
     ''' <summary>

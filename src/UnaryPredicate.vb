@@ -47,7 +47,7 @@ Friend Class UnaryPredicate
     End Function
 
     Protected Overrides Function Accept(ByVal visitor As IExpressionVisitor) As String
-        Return visitor.rt(Me)
+        Return visitor.RenderUnary(Me)
     End Function
 
 
@@ -147,7 +147,7 @@ Friend Class UnaryPredicate
     ''' <summary>
     ''' Finds out whether the operand supports both <see cref="SearchCondition"/> and <see cref="NegativeSearchCondition"/> for the table.
     ''' </summary>
-    Private Default ReadOnly Property NegativeOperatorObtainsIndex(ByVal Table As TableReference, Optional ByVal Operand As Expression2 = Nothing) As Boolean
+    Private ReadOnly Property NegativeOperatorObtainsIndex(ByVal Table As TableReference, Optional ByVal Operand As Expression2 = Nothing) As Boolean
         Get
             ' An explicit operand bypasses the cache, because cached entries are keyed by table
             ' only and always describe Me.Operand.

@@ -2,7 +2,7 @@
 ''' This is the definition of the tree table. Its name is read from the string table rather than
 ''' written inline.
 ''' </summary>
-Friend Class TreeTable
+Friend Class TreeTableModel
     Inherits TableDefinition3
 
     ''' <summary>
