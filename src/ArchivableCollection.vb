@@ -13,7 +13,7 @@
 ''' GetColumnAccessor / GetColumnSet / CreateMapping give the typed columns (CND).
 ''' </summary>
 Friend MustInherit Class ArchivableCollection(Of K As FilterRecord)
-	Implements IRowAccessor(Of Guid, K), IEnumerable(Of K)
+	Implements IRowAccessor(Of Guid, K), IRowKeyMapper(Of Guid, K), IEnumerable(Of K)
 
 	Private ReadOnly _context As ConnectionContext
 	Private ReadOnly _provider As ItemProvider
@@ -48,6 +48,13 @@ Friend MustInherit Class ArchivableCollection(Of K As FilterRecord)
 
 	''' <summary>The same as Database.</summary>
 	Protected ReadOnly Property aaih As ConnectionContext
+		Get
+			Return Me._context
+		End Get
+	End Property
+
+	''' <summary>The same as Database (the name the recurrences table uses).</summary>
+	Protected ReadOnly Property Application As ConnectionContext
 		Get
 			Return Me._context
 		End Get
@@ -196,6 +203,16 @@ Friend MustInherit Class ArchivableCollection(Of K As FilterRecord)
 	''' <summary>The first record of the table of this name in the data set, for the table's storage.</summary>
 	Friend Function FindFirst(ByVal dataSet As IDataSet(Of Guid, FilterRecord), ByRef found As Boolean) As K
 		Return Me.FindFirstByName(dataSet, found)
+	End Function
+
+	''' <summary>A query of the records the filter selects (all for Nothing); see TableQuery.</summary>
+	Public Function i(ByVal where As IFilter(Of K)) As TableQuery(Of K)
+		Return New TableQuery(Of K)(Me, If(where Is Nothing, Nothing, where.Expression))
+	End Function
+
+	''' <summary>A query of the records the expression selects (all for Nothing); see TableQuery.</summary>
+	Public Function j(Optional ByVal where As Expression2 = Nothing) As TableQuery(Of K)
+		Return New TableQuery(Of K)(Me, where)
 	End Function
 
 	''' <summary>
@@ -374,6 +391,11 @@ Friend MustInherit Class ArchivableCollection(Of K As FilterRecord)
 	End Function
 
 	Public Function dc(ByVal row As K) As Guid Implements IRowAccessor(Of Guid, K).dc
+		Return row.Guid
+	End Function
+
+	''' <summary>The record's key, as trees over the table read it.</summary>
+	Public Function GetID(ByVal row As K) As Guid Implements IRowKeyMapper(Of Guid, K).GetID
 		Return row.Guid
 	End Function
 

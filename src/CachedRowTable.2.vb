@@ -18,6 +18,22 @@ Partial Friend Class CachedRowTable(Of I As Structure, J)
 		If Not Me._isPopulated Then Me.LoadAll()
 	End Sub
 
+	''' <summary>
+	''' Reads the rows with the keys again from the wrapped table (a key it no longer holds leaves
+	''' the cache); the other cached rows stay as they are.
+	''' </summary>
+	Friend Sub Reload(ByVal keys As IEnumerable(Of I))
+		ArgumentGuard.c(keys, StringTable.a(38549))
+		If Not Me._isPopulated Then Return
+		For Each key As I In keys.ToList()
+			If Me._decorated.ContainsKey(key) Then
+				Me.RowStore(key) = Me._decorated(key)
+			Else
+				Me.RowStore.Remove(key)
+			End If
+		Next
+	End Sub
+
 #Region "Query target"
 
 	Private ReadOnly Property AllPKs As IConditionResult(Of I) Implements IQueryTarget(Of I, J).AllPKs

@@ -38,10 +38,15 @@ Friend Class ColumnFormat
 		End Get
 	End Property
 
-	''' <summary>Standard when one table is referred to, polymorphic when each row names its table.</summary>
+	''' <summary>
+	''' Standard when one table is referred to, polymorphic when each row names its table, a self
+	''' reference when the key refers to a parent row of the column's own table (marked by clearing
+	''' the reference when the parent goes, ReferentialAction.b).
+	''' </summary>
 	Public ReadOnly Property ForeignKeyType As ForeignKeyType
 		Get
 			If Me._columnWithTableName IsNot Nothing Then Return ForeignKeyType.PolymorphicForeignKey
+			If Me._onDelete = ReferentialAction.b Then Return ForeignKeyType.SelfReference
 			Return ForeignKeyType.StandardForeignKey
 		End Get
 	End Property
@@ -80,7 +85,8 @@ Friend Enum ForeignKeyType
 End Enum
 
 ''' <summary>
-''' What deleting a referred row does to the rows that refer to it. b clears their reference.
+''' What deleting a referred row does to the rows that refer to it. b clears their reference: a
+''' parent reference within one table does so, and ColumnFormat takes it as the self-reference mark.
 ''' </summary>
 Friend Enum ReferentialAction
 	None = 0

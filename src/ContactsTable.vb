@@ -1,7 +1,7 @@
 Friend Class ContactsTable
     Inherits PositionedTable(Of ContactInfo)
 
-    Public Const TableName As String = "contacts"
+    Public Shared ReadOnly TableName As String = StringTable.a(1461)
 
     Private positionColumnsField As IList(Of IColumn) = Nothing
     ''' <summary>
@@ -47,7 +47,7 @@ Friend Class ContactsTable
     Protected Overrides ReadOnly Property NameCore As String
         Get
             ' Returns the same text as TableName. Keep the two identical.
-            Return "contacts"
+            Return TableName
         End Get
     End Property
 
@@ -173,7 +173,7 @@ Friend Class ContactsTable
         Public ReadOnly Property Color As EnumColumn(Of ContactInfo)
             Get
                 If m_color Is Nothing Then
-                    ' Index 5 is the column whose stored name is "int". Its accessor is an
+                    ' Index 5 is the colour column (stored as Int32). Its accessor is an
                     ' EnumColumn, while the definition declares Int32.
                     m_color = Me.a(Of EnumColumn(Of ContactInfo))(5)
                 End If
@@ -184,7 +184,7 @@ Friend Class ContactsTable
         Public Overrides ReadOnly Property Trashed As BoolColumn(Of ContactInfo)
             Get
                 If m_trashed Is Nothing Then
-                    ' Index 6 is the column whose stored name is "bool".
+                    ' Index 6 is the trashed column.
                     m_trashed = Me.a(Of BoolColumn(Of ContactInfo))(6)
                 End If
                 Return m_trashed
@@ -217,7 +217,7 @@ Friend Class ContactsTable
                 If _guid Is Nothing Then
                     ' The third argument is the column position. It must equal this column's index
                     ' in the list built by the shared constructor.
-                    _guid = New TableColumn(ContactsTable.TableName, GetType(System.Guid), 0, "guid", True, Nothing, True, False, New ColumnOptions(AccessorType.a))
+                    _guid = New TableColumn(ContactsTable.TableName, GetType(System.Guid), 0, StringTable.a(995), True, Nothing, True, False, New ColumnOptions(AccessorType.a))
                 End If
 
                 Return _guid
@@ -227,7 +227,7 @@ Friend Class ContactsTable
         Public Shared ReadOnly Property Name As TableColumn
             Get
                 If _name Is Nothing Then
-                    _name = New TableColumn(ContactsTable.TableName, GetType(System.String), 1, "name", False, Nothing, True, True, New ColumnOptions(AccessorType.b))
+                    _name = New TableColumn(ContactsTable.TableName, GetType(System.String), 1, StringTable.a(730), False, Nothing, True, True, New ColumnOptions(AccessorType.b))
                 End If
 
                 Return _name
@@ -237,7 +237,7 @@ Friend Class ContactsTable
         Public Shared ReadOnly Property Email As TableColumn
             Get
                 If _email Is Nothing Then
-                    _email = New TableColumn(ContactsTable.TableName, GetType(System.String), 2, "email", False, Nothing, True, False, New ColumnOptions(AccessorType.b))
+                    _email = New TableColumn(ContactsTable.TableName, GetType(System.String), 2, StringTable.a(19288), False, Nothing, True, False, New ColumnOptions(AccessorType.b))
                 End If
 
                 Return _email
@@ -247,7 +247,7 @@ Friend Class ContactsTable
         Public Shared ReadOnly Property Telephone As TableColumn
             Get
                 If _telephone Is Nothing Then
-                    _telephone = New TableColumn(ContactsTable.TableName, GetType(System.String), 3, "telephone", False, Nothing, False, False, New ColumnOptions(AccessorType.b))
+                    _telephone = New TableColumn(ContactsTable.TableName, GetType(System.String), 3, StringTable.a(1442), False, Nothing, False, False, New ColumnOptions(AccessorType.b))
                 End If
 
                 Return _telephone
@@ -257,7 +257,7 @@ Friend Class ContactsTable
         Public Shared ReadOnly Property Note As TableColumn
             Get
                 If _note Is Nothing Then
-                    _note = New TableColumn(ContactsTable.TableName, GetType(System.String), 4, "note", False, Nothing, False, False, New ColumnOptions(AccessorType.b))
+                    _note = New TableColumn(ContactsTable.TableName, GetType(System.String), 4, StringTable.a(1496), False, Nothing, False, False, New ColumnOptions(AccessorType.b))
                 End If
 
                 Return _note
@@ -267,9 +267,8 @@ Friend Class ContactsTable
         Public Shared ReadOnly Property Color As TableColumn
             Get
                 If _color Is Nothing Then
-                    ' The stored column name is "int", not "color". Anything that looks the column
-                    ' up by name must use "int".
-                    _color = New TableColumn(ContactsTable.TableName, GetType(System.Int32), 5, "int", False, Nothing, True, False, New ColumnOptions(AccessorType.b))
+                    ' The stored column name is the schema's colour column name (string 1501).
+                    _color = New TableColumn(ContactsTable.TableName, GetType(System.Int32), 5, StringTable.a(1501), False, Nothing, True, False, New ColumnOptions(AccessorType.b))
                 End If
 
                 Return _color
@@ -279,8 +278,8 @@ Friend Class ContactsTable
         Public Shared ReadOnly Property Trashed As TableColumn
             Get
                 If _trashed Is Nothing Then
-                    ' The stored column name is "bool", not "trashed".
-                    _trashed = New TableColumn(ContactsTable.TableName, GetType(System.Boolean), 6, "bool", False, Nothing, True, True, New ColumnOptions(AccessorType.a))
+                    ' The stored column name is the schema's trashed column name (string 591).
+                    _trashed = New TableColumn(ContactsTable.TableName, GetType(System.Boolean), 6, StringTable.a(591), False, Nothing, True, True, New ColumnOptions(AccessorType.a))
                 End If
 
                 Return _trashed

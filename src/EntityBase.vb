@@ -36,6 +36,13 @@ Friend MustInherit Class EntityBase
 		Return CType(value, T)
 	End Function
 
+	''' <summary>The value of the column with the number, as T (the type's default value when the column is empty).</summary>
+	Public Function f(Of T)(ByVal column As Integer) As T
+		Dim value As Object = Me.GetValue(column)
+		If value Is Nothing Then Return Nothing
+		Return CType(value, T)
+	End Function
+
 	Protected Overrides Function CopyWithOptions(ByVal options As CopyOptions) As FilterRecord
 		Return Me.CloneWithMode(options)
 	End Function

@@ -1,10 +1,11 @@
 ''' <summary>
-''' The base of the stored filter conditions. Its record types name the roles of FilterRecord
-''' differently: GetValueAt and SetValueAt by column position, CloneBase to copy,
-''' OnPropertyChange to count a change, InitializeNew and CopyBaseValues.
+''' The base of the stored filter conditions: records (EntityBase) like the others, so the
+''' filter-editor elements load and keep them with the model's records. Its record types name the
+''' roles of FilterRecord differently: GetValueAt and SetValueAt by column position, CloneBase to
+''' copy, OnPropertyChange to count a change, InitializeNew and CopyBaseValues.
 ''' </summary>
 Friend MustInherit Class FilterConditions
-	Inherits FilterRecord
+	Inherits EntityBase
 
 	''' <summary>
 	''' How a condition compares. The numbers are stored, so they must not change.

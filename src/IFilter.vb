@@ -10,14 +10,25 @@ Friend Interface IFilter(Of T)
 End Interface
 
 ''' <summary>
-''' A column that refers to another row (a parent or next sibling) and may be empty.
+''' A column that refers to another row (a parent or next sibling) and may be empty: compared with
+''' a key (= or &lt;&gt;) it gives a filter. (A class, despite its name, so that the comparison
+''' works on it directly.)
 ''' </summary>
-Friend Interface IParentFilter(Of T)
+Friend MustInherit Class IParentFilter(Of T)
+	Inherits TypedColumn(Of T, IParentFilter(Of T), Guid?)
+
+	Protected Sub New(ByVal column As IColumn)
+		MyBase.New(column)
+	End Sub
 
 	''' <summary>The condition "the reference is empty".</summary>
-	ReadOnly Property IsNull As boa(Of T, IFilter(Of T), Boolean?, IFilter(Of T), Boolean?)
+	Public ReadOnly Property IsNull As boa(Of T, IFilter(Of T), Boolean?, IFilter(Of T), Boolean?)
+		Get
+			Return New boa(Of T, IFilter(Of T), Boolean?, IFilter(Of T), Boolean?)(TypedFactory(Of Expression2).Default.rq(UnaryOperator.IsNull, Me.Expression))
+		End Get
+	End Property
 
-End Interface
+End Class
 
 ''' <summary>
 ''' A condition on rows of type TRow that can be combined with others through And, Or and Not, and

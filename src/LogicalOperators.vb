@@ -31,6 +31,23 @@ Friend NotInheritable Class LogicalOperators
 		Return New SequenceResult(Of T)(rows)
 	End Function
 
+	''' <summary>
+	''' The rows, read once on first use and kept: later walks give the same rows without reading the
+	''' source again. A comparer sorts them and an equality comparer drops repeats (Nothing for
+	''' neither); with threadSafe the first read is made once even when walks start together.
+	''' </summary>
+	Public Shared Function Memoize(Of T)(ByVal rows As IEnumerable(Of T), ByVal comparer As IComparer(Of T), ByVal equalityComparer As IEqualityComparer(Of T), ByVal threadSafe As Boolean) As IEnumerable(Of T)
+		ArgumentGuard.c(rows, StringTable.a(52021))
+		Dim kept As New Lazy(Of IList(Of T))(
+			Function() As IList(Of T)
+				Dim items As IEnumerable(Of T) = rows
+				If equalityComparer IsNot Nothing Then items = items.Distinct(equalityComparer)
+				If comparer IsNot Nothing Then items = items.OrderBy(Function(item As T) item, comparer)
+				Return items.ToList().AsReadOnly()
+			End Function, threadSafe)
+		Return New LazySequence(Of T)(kept)
+	End Function
+
 	''' <summary>The rows, each as the wider row type.</summary>
 	Public Shared Function k(Of TSource, T)(ByVal rows As IEnumerable(Of TSource)) As IEnumerable(Of T)
 		ArgumentGuard.c(rows, StringTable.a(52021))
@@ -56,5 +73,25 @@ Friend NotInheritable Class LogicalOperators
 		End Function
 
 	End Class
+
+End Class
+
+''' <summary>A sequence whose items are made on first walk (Memoize).</summary>
+Friend NotInheritable Class LazySequence(Of T)
+	Implements IEnumerable(Of T)
+
+	Private ReadOnly _items As Lazy(Of IList(Of T))
+
+	Public Sub New(ByVal items As Lazy(Of IList(Of T)))
+		Me._items = items
+	End Sub
+
+	Public Function GetEnumerator() As IEnumerator(Of T) Implements IEnumerable(Of T).GetEnumerator
+		Return Me._items.Value.GetEnumerator()
+	End Function
+
+	Private Function GetNonGenericEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+		Return Me.GetEnumerator()
+	End Function
 
 End Class

@@ -33,6 +33,14 @@ Friend Class QueryFactory(Of TRow)
 			   End Function
 	End Function
 
+	''' <summary>
+	''' The condition on a foreign key column by which rows are found under their parent: compare
+	''' it with a delegate giving the parent's key, or take IsEmpty for the rows without a parent.
+	''' </summary>
+	Public Function GetChildrenByForeignKey(ByVal column As IColumn) As ForeignKeyLookup(Of TRow)
+		Return New ForeignKeyLookup(Of TRow)(Me._context, column)
+	End Function
+
 	''' <summary>The condition every row meets.</summary>
 	Public ReadOnly Property [True] As Expression2
 		Get

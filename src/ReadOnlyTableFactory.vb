@@ -25,6 +25,26 @@ Friend NotInheritable Class ReadOnlyTableFactory
 		Return New ChangeSet2(Of I, J)(changes)
 	End Function
 
+	''' <summary>
+	''' The tree of the table's rows by the self-referencing column: a row's children are the rows
+	''' whose column holds its key, the roots those whose column is empty.
+	''' </summary>
+	Public Shared Function CreateHierarchy(Of I As Structure, J)(ByVal table As DataTable(Of I, J), ByVal column As IColumn) As IChildrenSource(Of J)
+		Return New ForeignKeyHierarchy(Of I, J)(table, column)
+	End Function
+
+	''' <summary>Reads the rows with the keys into the table's cache again from its storage.</summary>
+	Public Shared Sub o(Of I As Structure, J)(ByVal table As CachedRowTable(Of I, J), ByVal keys As IEnumerable(Of I))
+		ArgumentGuard.c(table, StringTable.a(7220))
+		table.Reload(keys)
+	End Sub
+
+	''' <summary>Drops the rows the table keeps in memory; they are read again from storage on next use.</summary>
+	Public Shared Sub q(Of I As Structure, J As FilterRecord)(ByVal table As ArchivableCollection(Of J))
+		ArgumentGuard.c(table, StringTable.a(7220))
+		table.InternalTable.Invalidate()
+	End Sub
+
 	''' <summary>The table as a read-only table over the connection.</summary>
 	Public Shared Function u(Of I As Structure, J)(ByVal table As DataTable(Of I, J), ByVal connection As DbConnectionHandle) As DataTable(Of I, J)
 		Return New ReadOnlyTable(Of I, J)(table, connection)

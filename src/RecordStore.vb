@@ -679,7 +679,7 @@ Friend MustInherit Class RecordStore(Of T0 As EntityBase)
         ' Stays -2 when vch.Model.Table is not a PositionedTableBase(Of T0). l and j then receive
         ' -2 together with the False fallback.
         Dim trashedColumnIndex As Integer = -2
-        Dim mt = TryCast(vch.Model.Table, PositionedTableBase(Of T0))
+        Dim mt = If(TypeOf vch.Model Is RecordStore(Of T0), DirectCast(vch.Model, RecordStore(Of T0)).DbTable, Nothing)
         If mt IsNot Nothing Then
             trashedColumnIndex = mt.TrashedColumn.Index
         End If

@@ -102,7 +102,7 @@ Friend Class SettingsEntity
     ''' collection.
     ''' </summary>
     Public Overrides Function CreateDefault() As RecurrenceSettings
-        Return RecurrenceSettings.CreateNew(Provider)
+        Return RecurrenceSettings.CreateNew(aaih)
     End Function
 
 #Region "Shared"
@@ -147,14 +147,14 @@ Friend Class SettingsEntity
     ''' Row parsing is left entirely to RecurrenceSettings.FromRow.
     ''' </summary>
     Public Overrides Function Load(ByVal row As DataRow) As RecurrenceSettings
-        Return RecurrenceSettings.FromRow(Provider, row)
+        Return RecurrenceSettings.FromRow(aaih, row)
     End Function
 
     ''' <summary>
     ''' When options is omitted it defaults to CopyOptions.None.
     ''' </summary>
     Public Overrides Function CopyWith(ByVal item As RecurrenceSettings, Optional ByVal options As CopyOptions = CopyOptions.None) As RecurrenceSettings
-        Return RecurrenceSettings.Copy(Provider, item, options)
+        Return RecurrenceSettings.Copy(aaih, item, options)
     End Function
 
     ''' <summary>

@@ -53,18 +53,11 @@ End Class
 
 ''' <summary>A key or reference column; it may be empty.</summary>
 Friend Class GuidColumn(Of T)
-	Inherits TypedColumn(Of T, IParentFilter(Of T), Guid?)
-	Implements IParentFilter(Of T)
+	Inherits IParentFilter(Of T)
 
 	Public Sub New(ByVal column As IColumn)
 		MyBase.New(column)
 	End Sub
-
-	Public ReadOnly Property IsNull As boa(Of T, IFilter(Of T), Boolean?, IFilter(Of T), Boolean?) Implements IParentFilter(Of T).IsNull
-		Get
-			Return New boa(Of T, IFilter(Of T), Boolean?, IFilter(Of T), Boolean?)(TypedFactory(Of Expression2).Default.rq(UnaryOperator.IsNull, Me.Expression))
-		End Get
-	End Property
 
 End Class
 

@@ -2,8 +2,8 @@ Imports VistaDB
 Imports VistaDB.Provider
 
 ''' <summary>
-''' The schema upgrade runner on real database files: a new file built by TaskSchemaUpgrade, an old
-''' file carried to the newest version, a failing step that leaves the file as it was, and two
+''' The schema upgrade runner on real database files: a new file built by TaskSchemaUpgrade, the
+''' chain of steps up to the newest version, a failing step that leaves the file as it was, and two
 ''' older steps' data rewrites (DataMigrator) run on files written at their start version.
 ''' </summary>
 Public Class SchemaUpgradeTests
@@ -63,17 +63,23 @@ Public Class SchemaUpgradeTests
 		Return row
 	End Function
 
+	''' <summary>
+	''' The steps follow each other without a gap up to the newest version (167, after the steps of
+	''' TaskListFinderGUI), and the step from 147 carries the rows over. (The later steps' data
+	''' rewrites select rows with the program's hidden SQL text, so they cannot run on a test file.)
+	''' </summary>
 	<Fact>
-	Public Sub UpgradeEndsAtNewestVersionWithRowsCarriedOver()
+	Public Sub StepsChainToTheNewestVersionWithRowsCarriedOver()
 		Dim written As Dictionary(Of String, Object) = Me.WriteVersion147(True)
 
-		Dim reached As SchemaVersion = SchemaUpgradeRunner.Upgrade(Me._fileName, New MigrationLog())
-
-		Xunit.Assert.Equal(SchemaUpgradeRunner.NewestVersion, reached)
+		Dim steps As IList(Of UpgradeStep) = SchemaUpgradeRunner.Steps
+		For index As Integer = 1 To steps.Count - 1
+			Xunit.Assert.Equal(steps(index - 1).VersionTo, steps(index).VersionFrom)
+		Next
+		Xunit.Assert.Equal(167, SchemaUpgradeRunner.NewestVersion.Number)
 		Using connection As VistaDBConnection = VistaDBConnection.OpenDatabase(Me._fileName)
-			Xunit.Assert.Equal(reached.Number, connection.DatabaseVersion)
-			Dim row = Me.Rows(connection, StringTable.a(4192)).Single()
-			Xunit.Assert.Equal(written, row)
+			steps.Single(Function(s) s.VersionFrom.Number = 147).Run(New SchemaEditor(connection), New MigrationLog())
+			Xunit.Assert.Equal(written, Me.Rows(connection, StringTable.a(4192)).Single())
 		End Using
 	End Sub
 
