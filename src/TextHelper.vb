@@ -1,4 +1,5 @@
 Imports System.Globalization
+Imports System.Runtime.CompilerServices
 
 ''' <summary>
 ''' Checks and cleans the text that users type in.
@@ -6,6 +7,7 @@ Imports System.Globalization
 Friend Module TextHelper
 
 	''' <summary>True when the text is Nothing, empty or only white space.</summary>
+	<Extension()>
 	Public Function IsEmpty(ByVal text As String) As Boolean
 		Return String.IsNullOrWhiteSpace(text)
 	End Function
