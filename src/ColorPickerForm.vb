@@ -123,7 +123,7 @@ Friend Class ColorPickerForm
 #Region "Public Methods"
     ''' <summary>Displays the color picker dialog box, with a starting color.</summary>
     ''' <returns>System.Windows.Forms.DialogResult</returns>
-    Public Function ShowColorPicker(owner As WizardFormBase, UseColor As Color) As DialogResult
+    Public Function ShowColorPicker(owner As Form, UseColor As Color) As DialogResult
         ' Build the color swatches
         Me.StartLoadSnippetSearch()
         ' Set the color to select

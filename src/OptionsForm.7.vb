@@ -8,7 +8,7 @@ Partial Friend Class OptionsForm
 		' Enable/disable a control concerning conditions
 		Public Sub ApplyEnabled(ctrl As Control)
 			' Relies on TimeSpanUnit order; AndAlso skips UnitSetting when there's no interval.
-			ctrl.Enabled = HasInterval AndAlso UnitSetting.Item1 >= TimeSpanUnit.Days
+			ctrl.Enabled = HasInterval AndAlso UnitSetting.Item1 >= TimeSpanUnit.Day
 		End Sub
 	End Class
 
