@@ -87,6 +87,12 @@ Friend Class EmailAccountDialog
 		Me.txtEmailAddress.Text = sender.EmailAddress
 		Me.txtServer.Text = server.Server
 		Me.nudPort.Value = Math.Max(Me.nudPort.Minimum, Math.Min(Me.nudPort.Maximum, server.Port))
+		If server.Server.Trim().Length = 0 Then
+			' No account yet: the outgoing mail server this machine offers is suggested.
+			Dim offered As Uri = ServerConnection.MailServer
+			Me.txtServer.Text = offered.Host
+			Me.nudPort.Value = Math.Max(Me.nudPort.Minimum, Math.Min(Me.nudPort.Maximum, offered.Port))
+		End If
 		Me.chkEnableSsl.Checked = server.EnableSsl
 		Me.chkRequiresAuthentication.Checked = server.RequiresAuthentication
 		Me.txtUserName.Text = server.UserName

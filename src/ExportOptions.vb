@@ -3,7 +3,7 @@ Imports Tellenia
 ''' <summary>
 ''' What an export of tasks to a file takes in (TaskColumnFormatter.ExportTasks): the lists, the
 ''' tasks, the columns and the layout. Plain fields, filled by the caller. Fields whose type is
-''' still missing from the build (the view mode, the export format, the task columns, the column
+''' still missing from the build (the view mode, the task columns, the column
 ''' sort settings and the saved filter) are typed Object until those types are written.
 ''' </summary>
 Friend NotInheritable Class ExportOptions
@@ -52,8 +52,8 @@ Friend NotInheritable Class ExportOptions
 	Public aa As Boolean
 	''' <summary>The sort settings of the task list, handed to the task comparer.</summary>
 	Public ab As Object
-	''' <summary>The format written (a Tellenia.eExportFormat: CSV or HTML).</summary>
-	Public ac As Object
+	''' <summary>The format written: CSV or HTML.</summary>
+	Public ac As eExportFormat
 	''' <summary>The path of the file written.</summary>
 	Public ad As String
 	''' <summary>The saved filters the tasks are gathered with.</summary>

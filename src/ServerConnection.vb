@@ -5,7 +5,7 @@ Imports System.Text
 
 ''' <summary>
 ''' Reaches the servers the program talks to: the license server, the update server and the sync
-''' service. Each one's address is a setting (Servers.License, Servers.Update, Servers.Sync). The
+''' service (and offers the outgoing mail server, MailServer). Each one's address is a setting (Servers.License, Servers.Update, Servers.Sync). The
 ''' program's maker runs no server for this program, so where a setting holds no address the
 ''' stand-in of stubs/Servers is started on a free port of this machine for the rest of the run,
 ''' keeping its data under the settings folder, and its address is used; nothing is written back.
@@ -35,6 +35,28 @@ Friend NotInheritable Class ServerConnection
 	Public Shared ReadOnly Property SyncServer As String
 		Get
 			Return Address("Servers.Sync", Function(folder) New Servers.SyncServer(0, folder))
+		End Get
+	End Property
+
+	Private Shared _mailStandIn As Servers.SmtpServer
+
+	''' <summary>
+	''' The outgoing mail (SMTP) server offered when the e-mail account is set up: the setting
+	''' Servers.Mail (host:port), or where it holds none the SMTP stand-in of stubs/Servers, started
+	''' on this machine for the rest of the run with the messages it takes kept under the settings
+	''' folder (Servers/Mail).
+	''' </summary>
+	Public Shared ReadOnly Property MailServer As Uri
+		Get
+			Dim configured As String = AppContext.Settings.Store.GetValue(Of String)("Servers.Mail", False)
+			If Not TextHelper.a(configured) Then Return New Uri("smtp://" & configured.Trim())
+			SyncLock _standIns
+				If _mailStandIn Is Nothing Then
+					_mailStandIn = New Servers.SmtpServer(0, Path.Combine(SettingsStore.Folder, "Servers", "Mail"))
+					_mailStandIn.Start()
+				End If
+				Return New Uri("smtp://" & _mailStandIn.Host & ":" & _mailStandIn.Port.ToString(Globalization.CultureInfo.InvariantCulture))
+			End SyncLock
 		End Get
 	End Property
 
