@@ -1,7 +1,8 @@
 ''' <summary>
-''' One row of a list of storage owners: the image index, the text shown, and the owner itself.
+''' One row of a list of storage owners or storages: the image index, the text shown, and the
+''' owner or storage itself.
 ''' </summary>
-Friend NotInheritable Class OrganizationRow(Of TIcon, TName, TValue)
+Friend Class OrganizationRow(Of TIcon, TName, TValue)
 
 	Private ReadOnly _icon As TIcon
 	Private ReadOnly _displayName As TName
@@ -27,11 +28,23 @@ Friend NotInheritable Class OrganizationRow(Of TIcon, TName, TValue)
 		End Get
 	End Property
 
-	''' <summary>The owner the row stands for; Nothing for the row of no owner.</summary>
+	''' <summary>The owner or storage the row stands for; Nothing for the row of no owner.</summary>
 	Public ReadOnly Property Value As TValue
 		Get
 			Return Me._value
 		End Get
 	End Property
+
+End Class
+
+''' <summary>
+''' One row of the list of storages: the same row as a storage owner's.
+''' </summary>
+Friend NotInheritable Class StorageListItem(Of TIcon, TName, TValue)
+	Inherits OrganizationRow(Of TIcon, TName, TValue)
+
+	Public Sub New(ByVal icon As TIcon, ByVal displayName As TName, ByVal value As TValue)
+		MyBase.New(icon, displayName, value)
+	End Sub
 
 End Class

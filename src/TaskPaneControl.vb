@@ -289,6 +289,16 @@ Friend Class TaskPaneControl
 		End Set
 	End Property
 
+	''' <summary>Selects the task with the given id in the list and scrolls it into view; False when the pane doesn't show it.</summary>
+	Friend Function SelectTask(ByVal taskId As Guid) As Boolean
+		Dim row As TaskListItem = Me._grid.Items.OfType(Of TaskListItem)().FirstOrDefault(Function(item) item.Task.Guid = taskId)
+		If row Is Nothing Then Return False
+		Me._grid.SelectedItems.Clear()
+		row.Selected = True
+		Me._grid.e()
+		Return True
+	End Function
+
 	''' <summary>The selected tasks of the view shown.</summary>
 	Public Function GetSelectedTasks() As List(Of TaskItem2)
 		If Me._viewType = TaskPaneViewType.Grid Then Return Me._grid.GetSelectedTasks()
