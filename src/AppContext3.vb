@@ -8,6 +8,7 @@ Friend NotInheritable Class AppContext3
 
 	Private ReadOnly _licensing As New LicenseManager2()
 	Private ReadOnly _sync As New SyncClient()
+	Private ReadOnly _features As New ApplicationSettings()
 
 	Private Sub New()
 	End Sub
@@ -30,6 +31,13 @@ Friend NotInheritable Class AppContext3
 	Public ReadOnly Property Sync As SyncClient
 		Get
 			Return Me._sync
+		End Get
+	End Property
+
+	''' <summary>The program's look: its icon and logo.</summary>
+	Public ReadOnly Property Features As ApplicationSettings
+		Get
+			Return Me._features
 		End Get
 	End Property
 

@@ -114,6 +114,20 @@ Friend Class ChangeItem
 		End Get
 	End Property
 
+	''' <summary>The record as stored before the change; Nothing for a new record.</summary>
+	Friend ReadOnly Property Before As EntityBase
+		Get
+			Return Me._before
+		End Get
+	End Property
+
+	''' <summary>The record after the change.</summary>
+	Friend ReadOnly Property After As EntityBase
+		Get
+			Return Me._after
+		End Get
+	End Property
+
 	''' <summary>True when the change carries any of the flags.</summary>
 	Public Function a(ParamArray flags As TaskStateFlags()) As Boolean
 		For Each flag As TaskStateFlags In flags

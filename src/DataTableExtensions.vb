@@ -13,6 +13,13 @@ Friend Module DataTableExtensions
 		Return table.ContainsKey(key)
 	End Function
 
+	''' <summary>True when the table of records holds a record with the key.</summary>
+	<Extension()>
+	Public Function Exists(Of K As FilterRecord)(ByVal table As ArchivableCollection(Of K), ByVal key As Guid) As Boolean
+		ArgumentGuard.c(table, StringTable.a(7220))
+		Return table.InternalTable.cx(key)
+	End Function
+
 	''' <summary>
 	''' The rows the lookup selects, in the table's order. The lookup runs anew each time the result
 	''' is enumerated, with the key its delegate gives then.

@@ -21,7 +21,7 @@ Friend NotInheritable Class DeferredOperation(Of T0 As EntityBase)
 	End Sub
 
 	''' <summary>What the change is, as the function given through a says; Nothing when none was given.</summary>
-	Public ReadOnly Property Description As String
+	Public ReadOnly Property Description As String Implements IChangeOperation.Description
 		Get
 			If Me._describe Is Nothing Then Return Nothing
 			Return Me._describe()

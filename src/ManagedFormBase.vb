@@ -76,7 +76,7 @@ Friend Class ManagedFormBase
 	End Sub
 
 	''' <summary>Lists the values of the model in the list view (again, after a change of the model).</summary>
-	Protected Overridable Sub LoadValueEditor(ByVal sender As Object, ByVal changes As Object)
+	Protected Overridable Sub LoadValueEditor(ByVal sender As Object, ByVal changes As ChangeSet3)
 		If Me.__lvList Is Nothing OrElse Me.mKupaTagova Is Nothing Then Return
 		Dim selected As Guid? = Me.SelectedIds().Cast(Of Guid?)().FirstOrDefault()
 		Me.__lvList.BeginUpdate()
@@ -142,7 +142,7 @@ Friend Class ManagedFormBase
 
 	Private Sub OnModelChanged(ByVal sender As Object, ByVal changes As EventArgs)
 		If Me.IsDisposed Then Return
-		Me.LoadValueEditor(sender, changes)
+		Me.LoadValueEditor(sender, TryCast(changes, ChangeSet3))
 	End Sub
 
 	Private Sub OnSelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles __lvList.SelectedIndexChanged

@@ -57,4 +57,22 @@ Friend Class OptionsFormBase
 		Me.Cursor = If(sizable AndAlso inCorner, Cursors.SizeNWSE, Cursors.Default)
 	End Sub
 
+	''' <summary>
+	''' The place, in a combo box the list's filler filled, of the value the settings column names
+	''' (0 when it names none the list has).
+	''' </summary>
+	Protected Function GetSelectedIndex(ByVal model As FilterModel2, ByVal column As SettingsEntity.ColumnIndex) As Integer
+		Dim id As Guid? = DataModels.ModelSettings.Get(model, column, False)
+		Return Math.Max(0, model.GetListFiller().IndexOf(id))
+	End Function
+
+	''' <summary>
+	''' The entry to choose in a combo box of the list's values: the default entry given, or else the
+	''' value the settings column names.
+	''' </summary>
+	Protected Function GetSelectedItem(ByVal model As FilterModel2, ByVal column As SettingsEntity.ColumnIndex, ByVal defaultValue As BarItemTag) As BarItemTag
+		If defaultValue IsNot Nothing Then Return defaultValue
+		Return New BarItemTag(DataModels.ModelSettings.Get(model, column, False))
+	End Function
+
 End Class

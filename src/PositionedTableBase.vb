@@ -23,14 +23,19 @@ Friend MustInherit Class PositionedTableBase(Of K As FilterRecord)
 			pending(row.Guid) = row
 		Next
 		For Each column As IColumn In positions
+			' The rows of the batch still to be put in place (new or moved ones) are not counted
+			' among the siblings of the rows before them, so a batch of new rows keeps its order.
+			Dim movedRows As New HashSet(Of Guid)(rows.Where(Function(r As K) r.DirtyColumns.Contains(column)).Select(Function(r As K) r.Guid))
+			Dim waiting As New HashSet(Of Guid)(rows.Where(Function(r As K) (movedRows.Contains(r.Guid) OrElse Not Me.InternalTable.cx(r.Guid)) AndAlso Not (r.IsDeleted OrElse r.IsTrashed)).Select(Function(r As K) r.Guid))
 			For Each row As K In rows
+				waiting.Remove(row.Guid)
 				Dim isNew As Boolean = Not Me.InternalTable.cx(row.Guid)
-				Dim moved As Boolean = row.DirtyColumns.Contains(column)
+				Dim moved As Boolean = movedRows.Contains(row.Guid)
 				Dim leaves As Boolean = row.IsDeleted OrElse row.IsTrashed
 				Dim trashChanged As Boolean = Me.TrashedColumn IsNot Nothing AndAlso row.DirtyColumns.Contains(Me.TrashedColumn)
 				If leaves AndAlso isNew Then Continue For
 				If Not (isNew OrElse moved OrElse row.IsDeleted OrElse trashChanged) Then Continue For
-				Dim siblings As List(Of K) = Me.ScopeOf(column, row, pending)
+				Dim siblings As List(Of K) = Me.ScopeOf(column, row, pending, waiting)
 				If Not leaves Then
 					Dim place As Integer = siblings.Count
 					If moved Then place = Math.Max(0, Math.Min(siblings.Count, CInt(row.GetField(column))))
@@ -54,9 +59,10 @@ Friend MustInherit Class PositionedTableBase(Of K As FilterRecord)
 
 	''' <summary>
 	''' The records sharing the row's scope, except the row itself and records that leave or are in
-	''' the trash, in the order of the position column; each in the version that will be stored.
+	''' the trash, and the rows of the batch still waiting to be put in place, in the order of the
+	''' position column; each in the version that will be stored.
 	''' </summary>
-	Private Function ScopeOf(ByVal column As IColumn, ByVal row As K, ByVal pending As IDictionary(Of Guid, K)) As List(Of K)
+	Private Function ScopeOf(ByVal column As IColumn, ByVal row As K, ByVal pending As IDictionary(Of Guid, K), ByVal waiting As ICollection(Of Guid)) As List(Of K)
 		Dim test As Func(Of K, Object) = Nothing
 		Dim scopeColumns As ColumnSetBase2(Of K) = TryCast(Me.CND, ColumnSetBase2(Of K))
 		If scopeColumns IsNot Nothing Then test = DirectCast(scopeColumns(column.Index, row).Expression, ExecutableExpression).Compile(Of K)(Me)
@@ -69,7 +75,7 @@ Friend MustInherit Class PositionedTableBase(Of K As FilterRecord)
 		Next
 		Dim siblings As New List(Of K)()
 		For Each candidate As K In candidates.Values
-			If candidate.Guid = row.Guid OrElse candidate.IsDeleted OrElse candidate.IsTrashed Then Continue For
+			If candidate.Guid = row.Guid OrElse waiting.Contains(candidate.Guid) OrElse candidate.IsDeleted OrElse candidate.IsTrashed Then Continue For
 			If test IsNot Nothing Then
 				Dim inScope As Object = test(candidate)
 				If inScope Is Nothing OrElse Not CBool(inScope) Then Continue For

@@ -10,10 +10,10 @@ Friend MustInherit Class RecordBase(Of T As EntityBase)
 	''' <summary>The store's table.</summary>
 	Protected MustOverride Function iq() As Object
 
-	''' <summary>Runs the change operation.</summary>
+	''' <summary>Runs the change operation as one step of the undo list (DataModels.ModelManager).</summary>
 	Protected Sub a(ByVal operation As IChangeOperation)
 		ArgumentGuard.c(operation, StringTable.a(75006))
-		operation.Run()
+		DataModels.ModelManager.Run(operation)
 	End Sub
 
 End Class
@@ -26,6 +26,8 @@ Friend Interface IChangeOperation
 
 	''' <summary>Sets the function that describes the change.</summary>
 	Sub a(ByVal describe As Func(Of String))
+	''' <summary>What the change is, as the function given through a says; Nothing when none was given.</summary>
+	ReadOnly Property Description As String
 	''' <summary>Makes the change.</summary>
 	Sub Run()
 

@@ -575,7 +575,7 @@ Friend MustInherit Class RecordStore(Of T0 As EntityBase)
     ''' </summary>
     Public Overridable Sub AddTask(e As ChangeSet3) _
       Implements ITaskTable.AddTask
-        Me.suspendHelper.a(e)
+        Me.suspendHelper.Post(e)
     End Sub
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 

@@ -76,6 +76,16 @@ Friend Class RecurrenceSettings
 		Me._values(column) = value
 	End Sub
 
+	''' <summary>The value of a settings column by its number; setting it counts the column as changed.</summary>
+	Friend Property Value(ByVal column As SettingsEntity.ColumnIndex) As Object
+		Get
+			Return Me._values(SettingsColumns(column))
+		End Get
+		Set(ByVal value As Object)
+			Me.Store(SettingsColumns(column), value)
+		End Set
+	End Property
+
 	Private Function Flag(ByVal column As IColumn) As Boolean
 		Return CBool(Me._values(column))
 	End Function

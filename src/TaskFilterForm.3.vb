@@ -53,10 +53,10 @@ Partial Friend Class TaskFilterForm
 	End Class
 
 	Public Enum eListType As Integer
-		Types = 0
-		Contacts = 1
-		Contexts = 2
-		Statuses = 3
+		ModelTypes = 0
+		ModelContacts = 1
+		ModelContexts = 2
+		ModelStatuses = 3
 	End Enum
 
 End Class

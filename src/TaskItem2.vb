@@ -213,6 +213,16 @@ Friend Class TaskItem2
 		End Set
 	End Property
 
+	''' <summary>The task's place among the tasks of its list with the same parent.</summary>
+	Public Property Position As Integer
+		Get
+			Return CInt(Me._values(ColumnCatalog.StandardColumns.Position))
+		End Get
+		Set(ByVal value As Integer)
+			Me.Store(ColumnCatalog.StandardColumns.Position, value)
+		End Set
+	End Property
+
 	''' <summary>True when the task is archived.</summary>
 	Public Property IsArchived As Boolean
 		Get

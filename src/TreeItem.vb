@@ -90,6 +90,23 @@ Friend Class TreeItem
 		End Set
 	End Property
 
+	''' <summary>The name the item is shown under.</summary>
+	Public ReadOnly Property DisplayName As String
+		Get
+			Return Me.Name
+		End Get
+	End Property
+
+	''' <summary>True when the tasks of the list keep the order the user gave them rather than a sorted one.</summary>
+	Public Property ManualSort As Boolean
+		Get
+			Return CBool(Me._values(TreeTable.TreeColumns.ManualSort))
+		End Get
+		Set(ByVal value As Boolean)
+			Me.Store(TreeTable.TreeColumns.ManualSort, value)
+		End Set
+	End Property
+
 	''' <summary>The number of the item's icon.</summary>
 	Public Property IconId As Integer
 		Get
