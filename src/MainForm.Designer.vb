@@ -23,7 +23,6 @@ Partial Friend Class MainForm
     Friend WithEvents _attachmentDetailsColumn As ComponentOwl.BetterListView.BetterListViewColumnHeader
     Friend WithEvents _attachmentCreationDateColumn As ComponentOwl.BetterListView.BetterListViewColumnHeader
     Friend WithEvents ilTree As System.Windows.Forms.ImageList
-    Friend WithEvents _toolTipMain As System.Windows.Forms.ToolTip
     Friend WithEvents _noDatabasePanel As System.Windows.Forms.Panel
     Friend WithEvents _openDatabaseButton As System.Windows.Forms.Button
     Friend WithEvents _newDatabaseButton As System.Windows.Forms.Button
@@ -36,7 +35,6 @@ Partial Friend Class MainForm
     Friend WithEvents _databaseOpeningLabel As System.Windows.Forms.Label
     Friend WithEvents _openDatabaseTimer As System.Windows.Forms.Timer
     Friend WithEvents _promoUpgradeTimer As System.Windows.Forms.Timer
-    Friend WithEvents _spellChecker As DevExpress.XtraSpellChecker.SpellChecker
     Friend WithEvents _calendarSplitter As System.Windows.Forms.Splitter
     Friend WithEvents _treeAndCalendarPanel As System.Windows.Forms.Panel
     Friend WithEvents _barDockTop As DevExpress.XtraBars.BarDockControl
@@ -131,7 +129,6 @@ Partial Friend Class MainForm
     Friend WithEvents _addMultipleSubtasksMenu As BarButton
     Friend WithEvents _filterSubtasksCheck As BarCheck
     Friend WithEvents tmrEditToDoList As System.Windows.Forms.Timer
-    Friend WithEvents _ribbonControl As RibbonHost
     Friend WithEvents _homePage As DevExpress.XtraBars.Ribbon.RibbonPage
     Friend WithEvents _homeAddGroup As DevExpress.XtraBars.Ribbon.RibbonPageGroup
     Friend WithEvents btnAddTask As BarButton
@@ -644,13 +641,9 @@ Partial Friend Class MainForm
     Friend WithEvents _debugDeleteAllStoragesItem As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents _saveWindowLocAndPosTimer As System.Windows.Forms.Timer
     Friend WithEvents _syncWebAppItem As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents _notesMiniToolbar As DevExpress.XtraBars.Ribbon.RibbonMiniToolbar
-    Friend WithEvents _barButtonGroup1 As DevExpress.XtraBars.BarButtonGroup
-    Friend WithEvents _barButtonGroup2 As DevExpress.XtraBars.BarButtonGroup
     Friend WithEvents _spreadsheetFindItem As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents _spreadsheetReplaceItem As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents _spreadsheetFindReplaceGroup As DevExpress.XtraBars.Ribbon.RibbonPageGroup
-    Friend WithEvents _barButtonItem1 As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents _metaProductivityButton As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents _syncIOSAppItem As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents _appsGroup As DevExpress.XtraBars.Ribbon.RibbonPageGroup
