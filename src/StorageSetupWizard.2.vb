@@ -611,7 +611,7 @@ Partial Friend Class StorageSetupWizard
 
   Private Sub PopulateStorageOwners(ByVal nextStep As WizardStep)
     Dim memberships As List(Of Membership) = Knowledge.Memberships
-    Dim signedInUserId As MembershipScope = AppContext3.Instance.Sync.User.e()
+    Dim signedInUserId As MembershipScope = AppContext3.Instance.Sync.User?.e()
 
     ' Only organizations where the signed-in user may collaborate on a storage are offered as
     ' owners.

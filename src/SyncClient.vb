@@ -1,5 +1,4 @@
 Imports System.Net
-Imports System.Threading.Tasks
 
 ''' <summary>
 ''' The program's side of the sync service (ServerConnection.SyncServer): the user's account, the
@@ -192,13 +191,13 @@ Friend NotInheritable Class SyncUserQueries
 
 	''' <summary>
 	''' Asks the service to send the verification mail to the address again. The answer, True when
-	''' an account with the address still waits for verification, comes as a running
-	''' Task(Of Boolean); it is typed Object until QueryTask(Of Boolean) is in the build.
+	''' an account with the address still waits for verification, comes from the returned query,
+	''' which asks when it is started.
 	''' </summary>
-	Public Function g(ByVal email As String) As Object
+	Public Function g(ByVal email As String) As QueryTask(Of Boolean)
 		Dim server As String = ServerConnection.SyncServer
 		Dim fields As IDictionary(Of String, String) = ServerConnection.Fields("email", TextHelper.Sanitize(email))
-		Return Task.Run(Function() CBool(ServerConnection.Send(server, "resend", fields).Attribute("value")))
+		Return New QueryTask(Of Boolean)(Function() CBool(ServerConnection.Send(server, "resend", fields).Attribute("value")))
 	End Function
 
 End Class

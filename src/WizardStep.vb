@@ -1,6 +1,8 @@
 ''' <summary>
 ''' The steps (pages) of the storage setup wizard. None stands for no step, or for the step shown
-''' now where a step is asked for; a is the same as None.
+''' now where a step is asked for; a is the same as None. JoinStorage, StorageJoined and
+''' RemovedFromStorage are the wizard's other names of the multi-join, single-join and
+''' removed-storage pages.
 ''' </summary>
 Friend Enum WizardStep
 	None = 0
@@ -13,18 +15,18 @@ Friend Enum WizardStep
 	VerifyEmail
 	CreateOrganization
 	CreateStorage
-	JoinStorage
 	JoinSingleStorage
+	StorageJoined = JoinSingleStorage
 	JoinMultiStorage
+	JoinStorage = JoinMultiStorage
 	AskForAccess
 	RequestAccess
 	AccessRequestSent
 	PendingAccessRequest
 	AccessRequestDenied
 	AccessRevoked
-	RemovedFromStorage
 	RemovedStorage
-	StorageJoined
+	RemovedFromStorage = RemovedStorage
 	InviteOthers
 	Completion
 End Enum
