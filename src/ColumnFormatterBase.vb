@@ -34,11 +34,11 @@ Friend MustInherit Class ColumnFormatterBase(Of T As EntityBase)
 		Public Shared ReadOnly Property NotHiddenConst As IFilter(Of TaskItem2)
 			Get
 				Dim factory As TypedFactory(Of Expression2) = TypedFactory(Of Expression2).Default
-				Dim hideUntil As Expression2 = New ColumnValueExpression(factory, HideUntil)
+				Dim hideUntilValue As Expression2 = New ColumnValueExpression(factory, Columns.HideUntil)
 				Dim condition As Expression2 = factory.CreateBinary(
-					factory.rq(UnaryOperator.IsNull, hideUntil),
+					factory.rq(UnaryOperator.IsNull, hideUntilValue),
 					OperatorKind.Or,
-					factory.CreateBinary(hideUntil, OperatorKind.If_LT_or_E, factory.CreateConstant(Date.Now)))
+					factory.CreateBinary(hideUntilValue, OperatorKind.If_LT_or_E, factory.CreateConstant(Date.Now)))
 				Return New boa(Of TaskItem2, IFilter(Of TaskItem2), Boolean?, IFilter(Of TaskItem2), Boolean?)(condition)
 			End Get
 		End Property

@@ -47,6 +47,21 @@ Friend MustInherit Class IColumnSet(Of T As FilterRecord)
 		Return Me.GetColumn(Of C)(index)
 	End Function
 
+	''' <summary>
+	''' The records whose date in the column falls between the two days, both days included (the
+	''' times of day are not compared).
+	''' </summary>
+	Public Function f(ByVal fromDate As Date, ByVal toDate As Date, ByVal column As IColumn) As IFilter(Of T)
+		ArgumentGuard.c(column, StringTable.a(1959))
+		Dim factory As TypedFactory(Of Expression2) = TypedFactory(Of Expression2).Default
+		Dim value As Expression2 = New ColumnValueExpression(factory, column)
+		Dim condition As Expression2 = factory.CreateBinary(
+			factory.CreateBinary(value, OperatorKind.If_GT_or_E, factory.CreateConstant(fromDate.Date)),
+			OperatorKind.And,
+			factory.CreateBinary(value, OperatorKind.If_LT, factory.CreateConstant(toDate.Date.AddDays(1))))
+		Return New boa(Of T, IFilter(Of T), Boolean?, IFilter(Of T), Boolean?)(condition)
+	End Function
+
 	''' <summary>The same as GetColumn.</summary>
 	Protected Function GetCNDColumn(Of C)(ByVal index As Integer) As C
 		Return Me.GetColumn(Of C)(index)

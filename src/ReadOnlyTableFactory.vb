@@ -50,4 +50,28 @@ Friend NotInheritable Class ReadOnlyTableFactory
 		Return New ReadOnlyTable(Of I, J)(table, connection)
 	End Function
 
+	''' <summary>The rows of the records' table (its cache) as a read-only table.</summary>
+	Public Shared Function s(Of I As Structure, J As FilterRecord)(ByVal table As ArchivableCollection(Of J)) As DataTable(Of I, J)
+		ArgumentGuard.c(table, StringTable.a(7220))
+		Dim rows As DataTable(Of I, J) = DirectCast(table.InternalTable, DataTable(Of I, J))
+		Return ReadOnlyTableFactory.u(Of I, J)(rows, rows.DbHandle)
+	End Function
+
+	''' <summary>The rows of the table the filter selects; with readOnly no rows can be added through it.</summary>
+	Public Shared Function v(Of I As Structure, J)(ByVal table As DataTable(Of I, J), ByVal filter As IFilter(Of J), ByVal [readOnly] As Boolean) As DataTable(Of I, J)
+		ArgumentGuard.c(table, StringTable.a(7220))
+		ArgumentGuard.c(filter, StringTable.a(294948))
+		Dim filtered As DataTable(Of I, J) = New FilterTable(Of I, J)(table, filter.Expression)
+		If Not [readOnly] Then Return filtered
+		Return ReadOnlyTableFactory.u(Of I, J)(filtered, table.DbHandle)
+	End Function
+
+	''' <summary>
+	''' The rows of the table as a tree for a task query: under the node keySelector names, in the
+	''' sorter's order (see TaskQueryResult).
+	''' </summary>
+	Public Shared Function d(Of I As Structure, J As FilterRecord, G As Structure, F, S As {IComparer(Of J), New}, E, C)(ByVal table As DataTable(Of I, J), ByVal keySelector As Func(Of J, G), ByVal comparer As IEqualityComparer(Of G), ByVal includeTrashed As Boolean, ByVal live As Boolean) As TaskQueryResult(Of I, J, G, F, S, E, C)
+		Return New TaskQueryResult(Of I, J, G, F, S, E, C)(table, keySelector, comparer, includeTrashed, live)
+	End Function
+
 End Class

@@ -51,7 +51,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
             End If
             ' options.h is read by position here but walked with For Each in the rows, so the
             ' header order and the row order come from the same sequence.
-            Dim isLast As Boolean = If(options.t OrElse columnIndex <> options.h.Count(), False, True)
+            Dim isLast As Boolean = If(options.t OrElse columnIndex <> options.h.Count() - 1, False, True)
             WriteCell(writer, HtmlUtil.m(DataModels.ModelColumns.d(options.h.ElementAtOrDefault(columnIndex)).DisplayName, isLast))
         Next
 

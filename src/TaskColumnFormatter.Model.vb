@@ -34,7 +34,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 
 	''' <summary>The tasks of the list (or of every list for Nothing) not in the trash nor archived.</summary>
 	Private Function ListTasks(ByVal treeGuid As Guid?) As List(Of TaskItem2)
-		Return Me.Find().Where(Function(task As TaskItem2) Not task.IsTrashed AndAlso Not task.IsArchived AndAlso (Not treeGuid.HasValue OrElse task.TreeGuid = treeGuid.Value)).ToList()
+		Return Me.Find().Where(Function(task As TaskItem2) Not task.IsTrashed AndAlso Not task.IsArchived AndAlso (Not treeGuid.HasValue OrElse Nullable.Equals(task.TreeGuid, treeGuid))).ToList()
 	End Function
 
 	''' <summary>The tasks that share the task's list and parent, in their order (the task among them).</summary>

@@ -1530,7 +1530,7 @@ Partial Class TaskEditorForm
         Me.uiLayout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
         Me.uiLayout.Controls.Add(Me.uiTabs, 0, 1)
         Me.uiLayout.Controls.Add(Me.uiFormHeader, 0, 0)
-        Me.uiLayout.Controls.Add(Me.uiLayoutActions, 2, 2)
+        Me.uiLayout.Controls.Add(Me.uiLayoutActions, 1, 2)
         Me.uiLayout.Dock = System.Windows.Forms.DockStyle.Fill
         Me.uiLayout.Location = New System.Drawing.Point(0, 0)
         Me.uiLayout.Margin = New System.Windows.Forms.Padding(0)

@@ -61,12 +61,12 @@ Friend Class TaskItem2
 
 #Region "Values"
 
-	''' <summary>The to-do list the task belongs to.</summary>
-	Public Property TreeGuid As System.Guid
+	''' <summary>The to-do list the task belongs to (the column may be empty).</summary>
+	Public Property TreeGuid As System.Guid?
 		Get
-			Return If(CType(Me._values(ColumnCatalog.StandardColumns.TreeGuid), System.Guid?), System.Guid.Empty)
+			Return CType(Me._values(ColumnCatalog.StandardColumns.TreeGuid), System.Guid?)
 		End Get
-		Set(ByVal value As System.Guid)
+		Set(ByVal value As System.Guid?)
 			Me.Store(ColumnCatalog.StandardColumns.TreeGuid, value)
 		End Set
 	End Property

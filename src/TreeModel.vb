@@ -121,4 +121,22 @@ Friend NotInheritable Class TreeModel
 		If moved.Count > 0 Then Me.ApplyToItems(moved, TaskStateFlags.None)
 	End Sub
 
+	''' <summary>Shows the memo of the tree item in the notes editor (an empty note when it has none).</summary>
+	Public Sub ao(ByVal treeGuid As Guid, ByVal helper As NotesHelper)
+		ArgumentGuard.c(helper, NameOf(helper))
+		Dim item As TreeItem = Me.GetById(treeGuid)
+		helper.Load(treeGuid, If(item.Memo.IsComplete, item.Memo.Data, Nothing))
+	End Sub
+
+	''' <summary>Shows the spreadsheet of the tree item in the spreadsheet control (an empty sheet when it has none).</summary>
+	Public Sub ap(ByVal treeGuid As Guid, ByVal spreadsheet As SpreadsheetControl2)
+		ArgumentGuard.c(spreadsheet, NameOf(spreadsheet))
+		Dim item As TreeItem = Me.GetById(treeGuid)
+		If item.Spreadsheet.IsComplete AndAlso item.Spreadsheet.HasData Then
+			spreadsheet.LoadDocument(item.Spreadsheet.Data)
+		Else
+			spreadsheet.CreateNewDocument()
+		End If
+	End Sub
+
 End Class

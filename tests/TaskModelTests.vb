@@ -1,6 +1,7 @@
 ''' <summary>
 ''' The task model of an open database: the batch dialog adds one task per line that is not blank,
-''' and moving or indenting a task keeps the order of the list's tree.
+''' moving or indenting a task keeps the order of the list's tree, the export writes each task once
+''' in tree order, and a task edited in the task editor keeps its fields after a reload.
 ''' </summary>
 Public Class TaskModelTests
 	Implements IDisposable
@@ -52,6 +53,65 @@ Public Class TaskModelTests
 		DataModels.ModelTasks.OutdentTasks({tasks(2).Guid})
 		Xunit.Assert.False(DataModels.ModelTasks.GetById(tasks(2).Guid).ParentGuid.HasValue)
 		Xunit.Assert.Equal({"a", "c", "b"}, Me.Names())
+	End Sub
+
+	Private Function AddTask(ByVal name As String, ByVal parent As TaskItem2) As TaskItem2
+		Dim task As TaskItem2 = DataAccess.DbManager.Handle.Tasks.CreateItem()
+		task.TreeGuid = Me._list
+		task.Name = name
+		task.PriorityGuid = DataModels.ModelPriorities.GetNormalGuid().Value
+		task.StatusGuid = DataModels.ModelStatuses.a().First().Guid
+		If parent IsNot Nothing Then task.ParentGuid = parent.Guid
+		DataModels.ModelTasks.ApplyToItems({task}, TaskStateFlags.None)
+		Return task
+	End Function
+
+	<Fact>
+	Public Sub ExportWritesEachTaskOnceInTreeOrder()
+		Dim first As TaskItem2 = Me.AddTask("export-first", Nothing)
+		Me.AddTask("export-third", Nothing)
+		Me.AddTask("export-second", first)
+		Dim file As String = IO.Path.Combine(Me._folder, "export.xml")
+		Xunit.Assert.True(DataModels.ModelTasks.ExportToFile(file, Nothing))
+		Dim text As String = IO.File.ReadAllText(file)
+		Dim names As String() = {"export-first", "export-second", "export-third"}
+		For Each name As String In names
+			Xunit.Assert.Equal(1, System.Text.RegularExpressions.Regex.Matches(text, name).Count)
+		Next
+		Xunit.Assert.Equal(names, names.OrderBy(Function(name) text.IndexOf(name)).ToArray())
+	End Sub
+
+	<Fact>
+	Public Sub TaskEditedInTheEditorKeepsItsFieldsAfterReload()
+		Dim task As TaskItem2 = Me.AddTask("plan", Nothing)
+		Dim priority As Guid = DataModels.ModelPriorities.a().Last().Guid
+		Dim hideUntil As New Date(2024, 4, 30, 8, 15, 0)
+		task = DataModels.ModelTasks.GetById(task.Guid)
+		task.StartDate = New Date(2024, 5, 1)
+		task.DueDate = New Date(2024, 5, 3)
+		task.PriorityGuid = priority
+		task.PercentDone = 40
+		task.TimeEstimate = TimeSpan.FromMinutes(90)
+		task.SetPropertyValue(ColumnFormatterBase(Of TaskItem2).Columns.HideUntil)
+		task.SetField(ColumnFormatterBase(Of TaskItem2).Columns.HideUntil, hideUntil)
+		DataModels.ModelTasks.ApplyToItem(task, TaskStateFlags.None)
+		Using editor As New TaskEditorForm()
+			DataModels.ModelTasks.ip(DataModels.ModelTasks.GetById(task.Guid), editor)
+			editor.uiTaskEditor.Controls(0).Controls.OfType(Of Windows.Forms.TextBox)().First().Text = "plan B"
+			DataModels.ModelTasks.ff(editor, editor.TreeId)
+		End Using
+		Dim path As String = DataAccess.DbManager.Handle.ConnectionInfo.DatabasePath
+		DataAccess.DbManager.Close()
+		DataAccess.DbManager.Open(path)
+		Dim stored As TaskItem2 = DataModels.ModelTasks.GetById(task.Guid)
+		Xunit.Assert.Equal("plan B", stored.Name)
+		Xunit.Assert.Equal(Me._list, stored.TreeGuid.Value)
+		Xunit.Assert.Equal(New Date(2024, 5, 1), stored.StartDate.Value)
+		Xunit.Assert.Equal(New Date(2024, 5, 3), stored.DueDate.Value)
+		Xunit.Assert.Equal(hideUntil, stored.GetValue(Of Date?)(ColumnFormatterBase(Of TaskItem2).Columns.HideUntil).Value)
+		Xunit.Assert.Equal(priority, stored.PriorityGuid)
+		Xunit.Assert.Equal(40, stored.PercentDone)
+		Xunit.Assert.Equal(TimeSpan.FromMinutes(90), stored.TimeEstimate)
 	End Sub
 
 End Class

@@ -827,13 +827,22 @@ Namespace ComponentOwl.BetterListView
 	End Class
 
 	''' <summary>
-	''' The list control; For Each walks all its items, hidden ones included.
+	''' The list control; For Each walks all its items, hidden ones included. Between BeginInit and
+	''' EndInit (the designer setting it up) it does not repaint.
 	''' </summary>
 	Public Class BetterListView
 		Inherits BetterListViewBase
-		Implements IEnumerable(Of BetterListViewItem)
+		Implements IEnumerable(Of BetterListViewItem), System.ComponentModel.ISupportInitialize
 
 		Public Sub New()
+		End Sub
+
+		Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+			Me.BeginUpdate()
+		End Sub
+
+		Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+			Me.EndUpdate()
 		End Sub
 
 		Public Function GetEnumerator() As IEnumerator(Of BetterListViewItem) Implements IEnumerable(Of BetterListViewItem).GetEnumerator

@@ -45,7 +45,7 @@ Namespace DevExpress.XtraSpreadsheet
 	End Class
 
 	''' <summary>
-	''' A spreadsheet: a plain control; the stand-in keeps no cells and draws nothing of its own.
+	''' A spreadsheet: a plain control; the stand-in keeps the document loaded as its bytes and draws nothing of its own.
 	''' </summary>
 	Public Class SpreadsheetControl
 		Inherits Control
@@ -61,6 +61,21 @@ Namespace DevExpress.XtraSpreadsheet
 
 		''' <summary>The bar manager whose menus the spreadsheet uses.</summary>
 		Public Property MenuManager As Object
+
+		''' <summary>The document last loaded, as its bytes; Nothing for a new, empty document.</summary>
+		Public ReadOnly Property DocumentBytes As Byte()
+
+		''' <summary>Loads the document from its bytes (the stand-in keeps them as they are).</summary>
+		Public Sub LoadDocument(buffer As Byte())
+			Me._DocumentBytes = buffer
+			Me.Invalidate()
+		End Sub
+
+		''' <summary>Starts a new, empty document.</summary>
+		Public Sub CreateNewDocument()
+			Me._DocumentBytes = Nothing
+			Me.Invalidate()
+		End Sub
 
 		Public Sub BeginInit() Implements ISupportInitialize.BeginInit
 		End Sub
