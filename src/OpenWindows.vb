@@ -3,18 +3,28 @@
 ''' once and shown again for every task that is edited, and the scratch pad and the find-tasks
 ''' window while they are open.
 ''' </summary>
-Friend NotInheritable Class OpenWindows
+Partial Friend NotInheritable Class OpenWindows
 
 	Private Shared _taskEditor As TaskEditorForm
+	Private Shared _taskEditorDatabase As ConnectionContext
 
 	Private Sub New()
 	End Sub
 
-	''' <summary>The task editor, made on first use and again after it was disposed.</summary>
+	''' <summary>
+	''' The task editor: made on first use, and made anew once it was disposed or another database
+	''' was opened since it was made (its attachment list keeps the database's attachments).
+	''' </summary>
 	Public Shared ReadOnly Property aewh As TaskEditorForm
 		Get
-			If _taskEditor Is Nothing OrElse _taskEditor.IsDisposed Then
+			Dim database As ConnectionContext = DataAccess.DbManager.Handle
+			If _taskEditor IsNot Nothing AndAlso (_taskEditor.IsDisposed OrElse (_taskEditorDatabase IsNot database AndAlso Not _taskEditor.Visible)) Then
+				If Not _taskEditor.IsDisposed Then _taskEditor.Dispose()
+				_taskEditor = Nothing
+			End If
+			If _taskEditor Is Nothing Then
 				_taskEditor = New TaskEditorForm()
+				_taskEditorDatabase = database
 			End If
 			Return _taskEditor
 		End Get
