@@ -28,7 +28,7 @@ Friend Class AttachmentOptions
 
 	Public Property ForeColor As Color
 		Get
-			Return Me.ReadValue(Of Color)("Attachments.ForeColor", Color.Empty)
+			Return Me.ReadValue(Of Color)("Attachments.ForeColor", SystemColors.WindowText)
 		End Get
 		Set(ByVal value As Color)
 			Me.WriteValue(Of Color)("Attachments.ForeColor", value)
@@ -37,7 +37,7 @@ Friend Class AttachmentOptions
 
 	Public Property BackColor As Color
 		Get
-			Return Me.ReadValue(Of Color)("Attachments.BackColor", Color.Empty)
+			Return Me.ReadValue(Of Color)("Attachments.BackColor", SystemColors.Window)
 		End Get
 		Set(ByVal value As Color)
 			Me.WriteValue(Of Color)("Attachments.BackColor", value)

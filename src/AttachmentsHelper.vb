@@ -433,6 +433,7 @@ Friend Class AttachmentsHelper
 			Dim sortList As New BetterListViewSortList()
 			sortList.Add(e.Column, Me._sortAscending)
 			Me._listView.SortList = sortList
+			AppContext.Settings.g.aj(SettingsHelper.eSettingsSortLists.Attachments, sortList)
 			Dim column As Integer = e.Column
 			Dim sign As Integer = If(Me._sortAscending, 1, -1)
 			Me._listView.ItemComparer = New ColumnComparer(column, sign)

@@ -54,7 +54,7 @@ Partial Friend Class MainForm
 		Me.ReloadTree()
 		Me.SelectedTreeGuid = Me.uxTreeView.SelectedTreeGuid
 		Me.RefreshContent()
-		Me.UpdateTaskMenuState(True, Nothing, Nothing)
+		Me.RefreshTaskView(True, Nothing, Nothing)
 	End Sub
 
 #End Region

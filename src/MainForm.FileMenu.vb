@@ -197,7 +197,7 @@ Partial Friend Class MainForm
 		Me.pnlNoDatabase.Visible = False
 		Me.ReloadTree()
 		Me.SelectedTreeGuid = Me.uxTreeView.SelectedTreeGuid
-		Me.UpdateTaskMenuState(True, Nothing, Nothing)
+		Me.RefreshTaskView(True, Nothing, Nothing)
 		Me.UpdateViewModeMenu()
 		Me.WireFilterMenu()
 		Me.RebuildFilterMenu()

@@ -128,6 +128,7 @@ Partial Friend Class MainForm
 			dialog.ShowDialog(Me)
 			If Not dialog.UnlockSuccessful Then Return
 		End Using
+		Me.ApplyFeatureRestrictions()
 		Me.RefreshRibbon()
 	End Sub
 

@@ -71,10 +71,20 @@ Partial Friend Class MainForm
 		Me.InitializeViewMenu()
 		Me.InitializeTaskMenus()
 		Me.InitializeMenuActions()
+		Me.InitializeSyncMenu()
+		Me.InitializeManageMenu()
 
 		' New on the no-database panel and in the File menu's New sub-menu.
 		ActionsFileMenu(eFileMenuAction.NewDatabase).AddVisibleBinding(Me.btnNewDatabase)
 		ActionsFileMenu(eFileMenuAction.NewDatabase).AddVisibleBinding(Me.barBtnNewDatabase)
+		' New from a template and the recent (default) database have handlers but no designer item:
+		' they get theirs in the New and Open sub-menus.
+		Dim fromTemplate As New BarButton() With {.Name = "barBtnNewDatabaseFromTemplate", .Caption = "New Database from a Template"}
+		Dim recent As New BarButton() With {.Name = "barBtnOpenRecentDatabase", .Caption = "Open the Recent Database"}
+		Me.barMnuNewDatabase.ItemLinks.Add(fromTemplate)
+		Me.barMnuOpenDatabase.ItemLinks.Add(recent)
+		ActionsFileMenu(eFileMenuAction.NewSampleOrTemplateDatabase).AddVisibleBinding(fromTemplate)
+		ActionsFileMenu(eFileMenuAction.OpenRecentDB).AddVisibleBinding(recent)
 
 		' The task actions, switched together by UpdateTaskMenuState (_editTaskEnableToggle).
 		For Each action As eTasksMenuAction In [Enum].GetValues(GetType(eTasksMenuAction))
@@ -105,6 +115,8 @@ Partial Friend Class MainForm
 		Me.pnlOpeningDatabase.Visible = False
 		Me.pnlNoDatabase.Visible = True
 		Me.pnlNoDatabase.BringToFront()
+
+		Me.InitializeMainWindowParts()
 	End Sub
 
 	''' <summary>Opens the tray menu on a right click on the tray icon.</summary>

@@ -343,7 +343,7 @@ Partial Friend Class MainForm
 		Dim tasks As List(Of TaskItem2) = Me.SelectedTaskRecords()
 		If tasks.Count = 0 Then Return
 		Dim options As ExportOptions = Me.NewExportOptions()
-		options.a = tasks.Select(Function(task As TaskItem2) task.TreeGuid).Distinct().ToList()
+		options.a = tasks.Where(Function(task As TaskItem2) task.TreeGuid.HasValue).Select(Function(task As TaskItem2) task.TreeGuid.Value).Distinct().ToList()
 		options.c = tasks.Select(Function(task As TaskItem2) task.Guid).ToList()
 		options.d = True
 		options.aa = True

@@ -417,10 +417,12 @@ Partial Friend Class MainForm
 
 		Me._isTreeLoading = True
 		Try
-			Dim oldImages As ImageList = Me._treeImages
+			' A name still being edited is taken as typed before its node is replaced.
+			If tree.SelectedNode IsNot Nothing AndAlso tree.SelectedNode.IsEditing Then tree.SelectedNode.EndEdit(False)
+			' The list shown before is left to the garbage collector: disposing it here made Mono's
+			' drawing crash now and then (a native fault in the next tree reload).
 			tree.ImageList = images
 			Me._treeImages = images
-			If oldImages IsNot Nothing Then oldImages.Dispose()
 			Me.uxTreeView.l(roots)
 			For Each item As TreeItem In items
 				Dim expanded As Boolean
@@ -450,7 +452,7 @@ Partial Friend Class MainForm
 	''' <summary>Shows the selected tree item's content and lets the menus follow it.</summary>
 	Private Sub OnTreeSelectionChanged()
 		Me.SelectedTreeGuid = Me.uxTreeView.SelectedTreeGuid
-		Me.UpdateTaskMenuState(True, Nothing, Nothing)
+		Me.RefreshTaskView(True, Nothing, Nothing)
 		Me.UpdateViewModeMenu()
 		Me.UpdateFilterMenu()
 	End Sub

@@ -137,7 +137,7 @@ Partial Friend Class MainForm
 		'Apply theme to all application forms
 		AppearanceTheme()
 
-		InitializeAttachments()
+		' InitializeAttachments runs once a database is open (OnDatabaseOpened): ModelAttachments.Store needs one.
 
 		'Add Add-In to main UI
 		AddAddToMainUI()

@@ -37,7 +37,7 @@ Friend Class NotesOptions
 
 	Public Property ForeColor As Color
 		Get
-			Return Me.ReadValue(Of Color)("Notes.ForeColor", Color.Empty)
+			Return Me.ReadValue(Of Color)("Notes.ForeColor", SystemColors.WindowText)
 		End Get
 		Set(ByVal value As Color)
 			Me.WriteValue(Of Color)("Notes.ForeColor", value)
@@ -46,7 +46,7 @@ Friend Class NotesOptions
 
 	Public Property BackColor As Color
 		Get
-			Return Me.ReadValue(Of Color)("Notes.BackColor", Color.Empty)
+			Return Me.ReadValue(Of Color)("Notes.BackColor", SystemColors.Window)
 		End Get
 		Set(ByVal value As Color)
 			Me.WriteValue(Of Color)("Notes.BackColor", value)

@@ -203,7 +203,8 @@ Partial Friend Class OptionsForm
     End Function
 
     Private Function FormatFontDescriptor(ByVal FontSize As Single, ByVal FontName As String) As String
-        Return Format(FontSize, StringTable.a(199227)).ToString & FontName
+        ' GetFontSizeFromTag reads the size back from exactly five characters.
+        Return Strings.Left(Format(FontSize, StringTable.a(199227)).ToString.PadRight(5), 5) & FontName
     End Function
 
     Private Function GetSelectedFontDescription() As String

@@ -12,6 +12,41 @@ Friend Class SettingsHelper
 
 	Private Const CustomColorsKey As String = "Dialogs.CustomColors"
 
+#Region " Sort lists "
+
+	''' <summary>
+	''' The sort order kept for the list: its columns, most important first, each ascending or
+	''' descending. Columns the list view has no more are left out; an empty order when none is
+	''' kept.
+	''' </summary>
+	Public Function aj(ByVal listView As ComponentOwl.BetterListView.BetterListView, ByVal list As eSettingsSortLists) As ComponentOwl.BetterListView.BetterListViewSortList
+		ArgumentGuard.c(listView, NameOf(listView))
+		Dim sortList As New ComponentOwl.BetterListView.BetterListViewSortList()
+		Dim kept As String = AppContext.Settings.Store.GetValue(Of String)(SortListKey(list), False)
+		If String.IsNullOrEmpty(kept) Then Return sortList
+		For Each part As String In kept.Split(","c)
+			Dim fields As String() = part.Split(":"c)
+			Dim column As Integer
+			If fields.Length <> 2 OrElse Not Integer.TryParse(fields(0), Globalization.NumberStyles.Integer, Globalization.CultureInfo.InvariantCulture, column) Then Continue For
+			If column < 0 OrElse column >= listView.Columns.Count Then Continue For
+			sortList.Add(column, fields(1) <> "0")
+		Next
+		Return sortList
+	End Function
+
+	''' <summary>Keeps the sort order of the list (read back by the function aj), as the user last sorted it.</summary>
+	Public Sub aj(ByVal list As eSettingsSortLists, ByVal sortList As ComponentOwl.BetterListView.BetterListViewSortList)
+		ArgumentGuard.c(sortList, NameOf(sortList))
+		Dim parts As IEnumerable(Of String) = sortList.Select(Function(info) info.ColumnIndex.ToString(Globalization.CultureInfo.InvariantCulture) & ":" & If(info.Ascending, "1", "0"))
+		AppContext.Settings.Store.SetValue(Of String)(SortListKey(list), String.Join(",", parts), False)
+	End Sub
+
+	Private Shared Function SortListKey(ByVal list As eSettingsSortLists) As String
+		Return "SortLists." & list.ToString()
+	End Function
+
+#End Region
+
 #Region " Batches "
 
 	''' <summary>Starts a batch of changes; the settings file is written when it ends.</summary>

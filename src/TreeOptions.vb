@@ -28,7 +28,7 @@ Friend Class TreeOptions
 
 	Public Property ForeColor As Color
 		Get
-			Return Me.ReadValue(Of Color)("Tree.ForeColor", Color.Empty)
+			Return Me.ReadValue(Of Color)("Tree.ForeColor", SystemColors.WindowText)
 		End Get
 		Set(ByVal value As Color)
 			Me.WriteValue(Of Color)("Tree.ForeColor", value)
@@ -37,7 +37,7 @@ Friend Class TreeOptions
 
 	Public Property BackColor As Color
 		Get
-			Return Me.ReadValue(Of Color)("Tree.BackColor", Color.Empty)
+			Return Me.ReadValue(Of Color)("Tree.BackColor", SystemColors.Window)
 		End Get
 		Set(ByVal value As Color)
 			Me.WriteValue(Of Color)("Tree.BackColor", value)

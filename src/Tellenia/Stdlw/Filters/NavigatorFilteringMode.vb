@@ -16,5 +16,6 @@ Namespace Tellenia.Stdlw.Filters
 		CompletionDate = 7
 		CreationDate = 8
 		HideUntilDate = 9
+		StartBeforeDueBetween = 10
 	End Enum
 End Namespace

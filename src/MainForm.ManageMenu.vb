@@ -1,0 +1,57 @@
+Imports DevExpress.XtraBars
+
+''' <summary>
+''' The Manage actions (eManageMenuAction): the saved filters, the types and the contexts, each
+''' managed in ListManagementForm, and the Manage page's buttons bound to their entries, so the
+''' edition's restrictions (ApplyFeatureRestrictions) show or hide them.
+''' </summary>
+Partial Friend Class MainForm
+	Inherits FormBase
+
+	''' <summary>
+	''' Makes ActionsManageMenu, gives the entries that have a window their handler and binds the
+	''' Manage page's buttons to their entries. Runs once during form setup, before
+	''' ApplyFeatureRestrictions reads the entries.
+	''' </summary>
+	Private Sub InitializeManageMenu()
+		Me.ActionsManageMenu = New ActionMenu(GetType(eManageMenuAction))
+
+		AddHandler Me.ActionsManageMenu(eManageMenuAction.ManageFilters).Execute, AddressOf Me.manageMenuManageFiltersClick
+		AddHandler Me.ActionsManageMenu(eManageMenuAction.ManageTypes).Execute, AddressOf Me.manageMenuManageTypesClick
+		AddHandler Me.ActionsManageMenu(eManageMenuAction.ManageContext).Execute, AddressOf Me.manageMenuManageContextsClick
+
+		Me.ActionsManageMenu(eManageMenuAction.ManagePriorities).AddVisibleBinding(Me.btnManagePriorities)
+		Me.ActionsManageMenu(eManageMenuAction.ManageTypes).AddVisibleBinding(Me.btnManageTypes)
+		Me.ActionsManageMenu(eManageMenuAction.ManageStatuses).AddVisibleBinding(Me.btnManageStatuses)
+		Me.ActionsManageMenu(eManageMenuAction.ManageContacts).AddVisibleBinding(Me.btnManageContacts)
+		Me.ActionsManageMenu(eManageMenuAction.ManageContext).AddVisibleBinding(Me.btnManageContexts)
+		Me.ActionsManageMenu(eManageMenuAction.ManageFilters).AddVisibleBinding(Me.btnManageFilters)
+		Me.ActionsManageMenu(eManageMenuAction.ManageColumns).AddVisibleBinding(Me.btnManageColumns)
+		Me.ActionsManageMenu(eManageMenuAction.ArchiveDialog).AddVisibleBinding(Me.btnManageArchivedTasks)
+	End Sub
+
+	''' <summary>Creates, edits and deletes the saved filters; the filter menu follows.</summary>
+	Private Sub manageMenuManageFiltersClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+		Using form As New ListManagementForm()
+			form.ShowFilters(Me)
+		End Using
+		Me.RebuildFilterMenu()
+	End Sub
+
+	''' <summary>Manages the task types and the default type.</summary>
+	Private Sub manageMenuManageTypesClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+		Using form As New ListManagementForm()
+			form.ShowTypes(Me)
+		End Using
+		Me.RefreshContent()
+	End Sub
+
+	''' <summary>Manages the task contexts and the default context.</summary>
+	Private Sub manageMenuManageContextsClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+		Using form As New ListManagementForm()
+			form.ShowContexts(Me)
+		End Using
+		Me.RefreshContent()
+	End Sub
+
+End Class
