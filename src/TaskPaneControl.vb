@@ -214,6 +214,7 @@ Friend Class TaskPaneControl
 		AddHandler Me._grid.MouseDoubleClick, AddressOf Me.OnListDoubleClick
 		AddHandler Me._scheduler.MouseDoubleClick, AddressOf Me.OnListDoubleClick
 		AddHandler Me._grid.ItemCheck, AddressOf Me.OnGridItemCheck
+		AddHandler Me._grid.MouseDown, AddressOf Me.OnGridMouseDown
 		AddHandler Me._scheduler.ViewOptions.Changed, Sub(sender, e) RaiseEvent TasksResulted(Me, EventArgs.Empty)
 	End Sub
 
@@ -344,13 +345,23 @@ Friend Class TaskPaneControl
 		If Me._filling Then Return
 		Dim row As ListViewItem = Me._grid.ShownRow(e.Index)
 		e.NewValue = e.CurrentValue
-		If row Is Nothing Then Return
+		' A double click on a row's text toggles its box too; only a click on the box itself counts.
+		If row Is Nothing OrElse Not Me._mouseDownOnCheckBox Then Return
 		If Not row.Selected OrElse Me._grid.SelectedItems.Count <> 1 Then
 			Me._grid.SelectedItems.Clear()
 			row.Selected = True
 		End If
 		Dim button As BarButton = If(e.CurrentValue = CheckState.Checked, Me.barBtnTaskMarkUndone, Me.barBtnTaskMarkDone)
-		If button.Enabled Then button.PerformClick()
+		' The click runs after the list has finished with the row, as marking the task fills the list anew.
+		If button.Enabled Then Me.BeginInvoke(New MethodInvoker(AddressOf button.PerformClick))
+	End Sub
+
+	Private _mouseDownOnCheckBox As Boolean
+
+	''' <summary>Notes whether the mouse went down on a row's check box (its first 20 pixels).</summary>
+	Private Sub OnGridMouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+		Dim hit As ListViewItem = Me._grid.GetItemAt(e.X, e.Y)
+		Me._mouseDownOnCheckBox = e.Clicks = 1 AndAlso hit IsNot Nothing AndAlso e.X < hit.Bounds.Left + 20
 	End Sub
 
 	Protected Overrides Sub Dispose(ByVal disposing As Boolean)

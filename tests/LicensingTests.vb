@@ -6,8 +6,8 @@ Imports Tellenia.Stdlw
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' A copy without a license runs as the unregistered edition with that edition's features only,
-''' and no code the license server refuses makes it registered.
+''' A copy without a license runs as the unregistered edition: every feature in its trial, that
+''' edition's features only after it; no code the license server refuses makes it registered.
 ''' </summary>
 Public Class LicensingTests
 	Implements IDisposable
@@ -24,9 +24,12 @@ Public Class LicensingTests
 	End Sub
 
 	<Fact>
-	Public Sub UnlicensedStartRunsAsTheLiteEditionWithoutSync()
+	Public Sub UnlicensedCopyHasEveryFeatureInItsTrialAndTheLiteFeaturesAfter()
 		Xunit.Assert.False(AppContext3.Instance.Licensing.License.IsRegistered)
 		Xunit.Assert.Equal(Tellenia.Stdlw.Licensing.StdlEdition.Lite, AppContext2.Session.Edition)
+		Xunit.Assert.True(AppServices.FeatureManager.IsFeatureAvailable(eFeature.Sync))
+
+		Global.AppContext.Settings.General.FirstStartDate = Date.Now.AddDays(-31)
 		Xunit.Assert.False(AppServices.FeatureManager.IsFeatureAvailable(eFeature.Sync))
 		Xunit.Assert.True(AppServices.FeatureManager.IsFeatureAvailable(eFeature.TaskManagement))
 	End Sub
