@@ -1,8 +1,10 @@
 ''' <summary>
 ''' What the main window shows: the selected tree item (to-do list, memo or spreadsheet), the
 ''' view mode (the selected list only, with its sub-lists, or all lists) and the active saved
-''' filter. The window reads it as TaskViewProperties; its task pane is filled from it. A change
-''' of any of the three refreshes the window's content once the window has loaded.
+''' filter, and (from the window's View menu) whether hidden tasks show and whether the filter
+''' applies to subtasks. The window reads it as TaskViewProperties; its task pane is filled from
+''' it. A change of any of the first three refreshes the window's content once the window has
+''' loaded.
 ''' </summary>
 Friend Class DataContext
 
@@ -50,6 +52,20 @@ Friend Class DataContext
 			Me._filterId = value
 			Me.OnChanged()
 		End Set
+	End Property
+
+	''' <summary>True when the tasks hidden until a later date show too (the window's View menu).</summary>
+	Public ReadOnly Property ShowHiddenTasks As Boolean
+		Get
+			Return Me._owner.IsShowingHiddenTasks
+		End Get
+	End Property
+
+	''' <summary>True when the saved filter applies to subtasks as well (the window's View menu).</summary>
+	Public ReadOnly Property FilterSubtasks As Boolean
+		Get
+			Return Me._owner.IsFilteringSubtasks
+		End Get
 	End Property
 
 	''' <summary>Shows the changed state in the window, unless it is still being built.</summary>

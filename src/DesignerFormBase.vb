@@ -12,8 +12,8 @@ Friend Class DesignerFormBase
 		MyBase.New()
 	End Sub
 
-	''' <summary>The item edited (for the filter editor, the filter's state).</summary>
-	Public Property ItemFilter As Object
+	''' <summary>The filter edited (its state); Nothing for a dialog that edits no filter.</summary>
+	Public Property ItemFilter As FilterState
 
 	''' <summary>True when an existing item is edited, False when a new one is added.</summary>
 	Public Property ItemEdit As Boolean
@@ -31,7 +31,7 @@ Friend Class DesignerFormBase
 	Public Function EditItem(ByVal owner As IWin32Window, ByVal item As Object) As DialogResult
 		Me.ItemEdit = item IsNot Nothing
 		If Me.ItemEdit Then
-			Me.ItemFilter = item
+			Me.ItemFilter = TryCast(item, FilterState)
 		Else
 			Me.CreateItemFilter()
 		End If

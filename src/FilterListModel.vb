@@ -2,8 +2,8 @@ Imports DevExpress.XtraBars
 
 ''' <summary>
 ''' The saved filters: listed and managed like a list of values, offered in the main window's
-''' filter menu (gi), and added from the filter dialog's new filter (ApplyToItem with a
-''' FilterState).
+''' filter menu (gi), and read and kept for the filter dialog as a FilterState (GetById,
+''' ApplyToItem).
 ''' </summary>
 Friend NotInheritable Class FilterListModel
 	Inherits ValueListModel(Of Filter)
@@ -43,12 +43,27 @@ Friend NotInheritable Class FilterListModel
 		Return name
 	End Function
 
-	''' <summary>Adds a filter made in the filter dialog, under the state's name.</summary>
+	''' <summary>
+	''' The saved filter with the id, with its criteria, for the filter dialog and the filter menu;
+	''' KeyNotFoundException when there is none (or it is in the trash).
+	''' </summary>
+	Public Shadows Function GetById(ByVal id As Guid) As FilterState
+		Return FilterState.Load(MyBase.GetById(id))
+	End Function
+
+	''' <summary>
+	''' Keeps a filter made or edited in the filter dialog: a new filter (the state has no Guid) is
+	''' added under the state's name, a stored one takes the state's name. The criteria are written
+	''' as the filter's condition rows (FilterState.Save) before the filter is stored, so the filter
+	''' menu and the task list see them when the filters change.
+	''' </summary>
 	Public Overloads Sub ApplyToItem(ByVal state As FilterState, ByVal propertyChange As TaskStateFlags)
 		ArgumentGuard.c(state, StringTable.a(7220))
-		Dim item As Filter = Me.DbTable.CreateItem()
+		Dim item As Filter = If(state.Guid.HasValue, MyBase.GetById(state.Guid.Value), Me.DbTable.CreateItem())
 		item.Name = If(String.IsNullOrEmpty(state.Name), Me.GetNewObjectName(), state.Name)
+		state.Save(item)
 		Me.ApplyToItems({item}, propertyChange)
+		state.Guid = item.Guid
 	End Sub
 
 	''' <summary>Builds the filter menu of the main window.</summary>
@@ -61,7 +76,7 @@ End Class
 ''' <summary>
 ''' Fills the main window's filter menu: the "no filter" item (for the NoFilter entry), then with
 ''' a database open one item per saved filter (for the FilterItem entry, each item's tag naming its
-''' filter).
+''' filter), above the menu's own entries.
 ''' </summary>
 Friend NotInheritable Class FilterMenuBuilder
 
@@ -75,21 +90,29 @@ Friend NotInheritable Class FilterMenuBuilder
 	''' <summary>Fills the menu with the no-filter item and at most maximum saved filters, in their order.</summary>
 	Public Sub ib(ByVal menu As PopupMenu, ByVal filterItem As ActionMenu, ByVal noFilter As ActionMenu, ByVal maximum As Integer)
 		Me.ic(menu, filterItem, noFilter)
-		Dim first As Boolean = True
+		Dim place As Integer = 1
 		For Each filter As Filter In Me._model.a().Take(Math.Max(0, maximum))
 			Dim item As New BarCheckItem() With {.Caption = filter.Name, .Tag = New BarItemTag(New Guid?(filter.Guid)) With {.Name = filter.Name}}
-			menu.ItemLinks.Add(item, first)
+			menu.ItemLinks.Insert(place, item).BeginGroup = place = 1
 			filterItem.RegisterControl(item)
-			first = False
+			place += 1
 		Next
 	End Sub
 
-	''' <summary>Fills the menu with the no-filter item only.</summary>
+	''' <summary>
+	''' Fills the menu with the no-filter item only, at its top. The items an earlier fill put in
+	''' the menu (tagged with a BarItemTag that is no command) go; the menu's own entries (managing
+	''' the filters, filtering subtasks: tagged as commands) stay below.
+	''' </summary>
 	Public Sub ic(ByVal menu As PopupMenu, ByVal filterItem As ActionMenu, ByVal noFilter As ActionMenu)
 		ArgumentGuard.c(menu, StringTable.a(7220))
-		menu.ItemLinks.Clear()
-		Dim item As New BarCheckItem() With {.Caption = Me._model.EmptyName}
-		menu.ItemLinks.Add(item)
+		For index As Integer = menu.ItemLinks.Count - 1 To 0 Step -1
+			Dim tag As BarItemTag = TryCast(menu.ItemLinks(index).Item.Tag, BarItemTag)
+			If tag IsNot Nothing AndAlso Not tag.IsCommand Then menu.ItemLinks.RemoveAt(index)
+		Next
+		If menu.ItemLinks.Count > 0 Then menu.ItemLinks(0).BeginGroup = True
+		Dim item As New BarCheckItem() With {.Caption = Me._model.EmptyName, .Tag = New BarItemTag(CType(Nothing, Guid?)) With {.Name = Me._model.EmptyName}}
+		menu.ItemLinks.Insert(0, item)
 		noFilter.RegisterControl(item)
 	End Sub
 

@@ -4,8 +4,7 @@ Imports Tellenia
 ''' <summary>
 ''' The tasks an export gathers (ExportTasks in TaskColumnFormatter.3.vb): the to-do lists a view
 ''' mode shows, their tasks in the order of the task list (each task followed by its subtasks),
-''' without hidden tasks unless asked for, and the tasks a condition selects. Saved filters are not
-''' applied here: a saved filter (FilterState) holds no condition yet.
+''' without hidden tasks unless asked for, and the tasks a condition and the saved filters select.
 ''' </summary>
 Partial Friend NotInheritable Class TaskColumnFormatter
 	Inherits ColumnFormatterBase(Of TaskItem2)
@@ -72,11 +71,34 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 	End Function
 
 	''' <summary>
-	''' The tasks of the lists the view mode shows (see GatherVisible), as a query result. The
-	''' saved filters (filterIds, savedFilter) are not applied.
+	''' The tasks of the lists the view mode shows (see GatherVisible), as a query result, that the
+	''' condition and the saved filters (see WithSavedFilters) select.
 	''' </summary>
 	Friend Function cj(ByVal treeGuids As IEnumerable(Of Guid), ByVal filterIds As IList(Of Guid?), ByVal savedFilter As Object, ByVal viewMode As Object, ByVal showHidden As Boolean, ByVal filterSubtasks As Object, ByVal filter As IFilter(Of TaskItem2)) As QueryResult(Of TaskItem2)
-		Return New QueryResult(Of TaskItem2)(Me.GatherVisible(treeGuids, viewMode, showHidden, filterSubtasks, filter, Nothing, True, Nothing))
+		Return New QueryResult(Of TaskItem2)(Me.GatherVisible(treeGuids, viewMode, showHidden, filterSubtasks, Me.WithSavedFilters(filter, filterIds, savedFilter), Nothing, True, Nothing))
+	End Function
+
+	''' <summary>
+	''' The condition joined by And with the conditions of the saved filters: those with the ids
+	''' (an id of a filter no longer kept is passed over) and savedFilter when it is a filter
+	''' (FilterState). Nothing when none of them selects anything.
+	''' </summary>
+	Private Function WithSavedFilters(ByVal filter As IFilter(Of TaskItem2), ByVal filterIds As IEnumerable(Of Guid?), ByVal savedFilter As Object) As IFilter(Of TaskItem2)
+		Dim states As New List(Of FilterState)()
+		If filterIds IsNot Nothing Then
+			For Each id As Guid? In filterIds
+				If id.HasValue AndAlso DataModels.ModelFilters.HasTask(id) Then states.Add(DataModels.ModelFilters.GetById(id.Value))
+			Next
+		End If
+		If TypeOf savedFilter Is FilterState Then states.Add(DirectCast(savedFilter, FilterState))
+		Dim condition As Expression2 = If(filter Is Nothing, Nothing, filter.Expression)
+		For Each state As FilterState In states
+			Dim part As IFilter(Of TaskItem2) = state.CreateCondition()
+			If part Is Nothing Then Continue For
+			condition = If(condition Is Nothing, part.Expression, TypedFactory(Of Expression2).Default.CreateBinary(condition, OperatorKind.And, part.Expression))
+		Next
+		If condition Is Nothing Then Return Nothing
+		Return New boa(Of TaskItem2, IFilter(Of TaskItem2), Boolean?, IFilter(Of TaskItem2), Boolean?)(condition)
 	End Function
 
 	''' <summary>
@@ -84,7 +106,8 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 	''' item per task in the task list's order, its id as tag, a cell per column of the view (whose
 	''' tag names the task column; the name for a view without such columns) written by visualInfo.
 	''' The list is emptied first unless append; the tasks of selectTaskIds are then selected.
-	''' The saved filters (filterIds, savedFilter) are not applied.
+	''' The condition and the saved filters (filterIds, savedFilter) select the tasks (see
+	''' WithSavedFilters).
 	''' </summary>
 	Private Sub el(ByVal listView As AttachmentListView, ByVal treeGuids As IEnumerable(Of Guid), ByVal filterIds As IList(Of Guid?), ByVal savedFilter As Object, ByVal viewMode As Object,
 				   ByVal selectTaskIds As IEnumerable(Of Guid), ByVal append As Boolean, ByVal includeDone As Boolean, ByVal secondarySort As SortSpec?, ByVal showHidden As Boolean,
@@ -98,7 +121,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 		listView.BeginUpdate()
 		Try
 			If Not append Then listView.Items.Clear()
-			For Each task As TaskItem2 In Me.GatherVisible(treeGuids, viewMode, showHidden, filterSubtasks, filter, secondarySort, includeDone, parentGuid)
+			For Each task As TaskItem2 In Me.GatherVisible(treeGuids, viewMode, showHidden, filterSubtasks, Me.WithSavedFilters(filter, filterIds, savedFilter), secondarySort, includeDone, parentGuid)
 				Dim item As New BetterListViewItem(columns.Select(Function(column As TaskColumns.eColumns) visualInfo(column, task)).ToArray())
 				item.Tag = task.Guid
 				listView.Items.Add(item)

@@ -486,7 +486,7 @@ Partial Class TaskFilterForm
         Me.cmbDueDateComparison.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbDueDateComparison.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(238, Byte))
         Me.cmbDueDateComparison.FormattingEnabled = True
-        Me.cmbDueDateComparison.Items.AddRange(New Object() {"is equal to", "is not equal to", "is after", "is on or after", "is before", "is on or before", "is", "is not", "is expired", "is not expired", "is this week", "is this month"})
+        Me.cmbDueDateComparison.Items.AddRange(New Object() {"is today", "is tomorrow", "is in the next 7 days", "is in the next 14 days", "is this week", "is within a month", "is this month", "is expired", "is not set", "is on or after", "is on or before", "is on"})
         Me.cmbDueDateComparison.Location = New System.Drawing.Point(142, 2)
         Me.cmbDueDateComparison.Name = "cmbDueDateComparison"
         Me.cmbDueDateComparison.Size = New System.Drawing.Size(117, 26)
@@ -537,7 +537,7 @@ Partial Class TaskFilterForm
         Me.cmbStartDateComparison.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbStartDateComparison.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(238, Byte))
         Me.cmbStartDateComparison.FormattingEnabled = True
-        Me.cmbStartDateComparison.Items.AddRange(New Object() {"is equal to", "is not equal to", "is after", "is on or after", "is before", "is on or before", "is", "is not", "is expired", "is not expired", "is this week", "is this month"})
+        Me.cmbStartDateComparison.Items.AddRange(New Object() {"is today", "is tomorrow", "is in the next 7 days", "is in the next 14 days", "is this week", "is within a month", "is this month", "is expired", "is not set", "is on or after", "is on or before", "is on"})
         Me.cmbStartDateComparison.Location = New System.Drawing.Point(142, 2)
         Me.cmbStartDateComparison.Name = "cmbStartDateComparison"
         Me.cmbStartDateComparison.Size = New System.Drawing.Size(117, 26)
@@ -588,7 +588,7 @@ Partial Class TaskFilterForm
         Me.cmbCompletionDateComparison.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbCompletionDateComparison.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(238, Byte))
         Me.cmbCompletionDateComparison.FormattingEnabled = True
-        Me.cmbCompletionDateComparison.Items.AddRange(New Object() {"is equal to", "is not equal to", "is before", "is", "recently", "not recently", "is expired", "is not expired", "is this week", "is this month"})
+        Me.cmbCompletionDateComparison.Items.AddRange(New Object() {"is today", "is yesterday", "is this week", "is this month", "is in the last 7 days", "is in the last 30 days", "is not set", "is on or after", "is on or before", "is on"})
         Me.cmbCompletionDateComparison.Location = New System.Drawing.Point(142, 2)
         Me.cmbCompletionDateComparison.Name = "cmbCompletionDateComparison"
         Me.cmbCompletionDateComparison.Size = New System.Drawing.Size(117, 26)
@@ -716,7 +716,7 @@ Partial Class TaskFilterForm
         Me.cmbCreationDateComparison.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbCreationDateComparison.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(238, Byte))
         Me.cmbCreationDateComparison.FormattingEnabled = True
-        Me.cmbCreationDateComparison.Items.AddRange(New Object() {"is equal to", "is not equal to", "is before", "is", "recently", "not recently", "is not expired", "is this week", "is this month"})
+        Me.cmbCreationDateComparison.Items.AddRange(New Object() {"is today", "is yesterday", "is this week", "is this month", "is in the last 7 days", "is in the last 30 days", "is on or after", "is on or before", "is on"})
         Me.cmbCreationDateComparison.Location = New System.Drawing.Point(142, 2)
         Me.cmbCreationDateComparison.Name = "cmbCreationDateComparison"
         Me.cmbCreationDateComparison.Size = New System.Drawing.Size(117, 26)
@@ -767,7 +767,7 @@ Partial Class TaskFilterForm
         Me.cmbPercentDoneComparison.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbPercentDoneComparison.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(238, Byte))
         Me.cmbPercentDoneComparison.FormattingEnabled = True
-        Me.cmbPercentDoneComparison.Items.AddRange(New Object() {"is equal to", "is less than", "is greater than"})
+        Me.cmbPercentDoneComparison.Items.AddRange(New Object() {"is equal to", "is at least", "is at most"})
         Me.cmbPercentDoneComparison.Location = New System.Drawing.Point(142, 3)
         Me.cmbPercentDoneComparison.Name = "cmbPercentDoneComparison"
         Me.cmbPercentDoneComparison.Size = New System.Drawing.Size(117, 26)
@@ -857,7 +857,7 @@ Partial Class TaskFilterForm
         Me.cmbTimeLeftComparison.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbTimeLeftComparison.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(238, Byte))
         Me.cmbTimeLeftComparison.FormattingEnabled = True
-        Me.cmbTimeLeftComparison.Items.AddRange(New Object() {"is equal to", "is less than", "is greater than"})
+        Me.cmbTimeLeftComparison.Items.AddRange(New Object() {"is equal to", "is at least", "is at most"})
         Me.cmbTimeLeftComparison.Location = New System.Drawing.Point(142, 3)
         Me.cmbTimeLeftComparison.Name = "cmbTimeLeftComparison"
         Me.cmbTimeLeftComparison.Size = New System.Drawing.Size(117, 26)
@@ -947,7 +947,7 @@ Partial Class TaskFilterForm
         Me.cmbTimeSpentComparison.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbTimeSpentComparison.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(238, Byte))
         Me.cmbTimeSpentComparison.FormattingEnabled = True
-        Me.cmbTimeSpentComparison.Items.AddRange(New Object() {"is equal to", "is less than", "is greater than"})
+        Me.cmbTimeSpentComparison.Items.AddRange(New Object() {"is equal to", "is at least", "is at most"})
         Me.cmbTimeSpentComparison.Location = New System.Drawing.Point(142, 3)
         Me.cmbTimeSpentComparison.Name = "cmbTimeSpentComparison"
         Me.cmbTimeSpentComparison.Size = New System.Drawing.Size(117, 26)
@@ -1037,7 +1037,7 @@ Partial Class TaskFilterForm
         Me.cmbTimeEstimateComparison.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbTimeEstimateComparison.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(238, Byte))
         Me.cmbTimeEstimateComparison.FormattingEnabled = True
-        Me.cmbTimeEstimateComparison.Items.AddRange(New Object() {"is equal to", "is less than", "is greater than"})
+        Me.cmbTimeEstimateComparison.Items.AddRange(New Object() {"is equal to", "is at least", "is at most"})
         Me.cmbTimeEstimateComparison.Location = New System.Drawing.Point(142, 3)
         Me.cmbTimeEstimateComparison.Name = "cmbTimeEstimateComparison"
         Me.cmbTimeEstimateComparison.Size = New System.Drawing.Size(117, 26)

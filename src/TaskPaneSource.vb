@@ -1,16 +1,17 @@
 ''' <summary>
 ''' The tasks the main window's task pane shows (TaskPaneControl.DataSource): the tasks of the
 ''' selected to-do list, with its sub-lists or of every list as the view mode says, in the task
-''' list's order, without hidden tasks. The view's properties (the window's DataContext:
-''' SelectedTreeId, ViewMode, FilterId) are read each time the tasks are listed. The view's saved
-''' filter is not applied: a saved filter (FilterState) holds no condition yet.
+''' list's order, that the view's saved filter selects (with the subtasks of a task it selects,
+''' unless subtasks are filtered too), without hidden tasks unless they are shown. The view's
+''' properties (the window's DataContext: SelectedTreeId, ViewMode, FilterId, ShowHiddenTasks,
+''' FilterSubtasks) are read each time the tasks are listed.
 ''' </summary>
 Friend NotInheritable Class TaskPaneSource
 	Implements IEnumerable(Of TaskItem2)
 
 	Private ReadOnly _view As Object
 
-	''' <summary>The tasks of the view the properties describe (read late-bound: SelectedTreeId, ViewMode, FilterId).</summary>
+	''' <summary>The tasks of the view the properties describe (read late-bound: SelectedTreeId, ViewMode, FilterId, ShowHiddenTasks, FilterSubtasks).</summary>
 	Public Sub New(ByVal viewProperties As Object)
 		ArgumentGuard.c(viewProperties, NameOf(viewProperties))
 		Me._view = viewProperties
@@ -25,7 +26,9 @@ Friend NotInheritable Class TaskPaneSource
 		Dim filterId As Guid? = CType(Me._view.FilterId, Guid?)
 		If filterId.HasValue Then filterIds.Add(filterId)
 		Dim lists As Guid() = If(selected.HasValue, New Guid() {selected.Value}, New Guid() {})
-		Return DataModels.ModelTasks.cj(lists, filterIds, Nothing, viewMode, False, Nothing, Nothing).GetEnumerator()
+		Dim showHidden As Boolean = CBool(Me._view.ShowHiddenTasks)
+		Dim filterSubtasks As Boolean = CBool(Me._view.FilterSubtasks)
+		Return DataModels.ModelTasks.cj(lists, filterIds, Nothing, viewMode, showHidden, filterSubtasks, Nothing).GetEnumerator()
 	End Function
 
 	Private Function GetNonGenericEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
