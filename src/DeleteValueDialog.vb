@@ -246,7 +246,7 @@ Partial Friend Class DeleteValueDialog
 #End Region 'Methods
 
 #Region " Manage Form "
-    Private Sub DeleteValueDialog_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub DeleteValueDialog_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Cancel leaves the stored preference unchanged, so only a confirmed choice can turn the
         ' preference on or off.
         If Not Me.DialogResult = Windows.Forms.DialogResult.OK Then Exit Sub

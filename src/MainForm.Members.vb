@@ -371,6 +371,11 @@ Partial Friend Class MainForm
 		Return Not change.NewItem
 	End Function
 
+	''' <summary>Checks the spelling of the note shown (the notes bar's spell-check item).</summary>
+	Private Sub OnNotesSpellCheckClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles notesBarSpellCheck.ItemClick, btnNotesSpellcheck.ItemClick
+		Me.notesHelper.SpellChecker.Check()
+	End Sub
+
 	''' <summary>Keeps the note shown (of the selected task, or the memo) in the database as the user writes it.</summary>
 	Private Sub OnNoteChanged(ByVal sender As Object, ByVal e As EventArgs) Handles notesHelper.NoteChanged
 		If Not DataAccess.DbManager.IsRepositoryOpen OrElse Not Me.notesHelper.OwnerGuid.HasValue Then Return

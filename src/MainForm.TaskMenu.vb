@@ -295,10 +295,7 @@ Partial Friend Class MainForm
 
 	''' <summary>The recurrence of the task (not in the trash); Nothing when the task does not recur.</summary>
 	Private Function ActiveRecurrence(ByVal taskGuid As Guid) As RecurrenceEntity
-		Return DataModels.ModelRecurrences.a().FirstOrDefault(Function(recurrence As RecurrenceEntity)
-																	 Dim owner As Object = recurrence.GetField(RecurrenceTable.RecurrenceColumns.TaskGuid)
-																	 Return Not recurrence.IsTrashed AndAlso owner IsNot Nothing AndAlso CType(owner, Guid) = taskGuid
-																 End Function)
+		Return DataModels.ModelRecurrences.OfTask(taskGuid)
 	End Function
 
 #End Region
@@ -739,7 +736,7 @@ Partial Friend Class MainForm
 		If tasks.Count = 0 Then Return
 		Dim name As String = AskName("Name:", "New contact")
 		If name Is Nothing Then Return
-		Dim contact As ContactInfo = DataAccess.DbManager.Handle.Contacts.CreateItem()
+		Dim contact As ContactInfo = DataAccess.DbManager.Handle.Contacts.CreateEntity()
 		contact.Name = name
 		Dim operation As New ModelOperation(Sub() DataModels.ModelContacts.ApplyToItem(contact, TaskStateFlags.None))
 		operation.a(Function() "New contact")

@@ -161,11 +161,23 @@ Friend Class ManagedFormBase
 		Me.EditValue(Me.mKupaTagova.GetById(ids(0)))
 	End Sub
 
+	''' <summary>
+	''' Adds a value (item Nothing) or edits one in the list's editor; a list without an editor of
+	''' its own (types, contexts) has values that are names, asked for in an input box.
+	''' </summary>
 	Private Sub EditValue(ByVal item As Object)
 		If Me.mKupaTagova Is Nothing Then Return
 		Using editor As DesignerFormBase = Me.CreateListEditor()
-			If editor.EditItem(Me, item) <> DialogResult.OK OrElse editor.ItemFilter Is Nothing Then Return
-			Me.mKupaTagova.ApplyToItem(editor.ItemFilter, 0)
+			If editor.GetType() Is GetType(DesignerFormBase) Then
+				Dim name As String = Microsoft.VisualBasic.Interaction.InputBox("Name:", Me.Text, If(item Is Nothing, String.Empty, CStr(item.Name)))
+				If String.IsNullOrWhiteSpace(name) Then Return
+				If item Is Nothing Then item = Me.mKupaTagova.DbTable.CreateItem()
+				item.Name = name.Trim()
+				Me.mKupaTagova.ApplyToItem(item, 0)
+			Else
+				If editor.EditItem(Me, item) <> DialogResult.OK OrElse editor.ItemFilter Is Nothing Then Return
+				Me.mKupaTagova.ApplyToItem(editor.ItemFilter, 0)
+			End If
 		End Using
 		Me.LoadValueEditor(Me, Nothing)
 	End Sub

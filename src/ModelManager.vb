@@ -197,10 +197,11 @@ Friend NotInheritable Class ModelManager
 				change.Store.Writer({copy})
 			Next
 		Finally
-			Me._replaying = False
+			' The stores report the records written back while they resume: still part of the replay.
 			For index As Integer = ordered.Count - 1 To 0 Step -1
 				ordered(index).Resume()
 			Next
+			Me._replaying = False
 		End Try
 	End Sub
 

@@ -12,4 +12,12 @@ Friend NotInheritable Class RecurrenceModel
 		Return repository.Recurrences
 	End Function
 
+	''' <summary>The recurrence of the task (not in the trash); Nothing when the task does not recur.</summary>
+	Public Function OfTask(ByVal taskGuid As Guid) As RecurrenceEntity
+		Return Me.a().FirstOrDefault(Function(recurrence As RecurrenceEntity)
+										 Dim owner As Object = recurrence.GetField(RecurrenceTable.RecurrenceColumns.TaskGuid)
+										 Return owner IsNot Nothing AndAlso CType(owner, Guid) = taskGuid
+									 End Function)
+	End Function
+
 End Class

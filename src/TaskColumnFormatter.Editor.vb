@@ -16,7 +16,8 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 
 	''' <summary>
 	''' Stores the task shown in the editor with what the user set, in the to-do list given (its
-	''' own list for Nothing), as one step of the undo list; then its reminders and its assignee.
+	''' own list for Nothing), and its recurrence as one step of the undo list; then its reminders
+	''' and its assignee.
 	''' </summary>
 	Public Sub ff(ByVal editor As TaskEditorForm, ByVal treeId As Guid?)
 		ArgumentGuard.c(editor, NameOf(editor))
@@ -31,6 +32,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 				End If
 				task.ChangeDate = Date.Now
 				Me.ApplyToItem(task, TaskStateFlags.None)
+				editor.SaveRecurrence(task)
 			End Sub)
 		operation.a(Function() task.Name)
 		Me.a(operation)

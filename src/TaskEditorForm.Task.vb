@@ -53,6 +53,8 @@ Partial Friend Class TaskEditorForm
 			Dim contacts As QueryResult(Of ContactInfo) = DataModels.ModelTasksContacts.a(task.Guid)
 			Me.uiTaskEditor.LoadFrom(task, If(contacts.IsEmpty, CType(Nothing, Guid?), contacts.First().Guid))
 			Me.LoadReminders(task)
+			Me.uiRecurrenceEditor.ShowPromo = Not AppServices.FeatureManager.IsFeatureAvailable(Tellenia.Stdlw.eFeature.Recurrence)
+			Me.uiRecurrenceEditor.LoadFrom(DataModels.ModelRecurrences.OfTask(task.Guid), If(task.DueDate, Date.Today))
 			Me._editorController.Load(task.Guid, If(task.Note.IsComplete, task.Note.Data, Nothing))
 			Me._isDirty = False
 			Me.BindAttachments()
@@ -68,6 +70,27 @@ Partial Friend Class TaskEditorForm
 		ArgumentGuard.c(task, NameOf(task))
 		Me.uiTaskEditor.SaveTo(task)
 		If Me._isDirty Then task.Note.SetData(Me._editorController.Data, Me._editorController.Text)
+	End Sub
+
+	''' <summary>
+	''' Stores the recurrence chosen on the Recurrence tab for the stored task: its record (a new
+	''' one when the task had none) with the pattern chosen; with no pattern chosen, the task's
+	''' recurrence goes to the trash.
+	''' </summary>
+	Friend Sub SaveRecurrence(ByVal task As TaskItem2)
+		ArgumentGuard.c(task, NameOf(task))
+		Dim recurrence As RecurrenceEntity = Me.uiRecurrenceEditor.Recurrence
+		If Not Me.uiRecurrenceEditor.Pattern.HasValue Then
+			If recurrence Is Nothing Then Return
+			recurrence.IsTrashed = True
+		Else
+			If recurrence Is Nothing Then
+				recurrence = DataAccess.DbManager.Handle.Recurrences.CreateRecord()
+				recurrence.SetField(RecurrenceTable.RecurrenceColumns.TaskGuid, task.Guid)
+			End If
+			Me.uiRecurrenceEditor.SaveTo(recurrence)
+		End If
+		If recurrence.IsDirty Then DataModels.ModelRecurrences.ApplyToItem(recurrence, TaskStateFlags.None)
 	End Sub
 
 	''' <summary>The contact chosen for the task; Nothing for none.</summary>

@@ -71,6 +71,21 @@ Public Class ListValueTests
 	End Sub
 
 	<Fact>
+	Public Sub DeleteDialogRemembersTheChoiceToSetNoValue()
+		AppContext.Settings.Storage.Behavior.FromDeleteSetToEmptyValue(Tellenia.frmSelectNewValueFromCombo_eComboType.Context) = False
+		Using dialog As New DeleteValueDialog()
+			dialog.DeletedValues = {Me._first.Guid}
+			dialog.DefaultValue = New BarItemTag(New Guid?(Me._second.Guid))
+			AddHandler dialog.Shown, Sub(sender, e)
+				                         dialog.Controls.Find("uiInputRemember", True).OfType(Of Windows.Forms.CheckBox)().First().Checked = True
+				                         dialog.DialogResult = Windows.Forms.DialogResult.OK
+			                         End Sub
+			dialog.ShowDeleteDialog(Nothing, Tellenia.frmSelectNewValueFromCombo_eComboType.Context)
+		End Using
+		Xunit.Assert.True(AppContext.Settings.Storage.Behavior.FromDeleteSetToEmptyValue(Tellenia.frmSelectNewValueFromCombo_eComboType.Context))
+	End Sub
+
+	<Fact>
 	Public Sub UndoTakesBackADeletionAndRedoMakesItAgain()
 		DataModels.ModelContexts.DeleteItems({Me._first.Guid}, Nothing)
 		Xunit.Assert.True(DataModels.ModelManager.CanUndo)

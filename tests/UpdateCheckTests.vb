@@ -43,4 +43,13 @@ Public Class UpdateCheckTests
 		Xunit.Assert.Null(UpdateCheck.FindNewerVersion(False))
 	End Sub
 
+	<Fact>
+	Public Sub UpdateDialogShowsTheNewerReleasesNotes()
+		Me._server.Publish(New Version(Me._current.Major + 1, 0, 0, 0).ToString(), New Date(2030, 1, 15), "Faster start", "http://downloads.example/setup.exe")
+		Using dialog As New UpdateForm()
+			dialog.Info = UpdateCheck.FindNewerVersion(False)
+			Xunit.Assert.Contains("Faster start", dialog.Controls.Find("uiReleaseNotes", True)(0).Text)
+		End Using
+	End Sub
+
 End Class
