@@ -369,6 +369,9 @@ Partial Friend Class MainForm
 		Dim body As String = DataModels.ModelTasks.BuildColumnsSummary(task, True, False)
 		If task.Note.IsComplete AndAlso Not String.IsNullOrEmpty(task.Note.Text) Then body &= Environment.NewLine & Environment.NewLine & task.Note.Text
 		Dim server As MailServer = mail.an
+		' The mail stand-in of this machine runs only while the program does: asking for its address
+		' starts it again, on the port it used before, for an account set up in an earlier run.
+		Dim offered As Uri = ServerConnection.MailServer
 		ListRefresher.DoWaitCursor(False)
 		Dim sent As Boolean
 		Try

@@ -3,7 +3,8 @@ Imports System.Windows.Forms
 ''' <summary>
 ''' The main window at the start: with no database it shows the no-database panel and its task
 ''' actions are off; once a database opens the panel goes, and the task actions follow what is
-''' selected (adding with a list, editing with one selected task).
+''' selected (adding with a list, editing with one selected task). Its Edit, File and Task menu
+''' items copy and paste tasks, back up the database and e-mail a task.
 ''' </summary>
 Public Class MainFormTests
 	Implements IDisposable
@@ -57,6 +58,89 @@ Public Class MainFormTests
 		Application.DoEvents()
 		Xunit.Assert.True(Me.IsOn(MainForm.eTasksMenuAction.EditTask))
 		Xunit.Assert.True(Me._form.pnlNotesContainer.Enabled)
+	End Sub
+
+	''' <summary>Opens a database with one task, selected in the task list.</summary>
+	Private Sub OpenWithTask(ByVal name As String)
+		DataAccess.DbManager.Create(IO.Path.Combine(Me._folder, "main.vdb"))
+		Application.DoEvents()
+		Dim task As TaskItem2 = DataAccess.DbManager.Handle.Tasks.CreateItem()
+		task.TreeGuid = Me._form.SelectedTreeGuid
+		task.Name = name
+		DataModels.ModelTasks.ApplyToItem(task, TaskStateFlags.None)
+		Me._form.uiTaskPane.Grid.Items(0).Selected = True
+		Application.DoEvents()
+	End Sub
+
+	Private Shared Function AllControls(ByVal parent As Control) As List(Of Control)
+		Dim found As New List(Of Control)()
+		For Each child As Control In parent.Controls
+			found.Add(child)
+			found.AddRange(AllControls(child))
+		Next
+		Return found
+	End Function
+
+	''' <summary>
+	''' Clicks the item while every window it opens is answered: the text typed into its file name or
+	''' text box, then Save or OK.
+	''' </summary>
+	Private Sub ClickAnswering(ByVal item As Object, ByVal text As String)
+		Using timer As New Timer() With {.Interval = 200}
+			AddHandler timer.Tick, Sub()
+									   For Each dialog As Form In Application.OpenForms.Cast(Of Form)().Where(Function(form As Form) form IsNot Me._form AndAlso form.Modal).ToList()
+										   Dim fields As List(Of Control) = AllControls(dialog)
+										   Dim field As Control = fields.FirstOrDefault(Function(c As Control) TypeOf c Is ComboBox AndAlso DirectCast(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown)
+										   If field Is Nothing Then field = fields.OfType(Of TextBox)().FirstOrDefault()
+										   If field IsNot Nothing Then field.Text = text
+										   Dim save As Button = fields.OfType(Of Button)().FirstOrDefault(Function(button As Button) button.Text.Contains("Save"))
+										   If save IsNot Nothing Then save.PerformClick() Else dialog.DialogResult = DialogResult.OK
+									   Next
+								   End Sub
+			timer.Start()
+			DirectCast(item, DevExpress.XtraBars.BarItem).PerformClick()
+			Application.DoEvents()
+		End Using
+	End Sub
+
+	<Fact>
+	Public Sub CopiedTaskIsPastedIntoTheListAndUndoTakesItBack()
+		Me.OpenWithTask("write")
+		Me._form.btnCopy.PerformClick()
+		Me._form.btnPaste.PerformClick()
+		Xunit.Assert.Equal(2, DataModels.ModelTasks.Find().Count(Function(task As TaskItem2) task.Name = "write"))
+		Me._form.btnUndo.PerformClick()
+		Xunit.Assert.Equal(1, DataModels.ModelTasks.Find().Count(Function(task As TaskItem2) task.Name = "write"))
+	End Sub
+
+	<Fact>
+	Public Sub BackupIsACopyOfTheDatabaseThatOpensWithItsTasks()
+		Me.OpenWithTask("keep")
+		Dim backup As String = IO.Path.Combine(Me._folder, "backup.vdb")
+		Me.ClickAnswering(Me._form.ActionsFileMenu(MainForm.eFileMenuAction.BackupDatabaseTo).Controls(0), backup)
+		DataAccess.DbManager.Open(backup)
+		Xunit.Assert.Equal("keep", DataModels.ModelTasks.Find().Single().Name)
+	End Sub
+
+	<Fact>
+	Public Sub MailedTaskReachesTheServerSetUpInAnEarlierRun()
+		Me.OpenWithTask("call Ann")
+		Using account As New EmailAccountDialog()
+			AddHandler account.Shown, Sub()
+										  account.txtEmailAddress.Text = "me@example.com"
+										  account.btnOK.PerformClick()
+									  End Sub
+			account.ShowDialog(Me._form)
+		End Using
+		' The program's end stops the mail stand-in it started.
+		Dim standIn As Reflection.FieldInfo = GetType(ServerConnection).GetField("_mailStandIn", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+		DirectCast(standIn.GetValue(Nothing), IDisposable).Dispose()
+		standIn.SetValue(Nothing, Nothing)
+
+		Me.ClickAnswering(Me._form.btnEmailTask, "ann@example.com")
+		Dim sent As String = IO.File.ReadAllText(IO.Directory.GetFiles(IO.Path.Combine(Me._folder, "Servers", "Mail"), "*.eml").Single())
+		Xunit.Assert.Contains("ann@example.com", sent)
+		Xunit.Assert.Contains("Subject: call Ann", sent)
 	End Sub
 
 End Class
