@@ -1,9 +1,9 @@
 Imports DevExpress.XtraBars
 
 ''' <summary>
-''' The Manage actions (eManageMenuAction): the saved filters, the types and the contexts, each
-''' managed in ListManagementForm, and the Manage page's buttons bound to their entries, so the
-''' edition's restrictions (ApplyFeatureRestrictions) show or hide them.
+''' The Manage actions (eManageMenuAction): the saved filters, types, contexts, priorities,
+''' statuses and contacts, each managed in ListManagementForm, and the Manage page's buttons bound
+''' to their entries, so the edition's restrictions (ApplyFeatureRestrictions) show or hide them.
 ''' </summary>
 Partial Friend Class MainForm
 	Inherits FormBase
@@ -19,6 +19,9 @@ Partial Friend Class MainForm
 		AddHandler Me.ActionsManageMenu(eManageMenuAction.ManageFilters).Execute, AddressOf Me.manageMenuManageFiltersClick
 		AddHandler Me.ActionsManageMenu(eManageMenuAction.ManageTypes).Execute, AddressOf Me.manageMenuManageTypesClick
 		AddHandler Me.ActionsManageMenu(eManageMenuAction.ManageContext).Execute, AddressOf Me.manageMenuManageContextsClick
+		AddHandler Me.ActionsManageMenu(eManageMenuAction.ManagePriorities).Execute, Sub() Me.ManageValues(Sub(form) form.ShowPriorities(Me))
+		AddHandler Me.ActionsManageMenu(eManageMenuAction.ManageStatuses).Execute, Sub() Me.ManageValues(Sub(form) form.ShowStatuses(Me))
+		AddHandler Me.ActionsManageMenu(eManageMenuAction.ManageContacts).Execute, Sub() Me.ManageValues(Sub(form) form.ShowContacts(Me))
 
 		Me.ActionsManageMenu(eManageMenuAction.ManagePriorities).AddVisibleBinding(Me.btnManagePriorities)
 		Me.ActionsManageMenu(eManageMenuAction.ManageTypes).AddVisibleBinding(Me.btnManageTypes)
@@ -42,6 +45,14 @@ Partial Friend Class MainForm
 	Private Sub manageMenuManageTypesClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Using form As New ListManagementForm()
 			form.ShowTypes(Me)
+		End Using
+		Me.RefreshContent()
+	End Sub
+
+	''' <summary>Manages the priorities, the statuses or the contacts (the show method given) in ListManagementForm.</summary>
+	Private Sub ManageValues(ByVal show As Action(Of ListManagementForm))
+		Using form As New ListManagementForm()
+			show(form)
 		End Using
 		Me.RefreshContent()
 	End Sub

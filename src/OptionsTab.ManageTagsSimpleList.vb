@@ -5,6 +5,9 @@ Partial Friend Class ListManagementForm
         Contexts = 0
         Types = 1
         Filters = 2
+        Priorities = 3
+        Statuses = 4
+        Contacts = 5
     End Enum
 
     Private mListType As eListType
@@ -142,6 +145,9 @@ Partial Friend Class ListManagementForm
 
                 End If
 
+            Case eListType.Priorities, eListType.Statuses, eListType.Contacts
+                Me.LoadValueListDefault()
+
         End Select
 
     End Sub
@@ -202,6 +208,9 @@ Partial Friend Class ListManagementForm
 
                 Me.lblDefaultValue.Visible = False
                 Me.cmbDefaultValue.Visible = False
+
+            Case eListType.Priorities, eListType.Statuses, eListType.Contacts
+                Me.SetValueListType()
 
             Case Else
                 ' An unknown type leaves mKupaTagova and the combo fields unset, and closing then

@@ -4,7 +4,8 @@ Imports System.Windows.Forms
 ''' The main window at the start: with no database it shows the no-database panel and its task
 ''' actions are off; once a database opens the panel goes, and the task actions follow what is
 ''' selected (adding with a list, editing with one selected task). Its Edit, File and Task menu
-''' items copy and paste tasks, back up the database and e-mail a task.
+''' items copy and paste tasks, back up the database and e-mail a task; its Manage page deletes a
+''' priority.
 ''' </summary>
 Public Class MainFormTests
 	Implements IDisposable
@@ -101,6 +102,38 @@ Public Class MainFormTests
 			DirectCast(item, DevExpress.XtraBars.BarItem).PerformClick()
 			Application.DoEvents()
 		End Using
+	End Sub
+
+	<Fact>
+	Public Sub PriorityDeletedInItsManagerGivesItsTasksTheReplacement()
+		Me.OpenWithTask("plan")
+		Dim task As Guid = DataModels.ModelTasks.Find().Single().Guid
+		Dim deleted As Guid = DataModels.ModelPriorities.a().First().Guid
+		Dim stored As TaskItem2 = DataModels.ModelTasks.GetById(task)
+		stored.PriorityGuid = deleted
+		DataModels.ModelTasks.ApplyToItem(stored, TaskStateFlags.None)
+		Dim asked As Boolean = False
+		Using timer As New Timer() With {.Interval = 200}
+			AddHandler timer.Tick, Sub()
+									   Dim dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(form As Form) form.Modal)
+									   If TypeOf dialog Is DeleteValueDialog Then
+										   asked = True
+										   dialog.DialogResult = DialogResult.OK
+									   ElseIf TypeOf dialog Is ListManagementForm AndAlso asked Then
+										   dialog.Close()
+									   ElseIf TypeOf dialog Is ListManagementForm Then
+										   Dim list As ListView = DirectCast(dialog.Controls.Find("lvList", True)(0), ListView)
+										   list.Items.Cast(Of ListViewItem)().First(Function(item) AttachmentListView.d(TryCast(item, ComponentOwl.BetterListView.BetterListViewItem)) = deleted).Selected = True
+										   ' After this tick: the delete dialog's own loop must see the timer again.
+										   dialog.BeginInvoke(New Action(AddressOf DirectCast(dialog.Controls.Find("btnDelete", True)(0), Button).PerformClick))
+									   End If
+								   End Sub
+			timer.Start()
+			Me._form.btnManagePriorities.PerformClick()
+		End Using
+		Xunit.Assert.True(asked)
+		Xunit.Assert.Null(DataModels.ModelPriorities.FindById(deleted))
+		Xunit.Assert.NotEqual(deleted, DataModels.ModelTasks.GetById(task).PriorityGuid)
 	End Sub
 
 	<Fact>
