@@ -4,7 +4,8 @@ Imports Tellenia.Stdlw.Recurrences
 ''' <summary>
 ''' A task's recurrence edited on the task editor's Recurrence tab: it is stored with the task,
 ''' shows again after the database is reopened, gives the task its next due date when the task is
-''' marked done in the main window, and is gone once its pattern is removed.
+''' marked done in the main window, and is gone once its pattern is removed or the main window's
+''' quick edit disables it.
 ''' </summary>
 Public Class TaskRecurrenceTests
 	Implements IDisposable
@@ -93,6 +94,21 @@ Public Class TaskRecurrenceTests
 		DataModels.ModelManager.Undo()
 		Xunit.Assert.Null(DataModels.ModelTasks.FindById(task.Guid))
 		Xunit.Assert.Null(DataModels.ModelRecurrences.OfTask(task.Guid))
+	End Sub
+
+	<Fact>
+	Public Sub DisableRecurrenceEndsTheRecurrenceOfTheSelectedTaskOnly()
+		Dim tasks As TaskItem2() = {Me.AddTask(), Me.AddTask()}
+		For Each task As TaskItem2 In tasks
+			Edit(task.Guid, Sub(recurrence As RecurrenceEditor) recurrence.Pattern = RecurrenceFrequency.Daily)
+		Next
+		Application.DoEvents()
+		Me._form.uiTaskPane.Grid.Items(0).Selected = True
+		Application.DoEvents()
+		Dim selected As Guid = Me._form.uiTaskPane.GetSelectedTasks().Single().Guid
+		Me._form.uiTaskPane.barBtnMultiDisableRecurrence.PerformClick()
+		Xunit.Assert.Null(DataModels.ModelRecurrences.OfTask(selected))
+		Xunit.Assert.NotNull(DataModels.ModelRecurrences.OfTask(tasks.Single(Function(task As TaskItem2) task.Guid <> selected).Guid))
 	End Sub
 
 End Class
