@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 ''' actions are off; once a database opens the panel goes, and the task actions follow what is
 ''' selected (adding with a list, editing with one selected task). Its Edit, File and Task menu
 ''' items copy and paste tasks, back up the database and e-mail a task; its Manage page deletes a
-''' priority.
+''' priority. The task actions on the selected tasks: quick edit, sticky notes, time tracking.
 ''' </summary>
 Public Class MainFormTests
 	Implements IDisposable
@@ -61,18 +61,6 @@ Public Class MainFormTests
 		Xunit.Assert.True(Me._form.pnlNotesContainer.Enabled)
 	End Sub
 
-	''' <summary>Opens a database with one task, selected in the task list.</summary>
-	Private Sub OpenWithTask(ByVal name As String)
-		DataAccess.DbManager.Create(IO.Path.Combine(Me._folder, "main.vdb"))
-		Application.DoEvents()
-		Dim task As TaskItem2 = DataAccess.DbManager.Handle.Tasks.CreateItem()
-		task.TreeGuid = Me._form.SelectedTreeGuid
-		task.Name = name
-		DataModels.ModelTasks.ApplyToItem(task, TaskStateFlags.None)
-		Me._form.uiTaskPane.Grid.Items(0).Selected = True
-		Application.DoEvents()
-	End Sub
-
 	Private Shared Function AllControls(ByVal parent As Control) As List(Of Control)
 		Dim found As New List(Of Control)()
 		For Each child As Control In parent.Controls
@@ -106,7 +94,7 @@ Public Class MainFormTests
 
 	<Fact>
 	Public Sub PriorityDeletedInItsManagerGivesItsTasksTheReplacement()
-		Me.OpenWithTask("plan")
+		Me.OpenWithTasks("plan")
 		Dim task As Guid = DataModels.ModelTasks.Find().Single().Guid
 		Dim deleted As Guid = DataModels.ModelPriorities.a().First().Guid
 		Dim stored As TaskItem2 = DataModels.ModelTasks.GetById(task)
@@ -138,7 +126,7 @@ Public Class MainFormTests
 
 	<Fact>
 	Public Sub CopiedTaskIsPastedIntoTheListAndUndoTakesItBack()
-		Me.OpenWithTask("write")
+		Me.OpenWithTasks("write")
 		Me._form.btnCopy.PerformClick()
 		Me._form.btnPaste.PerformClick()
 		Xunit.Assert.Equal(2, DataModels.ModelTasks.Find().Count(Function(task As TaskItem2) task.Name = "write"))
@@ -148,7 +136,7 @@ Public Class MainFormTests
 
 	<Fact>
 	Public Sub BackupIsACopyOfTheDatabaseThatOpensWithItsTasks()
-		Me.OpenWithTask("keep")
+		Me.OpenWithTasks("keep")
 		Dim backup As String = IO.Path.Combine(Me._folder, "backup.vdb")
 		Me.ClickAnswering(Me._form.ActionsFileMenu(MainForm.eFileMenuAction.BackupDatabaseTo).Controls(0), backup)
 		DataAccess.DbManager.Open(backup)
@@ -157,7 +145,7 @@ Public Class MainFormTests
 
 	<Fact>
 	Public Sub MailedTaskReachesTheServerSetUpInAnEarlierRun()
-		Me.OpenWithTask("call Ann")
+		Me.OpenWithTasks("call Ann")
 		Using account As New EmailAccountDialog()
 			AddHandler account.Shown, Sub()
 										  account.txtEmailAddress.Text = "me@example.com"
@@ -174,6 +162,61 @@ Public Class MainFormTests
 		Dim sent As String = IO.File.ReadAllText(IO.Directory.GetFiles(IO.Path.Combine(Me._folder, "Servers", "Mail"), "*.eml").Single())
 		Xunit.Assert.Contains("ann@example.com", sent)
 		Xunit.Assert.Contains("Subject: call Ann", sent)
+	End Sub
+
+	''' <summary>Opens a new database with a task per name and selects every row.</summary>
+	Private Function OpenWithTasks(ByVal ParamArray names As String()) As List(Of TaskItem2)
+		DataAccess.DbManager.Create(IO.Path.Combine(Me._folder, "main.vdb"))
+		Application.DoEvents()
+		Dim tasks As New List(Of TaskItem2)()
+		For Each name As String In names
+			Dim task As TaskItem2 = DataAccess.DbManager.Handle.Tasks.CreateItem()
+			task.TreeGuid = Me._form.SelectedTreeGuid
+			task.Name = name
+			DataModels.ModelTasks.ApplyToItem(task, TaskStateFlags.None)
+			tasks.Add(task)
+		Next
+		For Each row As ListViewItem In Me._form.uiTaskPane.Grid.Items
+			row.Selected = True
+		Next
+		Application.DoEvents()
+		Return tasks
+	End Function
+
+	<Fact>
+	Public Sub QuickEditSetsThePercentDoneOfEverySelectedTask()
+		Dim tasks As List(Of TaskItem2) = Me.OpenWithTasks("write", "send")
+		Me._form.uiTaskPane.barBtnMultiPercent50.PerformClick()
+		For Each task As TaskItem2 In tasks
+			Xunit.Assert.Equal(50, DataModels.ModelTasks.GetById(task.Guid).PercentDone)
+		Next
+	End Sub
+
+	<Fact>
+	Public Sub StickyNotesOpenForTheSelectedTasksAndCloseForTheSelectedOne()
+		Dim tasks As List(Of TaskItem2) = Me.OpenWithTasks("write", "send")
+		Me._form.uiTaskPane.barBtnStickyNote.PerformClick()
+		Xunit.Assert.True(tasks.All(Function(task As TaskItem2) DataModels.ModelTasks.u(task.Guid)))
+
+		Dim grid As ListView = Me._form.uiTaskPane.Grid
+		grid.Items(1).Selected = False
+		Application.DoEvents()
+		Dim closed As Guid = Me._form.uiTaskPane.GetSelectedTasks().Single().Guid
+		Dim kept As Guid = tasks.Single(Function(task As TaskItem2) task.Guid <> closed).Guid
+		Dim close As ActionMenu = Me._form.ActionsTaskMenu(MainForm.eTasksMenuAction.StickyNoteClose)
+		DirectCast(close.Controls(0), DevExpress.XtraBars.BarItem).PerformClick()
+		Xunit.Assert.Equal(New Guid() {kept}, tasks.Where(Function(task As TaskItem2) DataModels.ModelTasks.u(task.Guid)).Select(Function(task As TaskItem2) task.Guid).ToArray())
+		DataModels.ModelTasks.CloseAllStickyNotes()
+	End Sub
+
+	<Fact>
+	Public Sub TimeTrackedIsAddedToTheTimeSpent()
+		Dim task As TaskItem2 = Me.OpenWithTasks("write")(0)
+		Me._form.uiTaskPane.barBtnTimeTracker.PerformClick()
+		Threading.Thread.Sleep(1100)
+		Me._form.uiTaskPane.barBtnTimeTracker.PerformClick()
+		Xunit.Assert.True(DataModels.ModelTasks.GetById(task.Guid).TimeSpent >= TimeSpan.FromSeconds(1))
+		Xunit.Assert.False(Me._form.ActionsTaskMenu(MainForm.eTasksMenuAction.StartOrStopTimeTrackingTask).Checked)
 	End Sub
 
 End Class
