@@ -67,6 +67,7 @@ Partial Friend Class MainForm
 		If layout.ar.Width > 0 Then Me.pnlLeftPanel.Width = layout.ar.Width
 		If layout.av.Height > 0 Then Me.pnlNotesContainer.Height = layout.av.Height
 		If layout.ax.Width > 0 Then Me.pnlAttachments.Width = layout.ax.Width
+		If layout.au.Height > 0 Then Me.uiCalendarNavigator.Height = layout.au.Height
 
 		' The panels kept nowhere start as the window is laid out: the tree, the calendar and the
 		' notes show, the view header and the information panel do not.

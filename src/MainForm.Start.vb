@@ -112,6 +112,9 @@ Partial Friend Class MainForm
 		Me.RibbonPageCategoryScheduler.Visible = False
 		Me.RibbonPageCategoryTableTools.Visible = False
 
+		' The Calendar Tools pages show while the scheduler is switched on.
+		AddHandler Me.btnEnableScheduler.DownChanged, Sub(sender, e) Me.AdjustCalendarToRibbon()
+
 		Me.pnlOpeningDatabase.Visible = False
 		Me.pnlNoDatabase.Visible = True
 		Me.pnlNoDatabase.BringToFront()

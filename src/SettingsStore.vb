@@ -31,7 +31,8 @@ Partial Friend NotInheritable Class SettingsStore
 	''' </summary>
 	Private Shared ReadOnly Defaults As New Dictionary(Of String, Object)(StringComparer.Ordinal) From {
 		{StringTable.GetString(26928), Control.DefaultFont.Name},
-		{StringTable.GetString(26961), Control.DefaultFont.SizeInPoints}
+		{StringTable.GetString(26961), Control.DefaultFont.SizeInPoints},
+		{StringTable.GetString(27271), Tellenia.Stdlw.Tasks.UI.TaskPaneViewType.Day}
 	}
 
 	''' <summary>

@@ -250,7 +250,7 @@ Friend Class TaskPaneScheduler
 	Friend NotInheritable Class SchedulerViewOptions
 
 		Private _groupType As SchedulerGroupType = SchedulerGroupType.None
-		Private _compressWeekend As Boolean = True
+		Private _compressWeekend As Boolean
 		Private _showWorkTimeOnly As Boolean
 
 		''' <summary>Raised when an option changes.</summary>

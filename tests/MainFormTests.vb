@@ -59,4 +59,35 @@ Public Class MainFormTests
 		Xunit.Assert.True(Me._form.pnlNotesContainer.Enabled)
 	End Sub
 
+	<Fact>
+	Public Sub DayViewShowsTheTasksOfItsDayAndMovesOnADay()
+		DataAccess.DbManager.Create(IO.Path.Combine(Me._folder, "main.vdb"))
+		Dim task As TaskItem2 = DataAccess.DbManager.Handle.Tasks.CreateItem()
+		task.TreeGuid = Me._form.SelectedTreeGuid
+		task.Name = "dentist"
+		task.DueDate = Date.Today.AddHours(10)
+		DataModels.ModelTasks.ApplyToItem(task, TaskStateFlags.None)
+		Dim calendar As TaskPaneScheduler = Me._form.uiTaskPane.Scheduler
+
+		Me._form.uiActionViewDay.PerformClick()
+		Application.DoEvents()
+		Xunit.Assert.True(calendar.Visible)
+		Xunit.Assert.Equal("dentist", calendar.Items.Cast(Of ListViewItem)().Single(Function(row) row.Tag IsNot Nothing).SubItems(1).Text)
+
+		Me._form.uiActionForward.PerformClick()
+		Xunit.Assert.Equal(Date.Today.AddDays(1), calendar.GetVisibleDays().Item1)
+		Xunit.Assert.DoesNotContain(calendar.Items.Cast(Of ListViewItem)(), Function(row) row.Tag IsNot Nothing)
+	End Sub
+
+	<Fact>
+	Public Sub DraggedTreeSplitterIsKeptForTheNextWindow()
+		DataAccess.DbManager.Create(IO.Path.Combine(Me._folder, "main.vdb"))
+		Me._form.Size = New Drawing.Size(1000, 750)
+		Me._form.splitVertical.SplitPosition = 260
+		Global.AppContext.Settings.Store.Load()
+		Using window As New MainForm()
+			Xunit.Assert.Equal(260, window.pnlLeftPanel.Width)
+		End Using
+	End Sub
+
 End Class
