@@ -384,10 +384,14 @@ Partial Friend Class MainForm
 		End Using
 	End Sub
 
-	''' <summary>Imports an Access database through DatabaseImporter, then shows the imported lists.</summary>
+	''' <summary>
+	''' Imports an Access database through DatabaseImporter, then shows the imported lists. The Access
+	''' provider is a Windows DLL: elsewhere no connection is made (under Mono an OleDb connection ends
+	''' the program once it is finalized), and the import fails with the message below.
+	''' </summary>
 	Private Sub ImportAccessDatabase(ByVal fileName As String)
 		Dim importer As New DatabaseImporter()
-		If importer.ImportDatabase(fileName) Then
+		If Environment.OSVersion.Platform = PlatformID.Win32NT AndAlso importer.ImportDatabase(fileName) Then
 			Me.ShowOpenedDatabase()
 		Else
 			MessageService.a(Me).g("The database could not be imported.", fileName, Nothing)

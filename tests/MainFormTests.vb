@@ -6,6 +6,7 @@ Imports System.Windows.Forms
 ''' selected (adding with a list, editing with one selected task). Its Edit, File and Task menu
 ''' items copy and paste tasks, back up the database and e-mail a task; its Manage page deletes a
 ''' priority. The task actions on the selected tasks: quick edit, sticky notes, time tracking.
+''' A saved filter chosen in the View menu's filter menu, and the notes' spell check.
 ''' The calendar's day view and the tree splitter kept for the next window.
 ''' </summary>
 Public Class MainFormTests
@@ -238,6 +239,41 @@ Public Class MainFormTests
 		Me._form.uiActionForward.PerformClick()
 		Xunit.Assert.Equal(Date.Today.AddDays(1), calendar.GetVisibleDays().Item1)
 		Xunit.Assert.DoesNotContain(calendar.Items.Cast(Of ListViewItem)(), Function(row) row.Tag IsNot Nothing)
+	End Sub
+
+	<Fact>
+	Public Sub SavedFilterChosenInTheFilterMenuShowsOnlyItsTasks()
+		Dim tasks As List(Of TaskItem2) = Me.OpenWithTasks("plan", "call")
+		tasks(0).PercentDone = 60
+		DataModels.ModelTasks.ApplyToItem(tasks(0), TaskStateFlags.None)
+		Dim state As New FilterState With {.Name = "half done", .PercentDoneActive = True}
+		state.PercentDone.Condition = FilterConditions.eFilterCondition.HigherOrEqual
+		state.PercentDone.PercentValue = 50
+		DataModels.ModelFilters.ApplyToItem(state, TaskStateFlags.None)
+		Dim shown As Func(Of String()) = Function() Me._form.uiTaskPane.Grid.Items.OfType(Of TaskListItem)().Select(Function(row) row.Task.Name).ToArray()
+
+		Dim items As IEnumerable(Of DevExpress.XtraBars.BarItem) = Me._form.ActionsViewMenu(MainForm.eViewMenuAction.FilterItem).Controls.Cast(Of DevExpress.XtraBars.BarItem)()
+		items.Single(Function(item) item.Caption = "half done").PerformClick()
+		Xunit.Assert.Equal({"plan"}, shown())
+		DirectCast(Me._form.ActionsViewMenu(MainForm.eViewMenuAction.NoFilter).Controls(0), DevExpress.XtraBars.BarItem).PerformClick()
+		Xunit.Assert.Equal({"plan", "call"}, shown())
+	End Sub
+
+	<Fact>
+	Public Sub SpellCheckPutsTheChosenWordIntoTheStoredNote()
+		Dim task As TaskItem2 = Me.OpenWithTasks("write")(0)
+		Me._form.rtbNotes.Text = "the taks"
+		Using timer As New Timer() With {.Interval = 200}
+			AddHandler timer.Tick, Sub()
+									   Dim dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(form As Form) form.Modal)
+									   If dialog Is Nothing Then Return
+									   dialog.Controls.OfType(Of TextBox)().First().Text = "task"
+									   dialog.DialogResult = DialogResult.OK
+								   End Sub
+			timer.Start()
+			Me._form.btnNotesSpellcheck.PerformClick()
+		End Using
+		Xunit.Assert.Equal("the task", DataModels.ModelTasks.GetById(task.Guid).Note.Text)
 	End Sub
 
 	<Fact>
