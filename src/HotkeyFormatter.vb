@@ -197,7 +197,7 @@ Friend NotInheritable Class HotkeyFormatter
 	End Class
 
 	''' <summary>A read-only property under another name.</summary>
-	Private NotInheritable Class AliasPropertyDescriptor
+	Friend NotInheritable Class AliasPropertyDescriptor
 		Inherits PropertyDescriptor
 
 		Private ReadOnly _target As PropertyDescriptor

@@ -86,7 +86,7 @@ Friend NotInheritable Class SchemaUpgradeRunner
 		Return found
 	End Function
 
-	''' <summary>Runs one step and stores its VersionTo, all in one transaction.</summary>
+	''' <summary>Runs one step and stores its VersionTo, all in one transaction; a failing step is rolled back and thrown on as a DatabaseException.</summary>
 	Private Shared Sub RunStep(ByVal editor As SchemaEditor, ByVal upgradeStep As UpgradeStep, ByVal log As IMigrationLog)
 		Dim migrationLog As MigrationLog = TryCast(log, MigrationLog)
 		If migrationLog IsNot Nothing Then migrationLog.StepStarted(upgradeStep.VersionFrom, upgradeStep.VersionTo)
@@ -97,8 +97,10 @@ Friend NotInheritable Class SchemaUpgradeRunner
 				transaction.Commit()
 			Catch ex As Exception
 				transaction.Rollback()
-				Logger.LogError(String.Format(Globalization.CultureInfo.InvariantCulture, "Schema upgrade {0} -> {1} failed", upgradeStep.VersionFrom, upgradeStep.VersionTo), ex)
-				Throw
+				Dim message As String = String.Format(Globalization.CultureInfo.InvariantCulture, "Schema upgrade {0} -> {1} failed", upgradeStep.VersionFrom, upgradeStep.VersionTo)
+				Logger.LogError(message, ex)
+				' Reported as a failure of the database, whatever the step threw.
+				Throw New DatabaseException(message, ex)
 			End Try
 		End Using
 	End Sub

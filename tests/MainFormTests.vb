@@ -6,7 +6,8 @@ Imports System.Windows.Forms
 ''' selected (adding with a list, editing with one selected task). Its Edit, File and Task menu
 ''' items copy and paste tasks, back up the database and e-mail a task; its Manage page deletes a
 ''' priority. The task actions on the selected tasks: quick edit, sticky notes, time tracking.
-''' The calendar's day view and the tree splitter kept for the next window.
+''' The calendar's day view and the tree splitter kept for the next window. The options dialog
+''' keeps the week numbering chosen.
 ''' </summary>
 Public Class MainFormTests
 	Implements IDisposable
@@ -249,6 +250,26 @@ Public Class MainFormTests
 		Using window As New MainForm()
 			Xunit.Assert.Equal(260, window.pnlLeftPanel.Width)
 		End Using
+	End Sub
+
+	<Fact>
+	Public Sub OptionsDialogKeepsTheWeekNumberingChosen()
+		DataAccess.DbManager.Create(IO.Path.Combine(Me._folder, "main.vdb"))
+		Dim answered As Boolean = False
+		Using timer As New Timer() With {.Interval = 200}
+			AddHandler timer.Tick, Sub()
+									   Dim dialog As OptionsForm = Application.OpenForms.OfType(Of OptionsForm)().FirstOrDefault()
+									   If dialog Is Nothing Then Return
+									   ' A dialog still open after OK is closed at the next tick.
+									   If answered Then dialog.Close() : Return
+									   answered = True
+									   DirectCast(dialog.Controls.Find("uiInputWeekNumbering", True)(0), ComboBox).SelectedIndex = 3
+									   dialog.BeginInvoke(New Action(AddressOf DirectCast(dialog.Controls.Find("btnOK", True)(0), Button).PerformClick))
+								   End Sub
+			timer.Start()
+			Me._form.ActionsFileMenu(MainForm.eFileMenuAction.OptionsDialog).Controls(0).PerformClick()
+		End Using
+		Xunit.Assert.Equal(Globalization.CalendarWeekRule.FirstFourDayWeek, DataModels.ModelSettings.c())
 	End Sub
 
 End Class
