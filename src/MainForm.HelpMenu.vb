@@ -122,6 +122,20 @@ Partial Friend Class MainForm
 		End Using
 	End Sub
 
+	''' <summary>
+	''' The automatic check (General.CheckForUpdates, UpdateForm's check box): once the window
+	''' shows, a newer release that the user did not skip in UpdateForm is offered.
+	''' </summary>
+	Private Sub OnShownCheckForUpdates(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Shown
+		If Not AppContext.Settings.Values.General.CheckForUpdates Then Return
+		Dim newer As VersionUpdateInfo = UpdateCheck.FindNewerVersion(True)
+		If newer Is Nothing Then Return
+		Using dialog As New UpdateForm()
+			dialog.Info = newer
+			dialog.ShowDialog(Me)
+		End Using
+	End Sub
+
 	''' <summary>Opens the licence dialog; after an unlock the ribbon shows what the licence gives.</summary>
 	Private Sub EnterLicenseCode()
 		Using dialog As New LicenseActivationForm()

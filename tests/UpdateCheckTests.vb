@@ -2,7 +2,7 @@ Imports System.IO
 
 ''' <summary>
 ''' The update check offers the newest release of the update server only when it is newer than
-''' the running program.
+''' the running program; the automatic check at the start no longer offers a release skipped.
 ''' </summary>
 Public Class UpdateCheckTests
 	Implements IDisposable
@@ -34,6 +34,30 @@ Public Class UpdateCheckTests
 		Xunit.Assert.Equal(newer.ToString(), info.Version)
 		Xunit.Assert.Equal(New Date(2030, 1, 15), info.ReleaseDate)
 		Xunit.Assert.Equal("Faster start", info.Changelog)
+	End Sub
+
+	<Fact>
+	Public Sub StartOffersTheNewerReleaseUntilItIsSkipped()
+		Global.AppContext.Settings.Values.General.CheckForUpdates = True
+		Me._server.Publish(New Version(Me._current.Major + 1, 0, 0, 0).ToString(), New Date(2030, 1, 15), "Faster start", "http://downloads.example/setup.exe")
+		Dim offered As Integer = 0
+		Using timer As New Windows.Forms.Timer() With {.Interval = 200}
+			AddHandler timer.Tick, Sub()
+									   For Each dialog As UpdateForm In Windows.Forms.Application.OpenForms.OfType(Of UpdateForm)().ToList()
+										   offered += 1
+										   Dim skip As Windows.Forms.LinkLabel = DirectCast(dialog.Controls.Find("uiActionCancel", True)(0), Windows.Forms.LinkLabel)
+										   skip.GetType().GetMethod("OnLinkClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(skip, {New Windows.Forms.LinkLabelLinkClickedEventArgs(skip.Links(0))})
+									   Next
+								   End Sub
+			timer.Start()
+			For start As Integer = 1 To 2
+				Using window As New MainForm()
+					window.Show()
+					Windows.Forms.Application.DoEvents()
+				End Using
+			Next
+		End Using
+		Xunit.Assert.Equal(1, offered)
 	End Sub
 
 	<Fact>
