@@ -8,7 +8,8 @@ Imports System.Windows.Forms
 ''' priority. The task actions on the selected tasks: quick edit, sticky notes, time tracking.
 ''' A saved filter chosen in the View menu's filter menu, and the notes' spell check.
 ''' The calendar's day view and the tree splitter kept for the next window. The options dialog
-''' keeps the week numbering chosen.
+''' keeps the week numbering chosen. A sub-list added from the tree's menu, and a subtask added
+''' through the quick add dialog.
 ''' </summary>
 Public Class MainFormTests
 	Implements IDisposable
@@ -306,6 +307,35 @@ Public Class MainFormTests
 			Me._form.ActionsFileMenu(MainForm.eFileMenuAction.OptionsDialog).Controls(0).PerformClick()
 		End Using
 		Xunit.Assert.Equal(Globalization.CalendarWeekRule.FirstFourDayWeek, DataModels.ModelSettings.c())
+	End Sub
+
+	<Fact>
+	Public Sub SubListAddedFromTheTreeMenuGoesUnderTheSelectedList()
+		DataAccess.DbManager.Create(IO.Path.Combine(Me._folder, "main.vdb"))
+		Application.DoEvents()
+		Dim parent As Guid = Me._form.SelectedTreeGuid.Value
+		Me._form.ActionsToDoListMenu(MainForm.eToDoListMenuAction.AddSubToDoList).Controls(0).PerformClick()
+		Dim added As TreeItem = DataModels.ModelTree.a().Single(Function(item As TreeItem) item.Guid <> parent)
+		Xunit.Assert.Equal(parent, added.ParentGuid.Value)
+		Xunit.Assert.Equal(added.Guid, Me._form.SelectedTreeGuid.Value)
+	End Sub
+
+	<Fact>
+	Public Sub SubtaskTypedIntoTheQuickAddDialogGoesUnderTheSelectedTask()
+		Dim parent As TaskItem2 = Me.OpenWithTasks("plan").Single()
+		Using timer As New Timer() With {.Interval = 200}
+			AddHandler timer.Tick, Sub()
+									   Dim dialog As QuickAddDialog = Application.OpenForms.OfType(Of QuickAddDialog)().FirstOrDefault()
+									   If dialog Is Nothing OrElse dialog.txtTasks.Text.Length > 0 Then Return
+									   dialog.txtTasks.Text = "book room"
+									   dialog.BeginInvoke(New Action(AddressOf dialog.btnOK.PerformClick))
+								   End Sub
+			timer.Start()
+			Me._form.ActionsTaskMenu(MainForm.eTasksMenuAction.AddSubtask).Controls(0).PerformClick()
+		End Using
+		Dim added As TaskItem2 = DataModels.ModelTasks.Find().Single(Function(task As TaskItem2) task.Guid <> parent.Guid)
+		Xunit.Assert.Equal("book room", added.Name)
+		Xunit.Assert.Equal(parent.Guid, added.ParentGuid.Value)
 	End Sub
 
 End Class
