@@ -169,16 +169,21 @@ Friend NotInheritable Class HotkeyFormatter
 		End Sub
 
 		Public Overrides Function GetTypeDescriptor(ByVal objectType As Type, ByVal instance As Object) As ICustomTypeDescriptor
-			Return New ComboItemDescriptor(MyBase.GetTypeDescriptor(objectType, instance))
+			Return New AliasTypeDescriptor(MyBase.GetTypeDescriptor(objectType, instance),
+				New KeyValuePair(Of String, String)("Text", StringTable.a(85157)), New KeyValuePair(Of String, String)("Value", StringTable.a(85201)))
 		End Function
 
 	End Class
 
-	Private NotInheritable Class ComboItemDescriptor
+	''' <summary>A type's properties, with some of them also under other names (property name, other name).</summary>
+	Friend NotInheritable Class AliasTypeDescriptor
 		Inherits CustomTypeDescriptor
 
-		Public Sub New(ByVal parent As ICustomTypeDescriptor)
+		Private ReadOnly _aliases As KeyValuePair(Of String, String)()
+
+		Public Sub New(ByVal parent As ICustomTypeDescriptor, ByVal ParamArray aliases As KeyValuePair(Of String, String)())
 			MyBase.New(parent)
+			Me._aliases = aliases
 		End Sub
 
 		Public Overrides Function GetProperties() As PropertyDescriptorCollection
@@ -187,10 +192,10 @@ Friend NotInheritable Class HotkeyFormatter
 
 		Public Overrides Function GetProperties(ByVal attributes As Attribute()) As PropertyDescriptorCollection
 			Dim own As List(Of PropertyDescriptor) = MyBase.GetProperties(attributes).Cast(Of PropertyDescriptor)().ToList()
-			Dim text As PropertyDescriptor = own.FirstOrDefault(Function(p) p.Name = "Text")
-			Dim value As PropertyDescriptor = own.FirstOrDefault(Function(p) p.Name = "Value")
-			If text IsNot Nothing Then own.Add(New AliasPropertyDescriptor(StringTable.a(85157), text))
-			If value IsNot Nothing Then own.Add(New AliasPropertyDescriptor(StringTable.a(85201), value))
+			For Each pair As KeyValuePair(Of String, String) In Me._aliases
+				Dim target As PropertyDescriptor = own.FirstOrDefault(Function(p) p.Name = pair.Key)
+				If target IsNot Nothing Then own.Add(New AliasPropertyDescriptor(pair.Value, target))
+			Next
 			Return New PropertyDescriptorCollection(own.ToArray())
 		End Function
 

@@ -48,29 +48,8 @@ Friend NotInheritable Class LabelledPairDescriptionProvider
 	End Sub
 
 	Public Overrides Function GetTypeDescriptor(ByVal objectType As Type, ByVal instance As Object) As ICustomTypeDescriptor
-		Return New LabelledPairDescriptor(MyBase.GetTypeDescriptor(objectType, instance))
+		Return New HotkeyFormatter.AliasTypeDescriptor(MyBase.GetTypeDescriptor(objectType, instance),
+			New KeyValuePair(Of String, String)("Item1", StringTable.a(76306)), New KeyValuePair(Of String, String)("Item2", StringTable.a(76308)))
 	End Function
-
-	Private NotInheritable Class LabelledPairDescriptor
-		Inherits CustomTypeDescriptor
-
-		Public Sub New(ByVal parent As ICustomTypeDescriptor)
-			MyBase.New(parent)
-		End Sub
-
-		Public Overrides Function GetProperties() As PropertyDescriptorCollection
-			Return Me.GetProperties(Nothing)
-		End Function
-
-		Public Overrides Function GetProperties(ByVal attributes As Attribute()) As PropertyDescriptorCollection
-			Dim own As List(Of PropertyDescriptor) = MyBase.GetProperties(attributes).Cast(Of PropertyDescriptor)().ToList()
-			Dim value As PropertyDescriptor = own.FirstOrDefault(Function(p) p.Name = "Item1")
-			Dim text As PropertyDescriptor = own.FirstOrDefault(Function(p) p.Name = "Item2")
-			If value IsNot Nothing Then own.Add(New HotkeyFormatter.AliasPropertyDescriptor(StringTable.a(76306), value))
-			If text IsNot Nothing Then own.Add(New HotkeyFormatter.AliasPropertyDescriptor(StringTable.a(76308), text))
-			Return New PropertyDescriptorCollection(own.ToArray())
-		End Function
-
-	End Class
 
 End Class
