@@ -540,11 +540,12 @@ Partial Friend Class MainForm
 	End Sub
 
 	''' <summary>Asks for the name of a new value, adds it to the list (one undo step with the tasks) and gives it to the selected tasks.</summary>
-	Private Sub AddQuickEditValue(Of T As EntityBase)(ByVal title As String, ByVal create As Func(Of String, T), ByVal model As RecordStore(Of T), ByVal apply As Action(Of TaskItem2, Guid))
+	Private Sub AddQuickEditValue(Of T As EntityBase)(ByVal title As String, ByVal model As RecordStore(Of T), ByVal apply As Action(Of TaskItem2, Guid))
 		If Me.SelectedTaskRecords().Count = 0 Then Return
 		Dim name As String = AskName("Name:", title)
 		If name Is Nothing Then Return
-		Dim value As T = create(name)
+		Dim value As T = model.DbTable.CreateItem()
+		CObj(value).Name = name
 		Dim tasks As List(Of TaskItem2) = Me.SelectedTaskRecords()
 		For Each task As TaskItem2 In tasks
 			apply(task, value.Guid)
@@ -594,12 +595,7 @@ Partial Friend Class MainForm
 
 	''' <summary>Adds a priority and gives it to the selected tasks.</summary>
 	Private Sub jv(ByVal sender As Object, ByVal e As ItemClickEventArgs)
-		Me.AddQuickEditValue(Of PriorityInfo)("New priority",
-											  Function(name As String)
-												  Dim item As PriorityInfo = DataAccess.DbManager.Handle.Priorities.CreateItem()
-												  item.Name = name
-												  Return item
-											  End Function, DataModels.ModelPriorities, Sub(task As TaskItem2, id As Guid) task.PriorityGuid = id)
+		Me.AddQuickEditValue(Of PriorityInfo)("New priority", DataModels.ModelPriorities, Sub(task As TaskItem2, id As Guid) task.PriorityGuid = id)
 	End Sub
 
 	''' <summary>The type sub-menu opens: the types, and the item for no type.</summary>
@@ -617,12 +613,7 @@ Partial Friend Class MainForm
 
 	''' <summary>Adds a type and gives it to the selected tasks.</summary>
 	Private Sub kd(ByVal sender As Object, ByVal e As ItemClickEventArgs)
-		Me.AddQuickEditValue(Of TypeInfo)("New type",
-										  Function(name As String)
-											  Dim item As TypeInfo = DataAccess.DbManager.Handle.Types.CreateItem()
-											  item.Name = name
-											  Return item
-										  End Function, DataModels.ModelTypes, Sub(task As TaskItem2, id As Guid) task.TypeGuid = id)
+		Me.AddQuickEditValue(Of TypeInfo)("New type", DataModels.ModelTypes, Sub(task As TaskItem2, id As Guid) task.TypeGuid = id)
 	End Sub
 
 	''' <summary>The context sub-menu opens: the contexts, and the item for no context.</summary>
@@ -640,12 +631,7 @@ Partial Friend Class MainForm
 
 	''' <summary>Adds a context and gives it to the selected tasks.</summary>
 	Private Sub kk(ByVal sender As Object, ByVal e As ItemClickEventArgs)
-		Me.AddQuickEditValue(Of ContextInfo)("New context",
-											 Function(name As String)
-												 Dim item As ContextInfo = DataAccess.DbManager.Handle.Contexts.CreateItem()
-												 item.Name = name
-												 Return item
-											 End Function, DataModels.ModelContexts, Sub(task As TaskItem2, id As Guid) task.ContextGuid = id)
+		Me.AddQuickEditValue(Of ContextInfo)("New context", DataModels.ModelContexts, Sub(task As TaskItem2, id As Guid) task.ContextGuid = id)
 	End Sub
 
 	''' <summary>The status sub-menu opens: the statuses.</summary>
@@ -662,12 +648,7 @@ Partial Friend Class MainForm
 
 	''' <summary>Adds a status and gives it to the selected tasks.</summary>
 	Private Sub ku(ByVal sender As Object, ByVal e As ItemClickEventArgs)
-		Me.AddQuickEditValue(Of StatusInfo)("New status",
-											Function(name As String)
-												Dim item As StatusInfo = DataAccess.DbManager.Handle.Statuses.CreateItem()
-												item.Name = name
-												Return item
-											End Function, DataModels.ModelStatuses, Sub(task As TaskItem2, id As Guid) task.StatusGuid = id)
+		Me.AddQuickEditValue(Of StatusInfo)("New status", DataModels.ModelStatuses, Sub(task As TaskItem2, id As Guid) task.StatusGuid = id)
 	End Sub
 
 #End Region
