@@ -38,26 +38,11 @@ Friend NotInheritable Class MemoRenderer
 
 	''' <summary>A memo as HTML: the opening of its block (a) and the rest (b).</summary>
 	Friend NotInheritable Class RenderedMemo
-
-		Private ReadOnly _head As String
-		Private ReadOnly _body As String
+		Inherits RenderedHtml
 
 		Public Sub New(ByVal head As String, ByVal body As String)
-			Me._head = head
-			Me._body = body
+			MyBase.New(head, body)
 		End Sub
-
-		Public ReadOnly Property a As String
-			Get
-				Return Me._head
-			End Get
-		End Property
-
-		Public ReadOnly Property b As String
-			Get
-				Return Me._body
-			End Get
-		End Property
 
 	End Class
 

@@ -103,26 +103,11 @@ Friend NotInheritable Class SpreadsheetRenderer
 
 	''' <summary>A spreadsheet as HTML: the opening of its table (a) and the rest (b).</summary>
 	Friend NotInheritable Class RenderedSpreadsheet
-
-		Private ReadOnly _head As String
-		Private ReadOnly _body As String
+		Inherits RenderedHtml
 
 		Public Sub New(ByVal head As String, ByVal body As String)
-			Me._head = head
-			Me._body = body
+			MyBase.New(head, body)
 		End Sub
-
-		Public ReadOnly Property a As String
-			Get
-				Return Me._head
-			End Get
-		End Property
-
-		Public ReadOnly Property b As String
-			Get
-				Return Me._body
-			End Get
-		End Property
 
 	End Class
 
