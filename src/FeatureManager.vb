@@ -7,8 +7,8 @@ Imports Tellenia.Stdlw.Recurrences
 ''' <summary>
 ''' Which features, task columns and product name the edition in force has. The edition follows
 ''' the license (AppContext2.Session.Edition): a registered copy runs as the edition of its
-''' product, a copy without a license as the unregistered edition, Lite, which has every feature
-''' during its trial and after it only the features listed in LiteFeatures. Every other edition
+''' product, a copy without a license as the unregistered edition, Lite, which has only the
+''' features listed in LiteFeatures. Every other edition
 ''' has all features, except that the editions of the STDL line are no longer offered the upgrade
 ''' to STDL. Reached as
 ''' AppServices.FeatureManager.
@@ -26,22 +26,9 @@ Friend NotInheritable Class FeatureManager
 		eFeature.PrintOrExportSingleTask, eFeature.MemoIndicators, eFeature.CheckForUpdates,
 		eFeature.QuickStartGuide, eFeature.HelpFile, eFeature.Licensing, eFeature.UpgradableToSTDL}
 
-	''' <summary>How many days after its first start a copy without a license runs as a trial.</summary>
-	Private Const TrialDays As Integer = 30
-
-	''' <summary>
-	''' True while a copy without a license is in its trial: the days since the first start
-	''' (General.FirstStartDate, recorded on first start) are fewer than TrialDays.
-	''' </summary>
-	Private Shared Function IsTrialRunning() As Boolean
-		If AppContext3.Instance.Licensing.License.IsRegistered Then Return False
-		Dim firstStart As Date? = AppContext.Settings.General.FirstStartDate
-		Return firstStart.HasValue AndAlso (Date.Now - firstStart.Value).TotalDays < TrialDays
-	End Function
-
-	''' <summary>Whether the edition has the feature; Lite during the trial has every feature.</summary>
+	''' <summary>Whether the edition has the feature.</summary>
 	Private Shared Function EditionHas(ByVal edition As StdlEdition, ByVal feature As eFeature) As Boolean
-		If edition = StdlEdition.Lite Then Return LiteFeatures.Contains(feature) OrElse IsTrialRunning()
+		If edition = StdlEdition.Lite Then Return LiteFeatures.Contains(feature)
 		If feature = eFeature.UpgradableToSTDL Then Return Not IsStdlLine(edition)
 		Return True
 	End Function

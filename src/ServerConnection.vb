@@ -5,10 +5,12 @@ Imports System.Text
 
 ''' <summary>
 ''' Reaches the servers the program talks to: the license server, the update server and the sync
-''' service (and offers the outgoing mail server, MailServer). Each one's address is a setting (Servers.License, Servers.Update, Servers.Sync). The
-''' program's maker runs no server for this program, so where a setting holds no address the
-''' stand-in of stubs/Servers is started on a free port of this machine for the rest of the run,
-''' keeping its data under the settings folder, and its address is used; nothing is written back.
+''' service (and offers the outgoing mail server, MailServer). The update server's and the sync
+''' service's address is a setting (Servers.Update, Servers.Sync); the license server is always
+''' the license stand-in, which no setting replaces. The program's maker runs no server for this
+''' program, so where a setting holds no address the stand-in of stubs/Servers is started on a
+''' free port of this machine for the rest of the run, keeping its data under the settings
+''' folder, and its address is used; nothing is written back.
 ''' </summary>
 Friend NotInheritable Class ServerConnection
 
@@ -17,10 +19,10 @@ Friend NotInheritable Class ServerConnection
 	Private Sub New()
 	End Sub
 
-	''' <summary>The address of the license server.</summary>
+	''' <summary>The address of the license server: the license stand-in, on this machine.</summary>
 	Public Shared ReadOnly Property LicenseServer As String
 		Get
-			Return Address("Servers.License", Function(folder) New Servers.LicenseServer(0))
+			Return StartedStandIn("Servers.License", Function(folder) New Servers.LicenseServer(0))
 		End Get
 	End Property
 
@@ -63,7 +65,11 @@ Friend NotInheritable Class ServerConnection
 	Private Shared Function Address(ByVal key As String, ByVal makeStandIn As Func(Of String, Servers.StandInServer)) As String
 		Dim configured As String = AppContext.Settings.Store.GetValue(Of String)(key, False)
 		If Not TextHelper.a(configured) Then Return If(configured.EndsWith("/"), configured, configured & "/")
+		Return StartedStandIn(key, makeStandIn)
+	End Function
 
+	''' <summary>The address of the stand-in for the key, started on first use for the rest of the run.</summary>
+	Private Shared Function StartedStandIn(ByVal key As String, ByVal makeStandIn As Func(Of String, Servers.StandInServer)) As String
 		SyncLock _standIns
 			Dim standIn As Servers.StandInServer = Nothing
 			If Not _standIns.TryGetValue(key, standIn) Then

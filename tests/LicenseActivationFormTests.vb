@@ -22,10 +22,7 @@ Public Class LicenseActivationFormTests
 
 	<Fact>
 	Public Sub WrongCodeDoesNotUnlock()
-		Using server As New Servers.LicenseServer(0)
-			server.Start()
-			Global.AppContext.Settings.Store.SetValue(Of String)("Servers.License", server.Url, False)
-			Using form As New LicenseActivationForm()
+		Using form As New LicenseActivationForm()
 				form.LicenseCode = "ABCDE-12345-FGHIJ-67890-KLMNO-0012"
 				Dim codeBox As TextBox = DirectCast(GetType(LicenseActivationForm).GetProperty("uiInputCode", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(form, Nothing), TextBox)
 				Dim enter As New KeyEventArgs(Keys.Enter)
@@ -39,7 +36,6 @@ Public Class LicenseActivationFormTests
 				Dim closing As New FormClosingEventArgs(CloseReason.UserClosing, False)
 				GetType(Form).GetMethod("OnFormClosing", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, New Object() {closing})
 				Xunit.Assert.True(closing.Cancel)
-			End Using
 		End Using
 	End Sub
 

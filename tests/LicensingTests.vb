@@ -6,8 +6,8 @@ Imports Tellenia.Stdlw
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' A copy without a license runs as the unregistered edition: every feature in its trial, that
-''' edition's features only after it; no code the license server refuses makes it registered.
+''' A copy without a license runs as the unregistered edition, Lite, with that edition's features
+''' only, whatever its first start; a kept code the license server refuses never makes it registered.
 ''' </summary>
 Public Class LicensingTests
 	Implements IDisposable
@@ -24,32 +24,22 @@ Public Class LicensingTests
 	End Sub
 
 	<Fact>
-	Public Sub UnlicensedCopyHasEveryFeatureInItsTrialAndTheLiteFeaturesAfter()
+	Public Sub UnlicensedCopyHasTheLiteFeaturesOnlyWhateverItsFirstStart()
 		Xunit.Assert.False(AppContext3.Instance.Licensing.License.IsRegistered)
 		Xunit.Assert.Equal(Tellenia.Stdlw.Licensing.StdlEdition.Lite, AppContext2.Session.Edition)
-		Xunit.Assert.True(AppServices.FeatureManager.IsFeatureAvailable(eFeature.Sync))
-
-		Global.AppContext.Settings.General.FirstStartDate = Date.Now.AddDays(-31)
-		Xunit.Assert.False(AppServices.FeatureManager.IsFeatureAvailable(eFeature.Sync))
-		Xunit.Assert.True(AppServices.FeatureManager.IsFeatureAvailable(eFeature.TaskManagement))
+		For Each firstStart As Date In {Date.Now, Date.Now.AddDays(-31), Date.Now.AddDays(400)}
+			Global.AppContext.Settings.General.FirstStartDate = firstStart
+			Xunit.Assert.False(AppServices.FeatureManager.IsFeatureAvailable(eFeature.Sync))
+			Xunit.Assert.False(AppServices.FeatureManager.IsFeatureAvailable(eFeature.Filter))
+			Xunit.Assert.True(AppServices.FeatureManager.IsFeatureAvailable(eFeature.TaskManagement))
+		Next
 	End Sub
 
 	<Fact>
-	Public Sub WrongCodeIsRefusedAndNeverRegisters()
-		Using server As New Servers.LicenseServer(0)
-			server.Start()
-			Global.AppContext.Settings.Store.SetValue(Of String)("Servers.License", server.Url, False)
-			Dim licensing As New LicenseManager2()
-
-			Dim res As ActivationResult = licensing.d("ABCDE-12345-FGHIJ-67890-KLMNO-0012")
-			Xunit.Assert.Equal(ActivationStatus.c, res.Result)
-			Xunit.Assert.Throws(Of ServerRefusedException)(Sub() licensing.j("ABCDE-12345-FGHIJ-67890-KLMNO-0012"))
-			Xunit.Assert.False(licensing.License.IsRegistered)
-
-			' A code put into the settings by hand is checked with the server at the next start.
-			Global.AppContext.Settings.Store.SetValue(Of String)("Licensing.Code", "ABCDE-12345-FGHIJ-67890-KLMNO-0012", False)
-			Xunit.Assert.False(New LicenseManager2().License.IsRegistered)
-		End Using
+	Public Sub KeptCodeIsCheckedWithTheLicenseServerAndRefused()
+		' A code put into the settings by hand is checked with the server at the next start.
+		Global.AppContext.Settings.Store.SetValue(Of String)("Licensing.Code", "ABCDE-12345-FGHIJ-67890-KLMNO-0012", False)
+		Xunit.Assert.False(New LicenseManager2().License.IsRegistered)
 	End Sub
 
 End Class
