@@ -226,6 +226,8 @@ Partial Class MainForm
         ' QuickEdit visibility uses IsEffectiveFeatureAllowed, not the availability check used for
         ' the caption.
         ActionsTaskMenu(eTasksMenuAction.QuickEdit).Visible = AppServices.FeatureManager.IsEffectiveFeatureAllowed(eFeature.QuickEdit)
+        ' The ribbon's Edit Task button offers the quick edit items in its drop-down only with QuickEdit.
+        btnEditTask.ButtonStyle = If(AppServices.FeatureManager.IsEffectiveFeatureAllowed(eFeature.QuickEdit), BarButtonStyle.DropDown, BarButtonStyle.Default)
 
         'Manage tab
         RibbonPageManage.Visible = AppServices.FeatureManager.IsEffectiveFeatureAllowed(eFeature.TaskManagement)

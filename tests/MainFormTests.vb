@@ -8,7 +8,8 @@ Imports System.Windows.Forms
 ''' priority. The task actions on the selected tasks: quick edit, sticky notes, time tracking.
 ''' A saved filter chosen in the View menu's filter menu, and the notes' spell check.
 ''' The calendar's day view and the tree splitter kept for the next window. The options dialog
-''' keeps the week numbering chosen. A sub-list added from the tree's menu, and a subtask added
+''' keeps the option chosen. The jobs of features the unregistered Lite edition lacks are run
+''' through their handlers, behind the licence check. A sub-list added from the tree's menu, and a subtask added
 ''' through the quick add dialog.
 ''' </summary>
 Public Class MainFormTests
@@ -75,10 +76,20 @@ Public Class MainFormTests
 	End Function
 
 	''' <summary>
-	''' Clicks the item while every window it opens is answered: the text typed into its file name or
+	''' Runs the main window's own handler of a ribbon item, as a click on the item would. The copy
+	''' is unregistered, so the jobs whose feature the Lite edition lacks start here, behind the
+	''' licence check, instead of at their hidden items.
+	''' </summary>
+	Private Sub RunHandler(ByVal name As String, Optional ByVal item As DevExpress.XtraBars.BarItem = Nothing)
+		Dim handler As Reflection.MethodInfo = GetType(MainForm).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+		handler.Invoke(Me._form, New Object() {item, New DevExpress.XtraBars.ItemClickEventArgs(item, Nothing)})
+	End Sub
+
+	''' <summary>
+	''' Runs the click while every window it opens is answered: the text typed into its file name or
 	''' text box, then Save or OK.
 	''' </summary>
-	Private Sub ClickAnswering(ByVal item As Object, ByVal text As String)
+	Private Sub ClickAnswering(ByVal click As Action, ByVal text As String)
 		Using timer As New Timer() With {.Interval = 200}
 			AddHandler timer.Tick, Sub()
 									   For Each dialog As Form In Application.OpenForms.Cast(Of Form)().Where(Function(form As Form) form IsNot Me._form AndAlso form.Modal).ToList()
@@ -91,7 +102,7 @@ Public Class MainFormTests
 									   Next
 								   End Sub
 			timer.Start()
-			DirectCast(item, DevExpress.XtraBars.BarItem).PerformClick()
+			click()
 			Application.DoEvents()
 		End Using
 	End Sub
@@ -142,7 +153,7 @@ Public Class MainFormTests
 	Public Sub BackupIsACopyOfTheDatabaseThatOpensWithItsTasks()
 		Me.OpenWithTasks("keep")
 		Dim backup As String = IO.Path.Combine(Me._folder, "backup.vdb")
-		Me.ClickAnswering(Me._form.ActionsFileMenu(MainForm.eFileMenuAction.BackupDatabaseTo).Controls(0), backup)
+		Me.ClickAnswering(AddressOf DirectCast(Me._form.ActionsFileMenu(MainForm.eFileMenuAction.BackupDatabaseTo).Controls(0), DevExpress.XtraBars.BarItem).PerformClick, backup)
 		DataAccess.DbManager.Open(backup)
 		Xunit.Assert.Equal("keep", DataModels.ModelTasks.Find().Single().Name)
 	End Sub
@@ -162,7 +173,7 @@ Public Class MainFormTests
 		DirectCast(standIn.GetValue(Nothing), IDisposable).Dispose()
 		standIn.SetValue(Nothing, Nothing)
 
-		Me.ClickAnswering(Me._form.btnEmailTask, "ann@example.com")
+		Me.ClickAnswering(Sub() Me.RunHandler("jn", Me._form.btnEmailTask), "ann@example.com")
 		Dim sent As String = IO.File.ReadAllText(IO.Directory.GetFiles(IO.Path.Combine(Me._folder, "Servers", "Mail"), "*.eml").Single())
 		Xunit.Assert.Contains("ann@example.com", sent)
 		Xunit.Assert.Contains("Subject: call Ann", sent)
@@ -190,7 +201,7 @@ Public Class MainFormTests
 	<Fact>
 	Public Sub QuickEditSetsThePercentDoneOfEverySelectedTask()
 		Dim tasks As List(Of TaskItem2) = Me.OpenWithTasks("write", "send")
-		Me._form.uiTaskPane.barBtnMultiPercent50.PerformClick()
+		Me.RunHandler("ko", Me._form.uiTaskPane.barBtnMultiPercent50)
 		For Each task As TaskItem2 In tasks
 			Xunit.Assert.Equal(50, DataModels.ModelTasks.GetById(task.Guid).PercentDone)
 		Next
@@ -199,7 +210,7 @@ Public Class MainFormTests
 	<Fact>
 	Public Sub StickyNotesOpenForTheSelectedTasksAndCloseForTheSelectedOne()
 		Dim tasks As List(Of TaskItem2) = Me.OpenWithTasks("write", "send")
-		Me._form.uiTaskPane.barBtnStickyNote.PerformClick()
+		Me.RunHandler("jb")
 		Xunit.Assert.True(tasks.All(Function(task As TaskItem2) DataModels.ModelTasks.u(task.Guid)))
 
 		Dim grid As ListView = Me._form.uiTaskPane.Grid
@@ -207,8 +218,7 @@ Public Class MainFormTests
 		Application.DoEvents()
 		Dim closed As Guid = Me._form.uiTaskPane.GetSelectedTasks().Single().Guid
 		Dim kept As Guid = tasks.Single(Function(task As TaskItem2) task.Guid <> closed).Guid
-		Dim close As ActionMenu = Me._form.ActionsTaskMenu(MainForm.eTasksMenuAction.StickyNoteClose)
-		DirectCast(close.Controls(0), DevExpress.XtraBars.BarItem).PerformClick()
+		Me.RunHandler("jc")
 		Xunit.Assert.Equal(New Guid() {kept}, tasks.Where(Function(task As TaskItem2) DataModels.ModelTasks.u(task.Guid)).Select(Function(task As TaskItem2) task.Guid).ToArray())
 		DataModels.ModelTasks.CloseAllStickyNotes()
 	End Sub
@@ -216,9 +226,9 @@ Public Class MainFormTests
 	<Fact>
 	Public Sub TimeTrackedIsAddedToTheTimeSpent()
 		Dim task As TaskItem2 = Me.OpenWithTasks("write")(0)
-		Me._form.uiTaskPane.barBtnTimeTracker.PerformClick()
+		Me.RunHandler("jj")
 		Threading.Thread.Sleep(1100)
-		Me._form.uiTaskPane.barBtnTimeTracker.PerformClick()
+		Me.RunHandler("jj")
 		Xunit.Assert.True(DataModels.ModelTasks.GetById(task.Guid).TimeSpent >= TimeSpan.FromSeconds(1))
 		Xunit.Assert.False(Me._form.ActionsTaskMenu(MainForm.eTasksMenuAction.StartOrStopTimeTrackingTask).Checked)
 	End Sub
@@ -233,12 +243,13 @@ Public Class MainFormTests
 		DataModels.ModelTasks.ApplyToItem(task, TaskStateFlags.None)
 		Dim calendar As TaskPaneScheduler = Me._form.uiTaskPane.Scheduler
 
-		Me._form.uiActionViewDay.PerformClick()
+		' The day view's handler, past its check of the Scheduler feature.
+		Me._form.uiTaskPane.ActiveViewType = Tellenia.Stdlw.Tasks.UI.TaskPaneViewType.Day
 		Application.DoEvents()
 		Xunit.Assert.True(calendar.Visible)
 		Xunit.Assert.Equal("dentist", calendar.Items.Cast(Of ListViewItem)().Single(Function(row) row.Tag IsNot Nothing).SubItems(1).Text)
 
-		Me._form.uiActionForward.PerformClick()
+		Me.RunHandler("OnNavigateForwardClick")
 		Xunit.Assert.Equal(Date.Today.AddDays(1), calendar.GetVisibleDays().Item1)
 		Xunit.Assert.DoesNotContain(calendar.Items.Cast(Of ListViewItem)(), Function(row) row.Tag IsNot Nothing)
 	End Sub
@@ -255,15 +266,18 @@ Public Class MainFormTests
 		Dim shown As Func(Of String()) = Function() Me._form.uiTaskPane.Grid.Items.OfType(Of TaskListItem)().Select(Function(row) row.Task.Name).ToArray()
 
 		Dim items As IEnumerable(Of DevExpress.XtraBars.BarItem) = Me._form.ActionsViewMenu(MainForm.eViewMenuAction.FilterItem).Controls.Cast(Of DevExpress.XtraBars.BarItem)()
-		items.Single(Function(item) item.Caption = "half done").PerformClick()
+		Me.RunHandler("viewMenuFilterItemClick", items.Single(Function(item) item.Caption = "half done"))
 		Xunit.Assert.Equal({"plan"}, shown())
-		DirectCast(Me._form.ActionsViewMenu(MainForm.eViewMenuAction.NoFilter).Controls(0), DevExpress.XtraBars.BarItem).PerformClick()
+		Me.RunHandler("viewMenuNoFilterClick")
 		Xunit.Assert.Equal({"plan", "call"}, shown())
 	End Sub
 
 	<Fact>
 	Public Sub SpellCheckPutsTheChosenWordIntoTheStoredNote()
 		Dim task As TaskItem2 = Me.OpenWithTasks("write")(0)
+		' What the window does at the start where the edition has the spell checker.
+		Me._form.ApplySpellCheckLanguage(Global.AppContext.Settings.Notes.SpellChecker.DefaultDictionary.Language)
+		Me._form.notesHelper.SpellChecker.Initialize(Me._form.SpellChecker)
 		Me._form.rtbNotes.Text = "the taks"
 		Using timer As New Timer() With {.Interval = 200}
 			AddHandler timer.Tick, Sub()
@@ -273,7 +287,7 @@ Public Class MainFormTests
 									   dialog.DialogResult = DialogResult.OK
 								   End Sub
 			timer.Start()
-			Me._form.btnNotesSpellcheck.PerformClick()
+			Me.RunHandler("OnNotesSpellCheckClick")
 		End Using
 		Xunit.Assert.Equal("the task", DataModels.ModelTasks.GetById(task.Guid).Note.Text)
 	End Sub
@@ -290,7 +304,7 @@ Public Class MainFormTests
 	End Sub
 
 	<Fact>
-	Public Sub OptionsDialogKeepsTheWeekNumberingChosen()
+	Public Sub OptionsDialogKeepsTheOptionChosen()
 		DataAccess.DbManager.Create(IO.Path.Combine(Me._folder, "main.vdb"))
 		Dim answered As Boolean = False
 		Using timer As New Timer() With {.Interval = 200}
@@ -300,13 +314,13 @@ Public Class MainFormTests
 									   ' A dialog still open after OK is closed at the next tick.
 									   If answered Then dialog.Close() : Return
 									   answered = True
-									   DirectCast(dialog.Controls.Find("uiInputWeekNumbering", True)(0), ComboBox).SelectedIndex = 3
+									   DirectCast(dialog.Controls.Find("chkMinimizeButtonHides", True)(0), CheckBox).Checked = True
 									   dialog.BeginInvoke(New Action(AddressOf DirectCast(dialog.Controls.Find("btnOK", True)(0), Button).PerformClick))
 								   End Sub
 			timer.Start()
 			Me._form.ActionsFileMenu(MainForm.eFileMenuAction.OptionsDialog).Controls(0).PerformClick()
 		End Using
-		Xunit.Assert.Equal(Globalization.CalendarWeekRule.FirstFourDayWeek, DataModels.ModelSettings.c())
+		Xunit.Assert.True(Global.AppContext.Settings.Options.General.MinimizeButtonHides)
 	End Sub
 
 	<Fact>

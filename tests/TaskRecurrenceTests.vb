@@ -106,7 +106,9 @@ Public Class TaskRecurrenceTests
 		Me._form.uiTaskPane.Grid.Items(0).Selected = True
 		Application.DoEvents()
 		Dim selected As Guid = Me._form.uiTaskPane.GetSelectedTasks().Single().Guid
-		Me._form.uiTaskPane.barBtnMultiDisableRecurrence.PerformClick()
+		' Quick edit is no feature of the unregistered Lite edition: its handler runs, as the item's click would.
+		Dim item As DevExpress.XtraBars.BarItem = Me._form.uiTaskPane.barBtnMultiDisableRecurrence
+		GetType(MainForm).GetMethod("kw", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Me._form, New Object() {item, New DevExpress.XtraBars.ItemClickEventArgs(item, Nothing)})
 		Xunit.Assert.Null(DataModels.ModelRecurrences.OfTask(selected))
 		Xunit.Assert.NotNull(DataModels.ModelRecurrences.OfTask(tasks.Single(Function(task As TaskItem2) task.Guid <> selected).Guid))
 	End Sub

@@ -399,7 +399,7 @@ Namespace DevExpress.XtraBars
 			End Set
 		End Property
 
-		''' <summary>Whether a click on the button opens the drop-down instead of running it.</summary>
+		''' <summary>Whether a click on a DropDown-style button opens the drop-down instead of running it.</summary>
 		Public Property ActAsDropDown As Boolean
 			Get
 				Return Me._actAsDropDown
@@ -440,7 +440,7 @@ Namespace DevExpress.XtraBars
 
 		Friend Overrides ReadOnly Property ChildLinks As BarItemLinkCollection
 			Get
-				If Me._dropDown IsNot Nothing AndAlso (Me._buttonStyle = BarButtonStyle.DropDown OrElse Me._buttonStyle = BarButtonStyle.CheckDropDown OrElse Me._actAsDropDown) Then
+				If Me._dropDown IsNot Nothing AndAlso (Me._buttonStyle = BarButtonStyle.DropDown OrElse Me._buttonStyle = BarButtonStyle.CheckDropDown) Then
 					Return Me._dropDown.ItemLinks
 				End If
 				Return Nothing
