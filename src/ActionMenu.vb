@@ -183,6 +183,11 @@ Friend Class ActionMenu
 		If Me._syncImageCaption Then Me.SyncImageCaption()
 	End Sub
 
+	''' <summary>Takes a bar item off the entry (one leaving its menu): its clicks no longer reach the entry.</summary>
+	Public Sub UnregisterControl(ByVal item As BarItem)
+		If Me._controls.Remove(item) Then RemoveHandler item.ItemClick, AddressOf Me.OnItemClick
+	End Sub
+
 	''' <summary>Registers an item whose visibility, state and clicks follow the entry.</summary>
 	Public Sub AddVisibleBinding(ByVal control As Object)
 		Me.RegisterControl(control)

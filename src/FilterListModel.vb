@@ -101,14 +101,19 @@ Friend NotInheritable Class FilterMenuBuilder
 
 	''' <summary>
 	''' Fills the menu with the no-filter item only, at its top. The items an earlier fill put in
-	''' the menu (tagged with a BarItemTag that is no command) go; the menu's own entries (managing
-	''' the filters, filtering subtasks: tagged as commands) stay below.
+	''' the menu (tagged with a BarItemTag that is no command) go, from the menu and from their
+	''' entries; the menu's own entries (managing the filters, filtering subtasks: tagged as
+	''' commands) stay below.
 	''' </summary>
 	Public Sub ic(ByVal menu As PopupMenu, ByVal filterItem As ActionMenu, ByVal noFilter As ActionMenu)
 		ArgumentGuard.c(menu, StringTable.a(7220))
 		For index As Integer = menu.ItemLinks.Count - 1 To 0 Step -1
 			Dim tag As BarItemTag = TryCast(menu.ItemLinks(index).Item.Tag, BarItemTag)
-			If tag IsNot Nothing AndAlso Not tag.IsCommand Then menu.ItemLinks.RemoveAt(index)
+			If tag IsNot Nothing AndAlso Not tag.IsCommand Then
+				filterItem.UnregisterControl(menu.ItemLinks(index).Item)
+				noFilter.UnregisterControl(menu.ItemLinks(index).Item)
+				menu.ItemLinks.RemoveAt(index)
+			End If
 		Next
 		If menu.ItemLinks.Count > 0 Then menu.ItemLinks(0).BeginGroup = True
 		Dim item As New BarCheckItem() With {.Caption = Me._model.EmptyName, .Tag = New BarItemTag(CType(Nothing, Guid?)) With {.Name = Me._model.EmptyName}}

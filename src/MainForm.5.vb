@@ -192,7 +192,7 @@ Partial Friend Class MainForm
 #End Region
 
         SpellChecker.Culture = CultureInfo.InvariantCulture
-        SpellChecker.SpellCheckMode = SpellCheckMode.AsYouType
+        SpellChecker.SpellCheckMode = If(notesBarAutoSpellCheck.Checked, SpellCheckMode.AsYouType, SpellCheckMode.OnDemand)
         SpellChecker.SpellingFormType = SpellingFormType.Outlook
         SpellChecker.CheckAsYouTypeOptions.CheckControlsInParentContainer = False
         SpellChecker.CheckAsYouTypeOptions.ShowSpellCheckForm = True

@@ -815,6 +815,7 @@ Partial Friend Class MainForm
 		Tip(Me.btnPaste, "Paste", "Pastes the cut or copied tasks.")
 		Me.notesBarLanguageEnglish.Tag = "1033"
 		Me.notesBarLanguageDownload.Tag = String.Empty
+		Me.notesBarAutoSpellCheck.Checked = True
 		Me.btnUndo.ItemShortcut = New BarShortcut(Keys.Z Or Keys.Control)
 		Me.btnRedo.ItemShortcut = New BarShortcut(Keys.Y Or Keys.Control)
 #End Region

@@ -24,6 +24,8 @@ Partial Friend Class MainForm
 	Private ReadOnly _refreshSuspendsLayout As New Stack(Of Boolean)()
 	''' <summary>True when the content was asked to be rebuilt while refresh was suspended.</summary>
 	Private _isRefreshPending As Boolean
+	''' <summary>The menu of languages that Set Proofing Language opens; made at its first use.</summary>
+	Private _proofingLanguages As PopupMenu
 
 #Region " Start "
 
@@ -59,7 +61,8 @@ Partial Friend Class MainForm
 
 	''' <summary>
 	''' The window's place and size, its panes' sizes, the attachments panel's mode and
-	''' always-on-top as they were kept, and the View toggles checked as the panels show.
+	''' always-on-top as they were kept, the view last shown, and the View toggles checked as the
+	''' panels show.
 	''' </summary>
 	Private Sub ApplyStoredLayout()
 		AppContext.Settings.g.RestoreFormState(AppContext.Settings.aa.frmMain, Me, True, True, True, False)
@@ -78,6 +81,8 @@ Partial Friend Class MainForm
 		Me.ActionsViewMenu(eViewMenuAction.ToggleCalendarPanel).Checked = True
 		Me.TopMost = New AppearanceOptions().AlwaysOnTop
 		Me.ActionsViewMenu(eViewMenuAction.ToggleAlwaysOnTop).Checked = Me.TopMost
+		' The view last shown, the list or a calendar view, as the edition allows.
+		Me.SetActiveViewType(AppContext.Settings.View.Scheduler.LastViewType)
 		Select Case AppContext.Settings.q.ax.Visible
 			Case Tellenia.eMain_AttachmentsPanel_Visible.Hide
 				Me.ActionsViewMenu(eViewMenuAction.AttachmentsPanelAlwaysHide).Checked = True
@@ -372,9 +377,26 @@ Partial Friend Class MainForm
 		Return Not change.NewItem
 	End Function
 
-	''' <summary>Checks the spelling of the note shown (the notes bar's spell-check item).</summary>
-	Private Sub OnNotesSpellCheckClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles notesBarSpellCheck.ItemClick, btnNotesSpellcheck.ItemClick
+	''' <summary>Checks the spelling of the note shown (the Notes tab's Spellcheck button).</summary>
+	Private Sub OnNotesSpellCheckClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles btnNotesSpellcheck.ItemClick
 		Me.notesHelper.SpellChecker.Check()
+	End Sub
+
+	''' <summary>
+	''' Set Proofing Language: the languages of the Language menu (the built-in English and each
+	''' dictionary at hand) open at the pointer; the one clicked becomes the notes' spelling language.
+	''' </summary>
+	Private Sub OnSetProofingLanguageClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles notesBarSpellCheck.ItemClick
+		Me.notesHelper.SpellChecker.f(Me.notesBarLanguageMenu, Me.notesBarLanguageEnglish)
+		If Me._proofingLanguages Is Nothing Then Me._proofingLanguages = New PopupMenu(Me.components)
+		Me._proofingLanguages.ItemLinks.Clear()
+		Me._proofingLanguages.AddItems(Me.notesBarLanguageMenu.ItemLinks.Cast(Of BarItemLink)().Select(Function(link) link.Item).ToArray())
+		Me._proofingLanguages.ShowPopup(Control.MousePosition)
+	End Sub
+
+	''' <summary>Auto Spell Check: checked, the notes are checked as the user types; unchecked, on demand only.</summary>
+	Private Sub OnAutoSpellCheckClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles notesBarAutoSpellCheck.ItemClick, _notesAutoSpellCheckCheck.ItemClick
+		Me.SpellChecker.SpellCheckMode = If(DirectCast(e.Item, BarCheckItem).Checked, DevExpress.XtraSpellChecker.SpellCheckMode.AsYouType, DevExpress.XtraSpellChecker.SpellCheckMode.OnDemand)
 	End Sub
 
 	''' <summary>Keeps the note shown (of the selected task, or the memo) in the database as the user writes it.</summary>

@@ -114,6 +114,8 @@ Partial Friend Class MainForm
 
 		' The Calendar Tools pages show while the scheduler is switched on.
 		AddHandler Me.btnEnableScheduler.DownChanged, Sub(sender, e) Me.AdjustCalendarToRibbon()
+		' Enable Scheduler stays pressed while the pane shows a calendar view, whichever item chose the view.
+		AddHandler Me.uiTaskPane.CategoriesResulted, Sub(sender, e) Me.ActionsViewMenu(eViewMenuAction.ToggleScheduler).Checked = Me.uiTaskPane.ActiveViewType <> Tasks.UI.TaskPaneViewType.Grid
 
 		Me.pnlOpeningDatabase.Visible = False
 		Me.pnlNoDatabase.Visible = True

@@ -338,4 +338,44 @@ Public Class MainFormTests
 		Xunit.Assert.Equal(parent.Guid, added.ParentGuid.Value)
 	End Sub
 
+	<Fact>
+	Public Sub EnableSchedulerIsPressedWhileTheTaskPaneShowsACalendarView()
+		' Behind the licence check, the view items and Close Scheduler set the pane's view (SetActiveViewType).
+		Dim enable As DevExpress.XtraBars.BarButtonItem = DirectCast(Me._form.ActionsViewMenu(MainForm.eViewMenuAction.ToggleScheduler).Controls(0), DevExpress.XtraBars.BarButtonItem)
+		Me._form.uiTaskPane.ActiveViewType = Tellenia.Stdlw.Tasks.UI.TaskPaneViewType.Day
+		Xunit.Assert.True(enable.Down)
+		Me._form.uiTaskPane.ActiveViewType = Tellenia.Stdlw.Tasks.UI.TaskPaneViewType.Grid
+		Xunit.Assert.False(enable.Down)
+	End Sub
+
+	<Fact>
+	Public Sub AutoSpellCheckUncheckedLeavesTheSpellingToBeCheckedOnDemand()
+		Me._form.ApplySpellCheckLanguage("en-US")
+		Xunit.Assert.Equal(DevExpress.XtraSpellChecker.SpellCheckMode.AsYouType, Me._form.SpellChecker.SpellCheckMode)
+		' Behind the licence check: the handler of the Auto Spell Check item, which its click unchecked.
+		Dim item As DevExpress.XtraBars.BarCheckItem = Me._form._notesAutoSpellCheckCheck
+		item.Checked = False
+		GetType(MainForm).GetMethod("OnAutoSpellCheckClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Me._form, {item, New DevExpress.XtraBars.ItemClickEventArgs(item, Nothing)})
+		Xunit.Assert.Equal(DevExpress.XtraSpellChecker.SpellCheckMode.OnDemand, Me._form.SpellChecker.SpellCheckMode)
+	End Sub
+
+	<Fact>
+	Public Sub BuiltInEnglishDictionaryKnowsEverydayWords()
+		Me._form.ApplySpellCheckLanguage("en-US")
+		Xunit.Assert.True({"Bring", "Milk", "groceries", "dentist"}.All(AddressOf Me._form.SpellChecker.IsCorrect))
+		Xunit.Assert.False(Me._form.SpellChecker.IsCorrect("taks"))
+	End Sub
+
+	<Fact>
+	Public Sub FilterEntryHoldsOnlyTheFiltersTheMenuShows()
+		DataAccess.DbManager.Create(IO.Path.Combine(Me._folder, "main.vdb"))
+		Application.DoEvents()
+		Dim deleted As New FilterState With {.Name = "old"}
+		DataModels.ModelFilters.ApplyToItem(deleted, TaskStateFlags.None)
+		DataModels.ModelFilters.ApplyToItem(New FilterState With {.Name = "kept"}, TaskStateFlags.None)
+		DataModels.ModelFilters.DeleteItem(deleted.Guid.Value, Nothing)
+		Dim entry As ActionMenu = Me._form.ActionsViewMenu(MainForm.eViewMenuAction.FilterItem)
+		Xunit.Assert.Equal({"kept"}, entry.Controls.Cast(Of DevExpress.XtraBars.BarItem)().Select(Function(item) item.Caption).ToArray())
+	End Sub
+
 End Class

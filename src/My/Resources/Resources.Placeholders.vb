@@ -1,10 +1,9 @@
-Imports System.Text
-
 Namespace My.Resources
 
 	''' <summary>
 	''' The resources that the program's files use and the resource file does not hold. Missing art is a
-	''' blank placeholder of the size in its name; texts and dictionaries are in their plainest working form.
+	''' blank placeholder of the size in its name; texts are in their plainest working form; the English
+	''' spelling dictionary is the one of Debian's hunspell-en-us, which the build embeds.
 	''' </summary>
 	Partial Friend Module Resources
 
@@ -634,19 +633,27 @@ Namespace My.Resources
 			End Get
 		End Property
 
-		'''<summary>The affix rules of the English (United States) spelling dictionary: the plural s.</summary>
+		'''<summary>The affix rules of the English (United States) spelling dictionary: en_US.aff of Debian's hunspell-en-us.</summary>
 		Friend ReadOnly Property spelling_dictionary_en_US_aff() As Byte()
 			Get
-				Return Encoding.UTF8.GetBytes("SET UTF-8" & vbLf & "TRY esianrtolcdugmphbyfvkwzESIANRTOLCDUGMPHBYFVKWZ'" & vbLf & "SFX S Y 1" & vbLf & "SFX S 0 s ." & vbLf)
+				Return EmbeddedFile("en_US.aff")
 			End Get
 		End Property
 
-		'''<summary>The word list of the English (United States) spelling dictionary: common words.</summary>
+		'''<summary>The word list of the English (United States) spelling dictionary: en_US.dic of Debian's hunspell-en-us.</summary>
 		Friend ReadOnly Property spelling_dictionary_en_US_dic() As Byte()
 			Get
-				Return Encoding.UTF8.GetBytes("109" & vbLf & "a" & vbLf & "about" & vbLf & "after" & vbLf & "all" & vbLf & "also" & vbLf & "an" & vbLf & "and" & vbLf & "any" & vbLf & "are" & vbLf & "as" & vbLf & "at" & vbLf & "back" & vbLf & "be" & vbLf & "because" & vbLf & "but" & vbLf & "by" & vbLf & "can" & vbLf & "come" & vbLf & "could" & vbLf & "day/S" & vbLf & "do" & vbLf & "done" & vbLf & "each" & vbLf & "even" & vbLf & "first" & vbLf & "for" & vbLf & "from" & vbLf & "get" & vbLf & "give" & vbLf & "go" & vbLf & "good" & vbLf & "have" & vbLf & "he" & vbLf & "her" & vbLf & "him" & vbLf & "his" & vbLf & "how" & vbLf & "i" & vbLf & "if" & vbLf & "in" & vbLf & "into" & vbLf & "is" & vbLf & "it" & vbLf & "its" & vbLf & "just" & vbLf & "know" & vbLf & "like" & vbLf & "list/S" & vbLf & "look" & vbLf & "make" & vbLf & "me" & vbLf & "more" & vbLf & "most" & vbLf & "my" & vbLf & "new" & vbLf & "no" & vbLf & "not" & vbLf & "note/S" & vbLf & "now" & vbLf & "of" & vbLf & "on" & vbLf & "one" & vbLf & "only" & vbLf & "or" & vbLf & "other" & vbLf & "our" & vbLf & "out" & vbLf & "over" & vbLf & "people/S" & vbLf & "say" & vbLf & "see" & vbLf & "she" & vbLf & "so" & vbLf & "some" & vbLf & "take" & vbLf & "task/S" & vbLf & "than" & vbLf & "that" & vbLf & "the" & vbLf & "their" & vbLf & "them" & vbLf & "then" & vbLf & "there" & vbLf & "these" & vbLf & "they" & vbLf & "think" & vbLf & "this" & vbLf & "time/S" & vbLf & "to" & vbLf & "today" & vbLf & "tomorrow" & vbLf & "up" & vbLf & "us" & vbLf & "use" & vbLf & "want" & vbLf & "way/S" & vbLf & "we" & vbLf & "well" & vbLf & "what" & vbLf & "when" & vbLf & "which" & vbLf & "who" & vbLf & "will" & vbLf & "with" & vbLf & "work" & vbLf & "would" & vbLf & "year/S" & vbLf & "you" & vbLf & "your" & vbLf)
+				Return EmbeddedFile("en_US.dic")
 			End Get
 		End Property
+
+		'''<summary>The bytes of a file the build embeds in the program under the name (src/App.vbproj).</summary>
+		Private Function EmbeddedFile(ByVal name As String) As Byte()
+			Using stream As IO.Stream = Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(name), copy As New IO.MemoryStream()
+				stream.CopyTo(copy)
+				Return copy.ToArray()
+			End Using
+		End Function
 
 	End Module
 
