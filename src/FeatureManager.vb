@@ -164,6 +164,9 @@ Friend NotInheritable Class FeatureManager
 
 #Region " Product "
 
+	''' <summary>The places in a name where a small letter meets a capital: where its words meet.</summary>
+	Private Shared ReadOnly WordBreaks As New Regex("(?<=[a-z])(?=[A-Z])")
+
 	''' <summary>
 	''' The name of the product in force: "STDL" for the STDL editions, followed by the edition
 	''' when withEdition is True; for the other editions the edition's own name, in words. With
@@ -175,7 +178,7 @@ Friend NotInheritable Class FeatureManager
 		If current = StdlEdition.Lite OrElse IsStdlLine(current) Then
 			name = "STDL" & If(withEdition, " " & current.ToString(), "")
 		Else
-			name = Regex.Replace(current.ToString(), "(?<=[a-z])(?=[A-Z])", " ")
+			name = WordBreaks.Replace(current.ToString(), " ")
 		End If
 		If withVersion Then
 			Dim version As Version = GetType(FeatureManager).Assembly.GetName().Version
@@ -239,7 +242,7 @@ Friend NotInheritable Class FeatureManager
 	''' purchase page.
 	''' </summary>
 	Public Sub bd(ByVal owner As IWin32Window, ByVal feature As eFeature)
-		Dim featureName As String = Regex.Replace(feature.ToString(), "(?<=[a-z])(?=[A-Z])", " ")
+		Dim featureName As String = WordBreaks.Replace(feature.ToString(), " ")
 		Dim text As String = featureName & " is not part of " & Me.GetProductName(True, False) & "." & vbCrLf & vbCrLf &
 			"Would you like to purchase an upgrade now?"
 		If MessageBox.Show(owner, text, Me.GetProductName(False, False), MessageBoxButtons.YesNo, MessageBoxIcon.Information) = DialogResult.Yes Then

@@ -110,7 +110,7 @@ Partial Friend NotInheritable Class FilteredCountIndex(Of T0 As Structure, T1, T
                 End If
             End If
 
-            _nodeCounts.SetParentWithValue(newKey, _dependencyKeySelector(newRow), count)
+            _nodeCounts.pe(newKey, _dependencyKeySelector(newRow), count)
             DictionaryCounter.d(_dependentCounts, changes)
 
         Else
@@ -136,7 +136,7 @@ Partial Friend NotInheritable Class FilteredCountIndex(Of T0 As Structure, T1, T
             End If
         End If
 
-        _nodeCounts.SetParentWithValue(key, dependencyKey, count)
+        _nodeCounts.pe(key, dependencyKey, count)
         DictionaryCounter.d(_dependentCounts, changes)
     End Sub
 
@@ -199,7 +199,7 @@ Partial Friend NotInheritable Class FilteredCountIndex(Of T0 As Structure, T1, T
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         If Not IsDisposed AndAlso disposing Then
             RemoveHandler Me._nodeData.b, AddressOf OnNodeDataChanged
-            RemoveHandler Me._totals.NodeChanged, AddressOf OnTotalChanged
+            RemoveHandler Me._totals.l, AddressOf OnTotalChanged
         End If
         MyBase.Dispose(disposing)
     End Sub
@@ -304,17 +304,17 @@ Partial Friend NotInheritable Class FilteredCountIndex(Of T0 As Structure, T1, T
             ' tested against the new query.
             Using Suspend()
                 ' rows that no longer match the query
-                For Each row As T1 In table.Query(removedQuery)
+                For Each row As T1 In table.cz(removedQuery)
                     Dim key As T2 = agcs(row)
                     If _dependentCounts IsNot Nothing Then DictionaryCounter.g(_dependentCounts, key, 1)
-                    _nodeCounts.SetValue(key, 0)
+                    _nodeCounts.pg(key, 0)
                 Next
 
                 ' rows that match the query now
-                For Each row As T1 In table.Query(addedQuery)
+                For Each row As T1 In table.cz(addedQuery)
                     Dim key As T2 = agcs(row)
                     If _dependentCounts IsNot Nothing Then DictionaryCounter.e(_dependentCounts, key, 1)
-                    _nodeCounts.SetValue(key, _nodeData(key))
+                    _nodeCounts.pg(key, _nodeData(key))
                 Next
             End Using
         End Set
@@ -354,10 +354,10 @@ Partial Friend NotInheritable Class FilteredCountIndex(Of T0 As Structure, T1, T
 
         ' listen to total changes only while someone listens to count changes
         If AnyCountChangeHandler Then
-            AddHandler Me._totals.NodeChanged, AddressOf OnTotalChanged
+            AddHandler Me._totals.l, AddressOf OnTotalChanged
 
         Else
-            RemoveHandler Me._totals.NodeChanged, AddressOf OnTotalChanged
+            RemoveHandler Me._totals.l, AddressOf OnTotalChanged
 
         End If
     End Sub
@@ -385,7 +385,7 @@ Partial Friend NotInheritable Class FilteredCountIndex(Of T0 As Structure, T1, T
         If _dependentCounts IsNot Nothing AndAlso Not DictionaryCounter.h(_dependentCounts, key, 0) Then Return
         If Not Me._nodeCounts.ContainsKey(key) Then Return
 
-        _nodeCounts.SetValue(key, count)
+        _nodeCounts.pg(key, count)
     End Sub
 
 #End Region

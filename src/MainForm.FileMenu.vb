@@ -348,9 +348,9 @@ Partial Friend Class MainForm
 		End Using
 	End Sub
 
-	''' <summary>Imports the tasks of a Swift To Do List Lite export (a CSV file).</summary>
+	''' <summary>Imports the tasks of a Lite export (a CSV file).</summary>
 	Private Sub fileMenuImportFromLiteClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
-		Me.ImportCsvFile("Import from Swift To Do List Lite")
+		Me.ImportCsvFile("Import from Lite")
 	End Sub
 
 	''' <summary>Imports the tasks of a Tree Notes export (a CSV file).</summary>

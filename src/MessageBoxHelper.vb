@@ -4,10 +4,10 @@ Imports Tellenia.Stdlw
 ''' <summary>
 ''' Builds message texts and asks the user questions in a message box.
 ''' </summary>
-Friend Module MessageBoxHelper
+Friend NotInheritable Class MessageBoxHelper
 
 	''' <summary>Fills the values into the numbered places ({0}, {1}...) of the text.</summary>
-	Public Function Format(ByVal text As String, ByVal ParamArray values As Object()) As String
+	Public Shared Function Format(ByVal text As String, ByVal ParamArray values As Object()) As String
 		If text Is Nothing Then Return Nothing
 		If values Is Nothing OrElse values.Length = 0 Then Return text
 		Return String.Format(CultureInfo.CurrentCulture, text, values)
@@ -18,7 +18,7 @@ Friend Module MessageBoxHelper
 	''' texts, so the message is the key: its numbered places are filled, and values it has no
 	''' place for follow it.
 	''' </summary>
-	Public Function GetString(ByVal key As String, ByVal values As Object()) As String
+	Public Shared Function GetString(ByVal key As String, ByVal values As Object()) As String
 		If key Is Nothing Then Return Nothing
 		If values Is Nothing OrElse values.Length = 0 Then Return key
 		If key.Contains("{0}") Then Return Format(key, values)
@@ -31,7 +31,7 @@ Friend Module MessageBoxHelper
 	''' that AppContext.Settings.Confirmations marks as off) is not shown and gives the first
 	''' positive answer (OK, Yes, Retry or Continue). With topMost the box stands above every window.
 	''' </summary>
-	Public Function Show(ByVal owner As IWin32Window, ByVal text As String, ByVal type As eMyMsgboxTypes, ByVal icon As eMyMsgboxIcons,
+	Public Shared Function Show(ByVal owner As IWin32Window, ByVal text As String, ByVal type As eMyMsgboxTypes, ByVal icon As eMyMsgboxIcons,
 						 ByVal confirmation As Tellenia.eConfirmations, ByVal caption As String, ByVal topMost As Boolean) As eMyMsgboxResults
 		If confirmation <> Tellenia.eConfirmations.None AndAlso AppContext.Settings.Confirmations(confirmation) Then
 			Return PositiveResult(type)
@@ -81,18 +81,18 @@ Friend Module MessageBoxHelper
 	End Function
 
 	''' <summary>The same as <see cref="Show"/>.</summary>
-	Public Function g(ByVal owner As IWin32Window, ByVal text As String, ByVal type As eMyMsgboxTypes, ByVal icon As eMyMsgboxIcons,
+	Public Shared Function g(ByVal owner As IWin32Window, ByVal text As String, ByVal type As eMyMsgboxTypes, ByVal icon As eMyMsgboxIcons,
 					  ByVal confirmation As Tellenia.eConfirmations, ByVal caption As String, ByVal topMost As Boolean) As eMyMsgboxResults
 		Return Show(owner, text, type, icon, confirmation, caption, topMost)
 	End Function
 
 	''' <summary>The same as <see cref="Show"/>.</summary>
-	Public Function MyCustomMsgbox(ByVal owner As IWin32Window, ByVal text As String, ByVal type As eMyMsgboxTypes, ByVal icon As eMyMsgboxIcons,
+	Public Shared Function MyCustomMsgbox(ByVal owner As IWin32Window, ByVal text As String, ByVal type As eMyMsgboxTypes, ByVal icon As eMyMsgboxIcons,
 								   ByVal confirmation As Tellenia.eConfirmations, ByVal caption As String, ByVal topMost As Boolean) As eMyMsgboxResults
 		Return Show(owner, text, type, icon, confirmation, caption, topMost)
 	End Function
 
-	Private Function PositiveResult(ByVal type As eMyMsgboxTypes) As eMyMsgboxResults
+	Private Shared Function PositiveResult(ByVal type As eMyMsgboxTypes) As eMyMsgboxResults
 		Select Case type
 			Case eMyMsgboxTypes.YesNo, eMyMsgboxTypes.YesNoCancel, eMyMsgboxTypes.YesNo_and_NoIsDefault : Return eMyMsgboxResults.Yes
 			Case eMyMsgboxTypes.RetryCancel, eMyMsgboxTypes.CancelContinue : Return eMyMsgboxResults.Retry
@@ -100,4 +100,4 @@ Friend Module MessageBoxHelper
 		End Select
 	End Function
 
-End Module
+End Class

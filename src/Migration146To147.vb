@@ -74,7 +74,7 @@ Class Migration146To147
 		editor.EnsureColumn(StringTable.Get(4448), StringTable.Get(4569), VistaDBType.NChar, False, StringTable.Get(16984), False, False)
 		editor.EnsureColumn(StringTable.Get(4448), StringTable.Get(4561), VistaDBType.NChar, False, StringTable.Get(16984), False, False)
 		editor.EnsureColumn(StringTable.Get(4448), StringTable.Get(1292), VistaDBType.Timestamp, False, Nothing, False, False)
-		' This is the only NText column added in these steps.
+		' This is the only BigInt column added in these steps.
 		editor.EnsureColumn(StringTable.Get(4448), StringTable.Get(4555), VistaDBType.BigInt, False, StringTable.Get(16984), False, False)
 		editor.EnsureColumn(StringTable.Get(4448), StringTable.Get(4551), VistaDBType.Timestamp, True, StringTable.Get(5278), False, False)
 		editor.EnsureColumn(StringTable.Get(4448), StringTable.Get(2515), VistaDBType.Timestamp, True, StringTable.Get(5278), False, False)

@@ -203,8 +203,9 @@ Partial Friend Class OptionsForm
     End Function
 
     Private Function FormatFontDescriptor(ByVal FontSize As Single, ByVal FontName As String) As String
-        ' GetFontSizeFromTag reads the size back from exactly five characters.
-        Return Strings.Left(Format(FontSize, StringTable.a(199227)).ToString.PadRight(5), 5) & FontName
+        ' The size format is a hidden string, so Format would give only its token: the size goes in
+        ' as it is, padded to the five characters GetFontSizeFromTag reads back.
+        Return Strings.Left(CStr(FontSize).PadRight(5), 5) & FontName
     End Function
 
     Private Function GetSelectedFontDescription() As String

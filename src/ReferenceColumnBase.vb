@@ -27,13 +27,6 @@ Friend MustInherit Class ReferenceColumnBase
 	''' <summary>True when the task column is never empty, so Nothing cannot be chosen.</summary>
 	Protected MustOverride ReadOnly Property NotNull As Boolean
 
-	''' <summary>Which list of values the element chooses from.</summary>
-	Public ReadOnly Property ListTag As Element.eTag
-		Get
-			Return Me.Tag
-		End Get
-	End Property
-
 	''' <summary>
 	''' The keys of the chosen rows (Nothing for tasks without a reference). Setting them replaces
 	''' the condition rows: rows no longer chosen go to the trash.

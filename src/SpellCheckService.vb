@@ -65,13 +65,6 @@ Friend NotInheritable Class SpellCheckService
 		End Get
 	End Property
 
-	''' <summary>True while a spell checker is given.</summary>
-	Public ReadOnly Property IsEnabled As Boolean
-		Get
-			Return Me._checker IsNot Nothing
-		End Get
-	End Property
-
 	''' <summary>
 	''' Gives the editor the spell checker whose dictionaries the main window has set, or takes it
 	''' away (Nothing): without one, Check does nothing.

@@ -80,13 +80,6 @@ Friend Class TaskPaneScheduler
 		End Set
 	End Property
 
-	''' <summary>The zoom step: each step in makes the text a quarter larger, each step out smaller.</summary>
-	Public ReadOnly Property ZoomLevel As Integer
-		Get
-			Return Me._zoom
-		End Get
-	End Property
-
 	''' <summary>The tasks the calendar places on their days.</summary>
 	Public Property Tasks As IEnumerable(Of TaskItem2)
 		Get

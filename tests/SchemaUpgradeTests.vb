@@ -169,15 +169,21 @@ Public Class SchemaUpgradeTests
 		End Using
 	End Sub
 
+	''' <summary>
+	''' The step from 146 creates two tables, then fails on purpose at the first column it adds to
+	''' table 632, which this file lacks: the runner undoes the step whole.
+	''' </summary>
 	<Fact>
 	Public Sub FailingStepLeavesTheFileAtItsOldVersion()
-		Dim written As Dictionary(Of String, Object) = Me.WriteVersion147(False)
+		Using connection As VistaDBConnection = VistaDBConnection.CreateDatabase(Me._fileName)
+			connection.DatabaseVersion = 146
+		End Using
 
-		Xunit.Assert.ThrowsAny(Of Exception)(Function() SchemaUpgradeRunner.Upgrade(Me._fileName, New MigrationLog()))
+		Xunit.Assert.Throws(Of DatabaseException)(Function() SchemaUpgradeRunner.Upgrade(Me._fileName, New MigrationLog()))
 
 		Using connection As VistaDBConnection = VistaDBConnection.OpenDatabase(Me._fileName)
-			Xunit.Assert.Equal(147, connection.DatabaseVersion)
-			Xunit.Assert.Equal(written, Me.Rows(connection, StringTable.a(4192)).Single())
+			Xunit.Assert.Equal(146, connection.DatabaseVersion)
+			Xunit.Assert.Empty(connection.GetTableNames())
 		End Using
 	End Sub
 

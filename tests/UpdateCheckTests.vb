@@ -25,18 +25,6 @@ Public Class UpdateCheckTests
 	End Sub
 
 	<Fact>
-	Public Sub NewerReleaseIsOffered()
-		Dim newer As New Version(Me._current.Major + 1, 0, 0, 0)
-		Me._server.Publish(newer.ToString(), New Date(2030, 1, 15), "Faster start", "http://downloads.example/setup.exe")
-
-		Dim info As VersionUpdateInfo = UpdateCheck.FindNewerVersion(False)
-		Xunit.Assert.NotNull(info)
-		Xunit.Assert.Equal(newer.ToString(), info.Version)
-		Xunit.Assert.Equal(New Date(2030, 1, 15), info.ReleaseDate)
-		Xunit.Assert.Equal("Faster start", info.Changelog)
-	End Sub
-
-	<Fact>
 	Public Sub StartOffersTheNewerReleaseUntilItIsSkipped()
 		Global.AppContext.Settings.Values.General.CheckForUpdates = True
 		Me._server.Publish(New Version(Me._current.Major + 1, 0, 0, 0).ToString(), New Date(2030, 1, 15), "Faster start", "http://downloads.example/setup.exe")

@@ -34,7 +34,7 @@ Namespace Servers
 			Directory.CreateDirectory(folder)
 			Dim portPath As String = Path.Combine(folder, PortFile)
 			If port = 0 AndAlso File.Exists(portPath) AndAlso Integer.TryParse(File.ReadAllText(portPath).Trim(), port) AndAlso Not IsFree(port) Then port = 0
-			If port = 0 Then port = FreePort()
+			If port = 0 Then port = StandInServer.FreePort()
 			Me._port = port
 			Me._listener = New TcpListener(IPAddress.Loopback, port)
 			File.WriteAllText(portPath, port.ToString(Globalization.CultureInfo.InvariantCulture))
@@ -174,17 +174,6 @@ Namespace Servers
 				Return True
 			Catch ex As SocketException
 				Return False
-			Finally
-				probe.Stop()
-			End Try
-		End Function
-
-		''' <summary>Returns a port on the loopback address that nothing listens on now.</summary>
-		Private Shared Function FreePort() As Integer
-			Dim probe As New TcpListener(IPAddress.Loopback, 0)
-			probe.Start()
-			Try
-				Return CType(probe.LocalEndpoint, IPEndPoint).Port
 			Finally
 				probe.Stop()
 			End Try

@@ -138,7 +138,7 @@ Namespace Servers
 		End Function
 
 		''' <summary>Returns a port on the loopback address that nothing listens on now.</summary>
-		Private Shared Function FreePort() As Integer
+		Friend Shared Function FreePort() As Integer
 			Dim probe As New TcpListener(IPAddress.Loopback, 0)
 			probe.Start()
 			Try

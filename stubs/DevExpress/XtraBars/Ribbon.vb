@@ -329,7 +329,7 @@ Namespace DevExpress.XtraBars.Ribbon
 			Me._posted = True
 			Me.BeginInvoke(New MethodInvoker(Sub()
 				Me._posted = False
-				If Me._dirty Then Me.Rebuild()
+				If Me._dirty AndAlso Not Me.IsDisposed Then Me.Rebuild()
 			End Sub))
 		End Sub
 
