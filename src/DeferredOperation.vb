@@ -1,8 +1,8 @@
 ''' <summary>
 ''' The deletion of some records of a store, made when the operation runs: the records that refer
-''' to them in the other tables of the database get the replacement key instead (or none), then
-''' the records go to the trash (or are deleted for good where the store keeps no trash) and the
-''' store stores them and reports the change.
+''' to them in the other tables of the database (and the links of tasks to deleted contacts) get
+''' the replacement key instead (or none), then the records go to the trash (or are deleted for
+''' good where the store keeps no trash) and the store stores them and reports the change.
 ''' </summary>
 Friend NotInheritable Class DeferredOperation(Of T0 As EntityBase)
 	Implements IChangeOperation
@@ -36,6 +36,7 @@ Friend NotInheritable Class DeferredOperation(Of T0 As EntityBase)
 		Dim table As PositionedTableBase(Of T0) = Me._store.DbTable
 		Dim items As IList(Of T0) = Me._store.GetByIds(Me._ids)
 		Me.ReplaceReferences(table)
+		If table.Name = ContactsTable.TableName Then Me.ReplaceContactLinks()
 		Dim trash As Boolean = Me._store.NonPermanentDeletion AndAlso table.TrashedColumn IsNot Nothing
 		For Each item As T0 In items
 			If trash Then
@@ -67,6 +68,25 @@ Friend NotInheritable Class DeferredOperation(Of T0 As EntityBase)
 				Next
 				If 0 < changed.Count Then records.AddRange(changed)
 			Next
+		Next
+	End Sub
+
+	''' <summary>
+	''' Points the links between tasks and the deleted contacts (a table of their own, with no
+	''' foreign key) at the replacement, or drops them when there is none.
+	''' </summary>
+	Private Sub ReplaceContactLinks()
+		Dim connection As VistaDB.Provider.VistaDBConnection = DataAccess.DbManager.Handle.Provider.Connection.Connection
+		If connection Is Nothing OrElse Not connection.TableExists(StringTable.GetString(3382)) Then Return
+		Dim table As String = VistaDB.Provider.VistaDBConnection.QuoteName(StringTable.GetString(3382))
+		Dim contactColumn As String = VistaDB.Provider.VistaDBConnection.QuoteName(StringTable.GetString(3423))
+		Dim change As String = If(Me._replacement.HasValue, "UPDATE " & table & " SET " & contactColumn & " = @replacement", "DELETE FROM " & table)
+		For Each id As Guid In Me._ids
+			Using command As VistaDB.Provider.VistaDBCommand = connection.CreateCommand(change & " WHERE " & contactColumn & " = @contact")
+				command.AddParameter("@contact", id, VistaDB.VistaDBType.UniqueIdentifier)
+				If Me._replacement.HasValue Then command.AddParameter("@replacement", Me._replacement.Value, VistaDB.VistaDBType.UniqueIdentifier)
+				command.ExecuteNonQuery()
+			End Using
 		Next
 	End Sub
 

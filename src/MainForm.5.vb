@@ -514,7 +514,10 @@ Partial Friend Class MainForm
 
     Friend Sub ResetTreeView()
 
+        ' Emptying the tree collapses its nodes: no expanded state of theirs is stored meanwhile.
+        Me._isTreeLoading = True
         uxTreeView.l(Nothing)
+        Me._isTreeLoading = False
 
     End Sub
 

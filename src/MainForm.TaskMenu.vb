@@ -259,7 +259,9 @@ Partial Friend Class MainForm
 			If done Then
 				Dim recurrence As RecurrenceEntity = Me.ActiveRecurrence(task.Guid)
 				If recurrence IsNot Nothing Then
-					Dim nextDate As Date? = presenter.NextOccurrence(recurrence, now)
+					' After the later of now and the due date; a due date with no time of day stands for its whole day.
+					Dim dueBy As Date? = If(task.DueDate.HasValue AndAlso task.DueDate.Value.TimeOfDay = TimeSpan.Zero, task.DueDate.Value.AddDays(1).AddTicks(-1), task.DueDate)
+					Dim nextDate As Date? = presenter.NextOccurrence(recurrence, If(dueBy.HasValue AndAlso dueBy.Value > now, dueBy.Value, now))
 					If nextDate.HasValue Then
 						If task.DueDate.HasValue AndAlso task.StartDate.HasValue Then task.StartDate = task.StartDate.Value.Add(nextDate.Value - task.DueDate.Value)
 						task.DueDate = nextDate

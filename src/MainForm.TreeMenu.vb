@@ -264,6 +264,16 @@ Partial Friend Class MainForm
 		Me.uxTreeView.tvTree.ExpandAll()
 	End Sub
 
+	''' <summary>Stores an item the user expanded or collapsed, so the tree shows it the same way at the next start.</summary>
+	Private Sub OnTreeNodeExpandedChanged(ByVal sender As Object, ByVal e As TreeViewEventArgs)
+		If Me._isTreeLoading OrElse Not TypeOf e.Node.Tag Is Guid Then Return
+		Dim item As TreeItem = DataModels.ModelTree.FindById(DirectCast(e.Node.Tag, Guid))
+		If item Is Nothing OrElse item.Expanded = e.Node.IsExpanded Then Return
+		item.Expanded = e.Node.IsExpanded
+		' Written without a change report: expanding is no step of the undo list.
+		DataModels.ModelTree.BuildChangeSet({item}, TaskStateFlags.None)
+	End Sub
+
 	''' <summary>Opens the options, where the tree's font, colours and icons are set.</summary>
 	Private Sub OnCustomizeTree(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Me.fileMenuOptionsDialogClick(sender, e)
@@ -367,8 +377,12 @@ Partial Friend Class MainForm
 		Dim tree As TreeView = Me.uxTreeView.tvTree
 		RemoveHandler tree.AfterSelect, AddressOf Me.OnTreeNodeSelected
 		RemoveHandler tree.AfterLabelEdit, AddressOf Me.OnTreeNodeRenamed
+		RemoveHandler tree.AfterExpand, AddressOf Me.OnTreeNodeExpandedChanged
+		RemoveHandler tree.AfterCollapse, AddressOf Me.OnTreeNodeExpandedChanged
 		AddHandler tree.AfterSelect, AddressOf Me.OnTreeNodeSelected
 		AddHandler tree.AfterLabelEdit, AddressOf Me.OnTreeNodeRenamed
+		AddHandler tree.AfterExpand, AddressOf Me.OnTreeNodeExpandedChanged
+		AddHandler tree.AfterCollapse, AddressOf Me.OnTreeNodeExpandedChanged
 		tree.LabelEdit = True
 		Me.UpdateIconSizeMenu()
 

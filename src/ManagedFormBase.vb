@@ -171,7 +171,7 @@ Friend Class ManagedFormBase
 			If editor.GetType() Is GetType(DesignerFormBase) Then
 				Dim name As String = Microsoft.VisualBasic.Interaction.InputBox("Name:", Me.Text, If(item Is Nothing, String.Empty, CStr(item.Name)))
 				If String.IsNullOrWhiteSpace(name) Then Return
-				If item Is Nothing Then item = Me.mKupaTagova.DbTable.CreateItem()
+				If item Is Nothing Then item = Me.mKupaTagova.DbTable.CreateEntity()
 				item.Name = name.Trim()
 				Me.mKupaTagova.ApplyToItem(item, 0)
 			Else

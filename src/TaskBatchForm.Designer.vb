@@ -129,7 +129,7 @@ Partial Class TaskBatchForm
         '
         Me.btnOK.Appearance.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnOK.Appearance.Options.UseFont = True
-        Me.btnOK.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.btnOK.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnOK.AutoSize = True
         Me.btnOK.Location = New System.Drawing.Point(0, 8)
         Me.btnOK.Margin = New System.Windows.Forms.Padding(0, 8, 8, 0)

@@ -200,12 +200,13 @@ Partial Friend Class TaskBatchForm
     Private Sub AddItems() Handles btnOK.Click
         If Me.ItemData.Length = 0 Then
             MessageService.ForWindow(Me).ShowInfo(StringTable.a(242443), Nothing)
-            ' btnOK closes the form with OK on click, so setting None here keeps the dialog open.
+            ' btnOK has no DialogResult of its own: only an add that succeeds closes the dialog (OK).
             Me.DialogResult = Windows.Forms.DialogResult.None
             Exit Sub
         End If
         ' A failed add also keeps the dialog open, so the typed text is not lost.
         If DataModels.ModelTasks.AddTasks(Me, ItemTreeGuid, Me.ItemData.Length) = False Then Me.DialogResult = Windows.Forms.DialogResult.None : Exit Sub
+        Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 
     Private Sub txt_reminderdatetime_dragdrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtTasks.DragDrop
@@ -294,9 +295,9 @@ Partial Friend Class TaskBatchForm
     Public ReadOnly Property ItemData As IItemRelation()
         Get
             Dim mce As New List(Of IItemRelation)
-            ' Only CR+LF ends a line. Blank or whitespace-only lines are skipped, and kept lines
+            ' CR LF, LF or CR ends a line. Blank or whitespace-only lines are skipped, and kept lines
             ' are not trimmed. For example, "a" CR LF CR LF " b" gives two items, "a" and " b".
-            Dim Lines() As String = txtTasks.Text.Split(New String() {ControlChars.NewLine}, StringSplitOptions.None)
+            Dim Lines() As String = txtTasks.Text.Split(New String() {ControlChars.NewLine, ControlChars.Lf, ControlChars.Cr}, StringSplitOptions.None)
             For Each sline As String In Lines
                 Dim mycmd As IItemRelation
                 If sline.Trim = "" Then

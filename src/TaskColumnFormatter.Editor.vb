@@ -29,6 +29,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 				If treeId.HasValue AndAlso Not Nullable.Equals(task.TreeGuid, treeId) Then
 					task.TreeGuid = treeId.Value
 					task.ParentGuid = Nothing
+					task.Position = Integer.MaxValue
 				End If
 				task.ChangeDate = Date.Now
 				Me.ApplyToItem(task, TaskStateFlags.None)

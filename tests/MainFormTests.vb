@@ -338,4 +338,94 @@ Public Class MainFormTests
 		Xunit.Assert.Equal(parent.Guid, added.ParentGuid.Value)
 	End Sub
 
+	<Fact>
+	Public Sub QuickAddDialogStaysOpenOnAnEmptyNameUntilOneIsTyped()
+		Me.OpenWithTasks()
+		Dim stage As Integer = 0
+		Using timer As New Timer() With {.Interval = 200}
+			AddHandler timer.Tick, Sub()
+									   Dim dialog As QuickAddDialog = Application.OpenForms.OfType(Of QuickAddDialog)().FirstOrDefault()
+									   Dim message As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(form As Form) form.Visible AndAlso form IsNot dialog AndAlso form IsNot Me._form)
+									   If stage = 0 AndAlso dialog IsNot Nothing Then
+										   stage = 1
+										   dialog.BeginInvoke(New Action(AddressOf dialog.btnOK.PerformClick))
+									   ElseIf stage = 1 AndAlso message IsNot Nothing Then
+										   stage = 2
+										   message.Close()
+									   ElseIf stage = 2 AndAlso dialog IsNot Nothing AndAlso message Is Nothing Then
+										   stage = 3
+										   dialog.txtTasks.Text = "book room"
+										   dialog.BeginInvoke(New Action(AddressOf dialog.btnOK.PerformClick))
+									   End If
+								   End Sub
+			timer.Start()
+			Me._form.btnAddTask.PerformClick()
+		End Using
+		Xunit.Assert.Equal(3, stage)
+		Xunit.Assert.Equal("book room", DataModels.ModelTasks.Find().Single().Name)
+	End Sub
+
+	<Fact>
+	Public Sub ListExpandedInTheTreeIsShownExpandedAfterReopening()
+		DataAccess.DbManager.Create(IO.Path.Combine(Me._folder, "main.vdb"))
+		Application.DoEvents()
+		Me._form.ActionsToDoListMenu(MainForm.eToDoListMenuAction.AddSubToDoList).Controls(0).PerformClick()
+		Dim parent As TreeNode = Me._form.uxTreeView.tvTree.Nodes(0)
+		parent.Collapse()
+		parent.Expand()
+		Dim path As String = DataAccess.DbManager.Handle.ConnectionInfo.DatabasePath
+		DataAccess.DbManager.Close()
+		DataAccess.DbManager.Open(path)
+		Application.DoEvents()
+		Xunit.Assert.True(Me._form.uxTreeView.tvTree.Nodes(0).IsExpanded)
+	End Sub
+
+	<Fact>
+	Public Sub ContactAddedInManageContactsIsStored()
+		DataAccess.DbManager.Create(IO.Path.Combine(Me._folder, "main.vdb"))
+		Dim stage As Integer = 0
+		Using timer As New Timer() With {.Interval = 200}
+			AddHandler timer.Tick, Sub()
+									   Dim dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(form As Form) form.Modal)
+									   If stage = 0 AndAlso TypeOf dialog Is ListManagementForm Then
+										   stage = 1
+										   dialog.BeginInvoke(New Action(AddressOf DirectCast(dialog.Controls.Find("btnAdd", True)(0), Button).PerformClick))
+									   ElseIf stage = 1 AndAlso dialog IsNot Nothing AndAlso Not TypeOf dialog Is ListManagementForm Then
+										   stage = 2
+										   AllControls(dialog).OfType(Of TextBox)().First().Text = "Ann"
+										   dialog.DialogResult = DialogResult.OK
+									   ElseIf stage = 2 AndAlso dialog IsNot Nothing Then
+										   dialog.Close()
+									   End If
+								   End Sub
+			timer.Start()
+			' Lite has no Manage Contacts item: the dialog is shown as its handler (ManageValues) shows it.
+			Using manager As New ListManagementForm()
+				manager.ShowContacts(Me._form)
+			End Using
+		End Using
+		Xunit.Assert.Equal("Ann", DataModels.ModelContacts.a().Single().Name)
+	End Sub
+
+	<Fact>
+	Public Sub DeletedContactsTasksGoToTheReplacementChosen()
+		Dim task As TaskItem2 = Me.OpenWithTasks("call").Single()
+		Dim contacts As New List(Of ContactInfo)()
+		For Each name As String In {"Ann", "Bob"}
+			Dim contact As ContactInfo = DataAccess.DbManager.Handle.Contacts.CreateEntity()
+			contact.Name = name
+			DataModels.ModelContacts.ApplyToItem(contact, TaskStateFlags.None)
+			contacts.Add(contact)
+		Next
+		Using editor As New TaskEditorForm()
+			DataModels.ModelTasks.ip(DataModels.ModelTasks.GetById(task.Guid), editor)
+			Dim choice As ComboBox = editor.uiTaskEditor.Controls(0).Controls.OfType(Of ComboBox)().Single(Function(list) list.Items.OfType(Of BarItemTag)().Any(Function(tag) Nullable.Equals(tag.Id, contacts(0).Guid)))
+			choice.SelectedItem = choice.Items.OfType(Of BarItemTag)().Single(Function(tag) Nullable.Equals(tag.Id, contacts(0).Guid))
+			DataModels.ModelTasks.ff(editor, editor.TreeId)
+		End Using
+		' What the delete button of Manage Contacts does with the replacement chosen in its dialog.
+		DataModels.ModelContacts.DeleteItems({contacts(0).Guid}, contacts(1).Guid)
+		Xunit.Assert.Equal(contacts(1).Guid, DataModels.ModelTasksContacts.a(task.Guid).Single().Guid)
+	End Sub
+
 End Class

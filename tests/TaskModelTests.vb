@@ -1,7 +1,8 @@
 ''' <summary>
-''' The task model of an open database: the batch dialog adds one task per line that is not blank,
-''' moving or indenting a task keeps the order of the list's tree, the export writes each task once
-''' in tree order, and a task edited in the task editor keeps its fields after a reload.
+''' The task model of an open database: the batch dialog adds one task per line that is not blank
+''' (whatever ends the line), moving or indenting a task keeps the order of the list's tree, the
+''' export writes each task once in tree order, a task edited in the task editor keeps its fields
+''' after a reload, and one moved to another list there goes to its end.
 ''' </summary>
 Public Class TaskModelTests
 	Implements IDisposable
@@ -28,7 +29,7 @@ Public Class TaskModelTests
 	<Fact>
 	Public Sub BatchDialogAddsOneTaskPerLine()
 		Using form As New TaskBatchForm()
-			form.SetTasksText("write" & vbCrLf & vbCrLf & "  " & vbCrLf & " read" & vbCrLf & "call")
+			form.SetTasksText("write" & vbCrLf & vbCrLf & "  " & vbCrLf & " read" & vbLf & "call")
 			Xunit.Assert.True(DataModels.ModelTasks.AddTasks(form, Me._list, form.ItemData.Length))
 		End Using
 		Xunit.Assert.Equal({"write", " read", "call"}, Me.Names())
@@ -112,6 +113,25 @@ Public Class TaskModelTests
 		Xunit.Assert.Equal(priority, stored.PriorityGuid)
 		Xunit.Assert.Equal(40, stored.PercentDone)
 		Xunit.Assert.Equal(TimeSpan.FromMinutes(90), stored.TimeEstimate)
+	End Sub
+
+	<Fact>
+	Public Sub TaskMovedToAnotherListInTheEditorGoesToItsEnd()
+		Dim moved As TaskItem2 = Me.AddTask("move me", Nothing)
+		Dim other As TreeItem = DataAccess.DbManager.Handle.Tree.CreateItem()
+		other.Name = "other"
+		DataModels.ModelTree.ApplyToItem(other, TaskStateFlags.None)
+		For Each name As String In {"first", "second"}
+			Dim task As TaskItem2 = DataAccess.DbManager.Handle.Tasks.CreateItem()
+			task.TreeGuid = other.Guid
+			task.Name = name
+			DataModels.ModelTasks.ApplyToItem(task, TaskStateFlags.None)
+		Next
+		Using editor As New TaskEditorForm()
+			DataModels.ModelTasks.ip(DataModels.ModelTasks.GetById(moved.Guid), editor)
+			DataModels.ModelTasks.ff(editor, other.Guid)
+		End Using
+		Xunit.Assert.Equal({"first", "second", "move me"}, DataModels.ModelTasks.ch(other.Guid, Nothing, Nothing, Nothing, True, True).Select(Function(task) task.Name).ToArray())
 	End Sub
 
 End Class

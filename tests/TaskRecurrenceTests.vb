@@ -4,8 +4,8 @@ Imports Tellenia.Stdlw.Recurrences
 ''' <summary>
 ''' A task's recurrence edited on the task editor's Recurrence tab: it is stored with the task,
 ''' shows again after the database is reopened, gives the task its next due date when the task is
-''' marked done in the main window, and is gone once its pattern is removed or the main window's
-''' quick edit disables it.
+''' marked done in the main window (after its due day when that is still to come), and is gone
+''' once its pattern is removed or the main window's quick edit disables it.
 ''' </summary>
 Public Class TaskRecurrenceTests
 	Implements IDisposable
@@ -109,6 +109,19 @@ Public Class TaskRecurrenceTests
 		Me._form.uiTaskPane.barBtnMultiDisableRecurrence.PerformClick()
 		Xunit.Assert.Null(DataModels.ModelRecurrences.OfTask(selected))
 		Xunit.Assert.NotNull(DataModels.ModelRecurrences.OfTask(tasks.Single(Function(task As TaskItem2) task.Guid <> selected).Guid))
+	End Sub
+
+	<Fact>
+	Public Sub TaskDueOnALaterDayMovesOnFromThatDayWhenDone()
+		Dim task As TaskItem2 = Me.AddTask()
+		task.DueDate = Date.Today.AddDays(7)
+		DataModels.ModelTasks.ApplyToItem(task, TaskStateFlags.None)
+		Edit(task.Guid, Sub(recurrence As RecurrenceEditor) recurrence.Pattern = RecurrenceFrequency.Daily)
+		Application.DoEvents()
+		Me._form.uiTaskPane.Grid.Items(0).Selected = True
+		Application.DoEvents()
+		Me._form.btnMarkTaskDone.PerformClick()
+		Xunit.Assert.Equal(Date.Today.AddDays(8), DataModels.ModelTasks.GetById(task.Guid).DueDate.Value.Date)
 	End Sub
 
 End Class
