@@ -1,6 +1,6 @@
 ''' <summary>
-''' What the program remembers about itself: when it first started and what the update check
-''' shows. Reached as AppContext.Settings.General.
+''' What the program remembers about itself: when it first started, what the update check shows
+''' and the database opened last. Reached as AppContext.Settings.General.
 ''' </summary>
 Friend Class GeneralSettings
 	Inherits SettingsBase2
@@ -40,6 +40,19 @@ Friend Class GeneralSettings
 		End Get
 		Set(ByVal value As String)
 			Me.WriteValue(Of String)("General.SkipVersion", value)
+		End Set
+	End Property
+
+	''' <summary>
+	''' The database file opened last (kept as each one opens): the File menu's recent database opens
+	''' it.
+	''' </summary>
+	Public Property LastDatabase As String
+		Get
+			Return Me.ReadValue(Of String)("General.LastDatabase", String.Empty)
+		End Get
+		Set(ByVal value As String)
+			Me.WriteValue(Of String)("General.LastDatabase", value)
 		End Set
 	End Property
 

@@ -21,8 +21,7 @@ Partial Friend Class MainForm
 #Region " Default database "
 
 	''' <summary>
-	''' The database the program opens at its start (the options' default database); the File
-	''' menu's recent database opens it too.
+	''' The database the program opens at its start (the options' default database).
 	''' </summary>
 	Public Property DefaultDatabase As String
 		Get
@@ -118,7 +117,7 @@ Partial Friend Class MainForm
 
 	''' <summary>
 	''' Opens a recently used database: the path the clicked item carries (its tag), or else the
-	''' default database.
+	''' database opened last.
 	''' </summary>
 	Private Sub fileMenuOpenRecentDatabaseClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Dim fileName As String = Nothing
@@ -130,7 +129,7 @@ Partial Friend Class MainForm
 				fileName = DirectCast(item.Tag, BarItemTag).Name
 			End If
 		End If
-		If String.IsNullOrEmpty(fileName) Then fileName = Me.DefaultDatabase
+		If String.IsNullOrEmpty(fileName) Then fileName = AppContext.Settings.General.LastDatabase
 		If String.IsNullOrEmpty(fileName) OrElse Not File.Exists(fileName) Then
 			MessageService.a(Me).f("The database file is not there: " & fileName, Nothing)
 			Return
@@ -149,13 +148,65 @@ Partial Friend Class MainForm
 		If DataAccess.DbManager.IsRepositoryOpen Then Me.ShowOpenedDatabase() Else Me.ShowNoDatabase(Nothing)
 	End Sub
 
-	''' <summary>Opens the database file (upgrading an older one first) and shows it.</summary>
+	''' <summary>
+	''' Opens the database file (upgrading an older one first: UpgradeDatabaseFile) and shows it; when
+	''' the upgrade is cancelled the database open before stays open.
+	''' </summary>
 	Private Sub OpenDatabaseFile(ByVal fileName As String)
 		If DataAccess.DbManager.IsRepositoryOpen AndAlso String.Equals(Path.GetFullPath(fileName), Path.GetFullPath(DataAccess.DbManager.Handle.ConnectionInfo.DatabasePath), StringComparison.OrdinalIgnoreCase) Then
 			Me.ShowOpenedDatabase()
 			Return
 		End If
-		Me.RunDatabaseCommand(Sub() DataAccess.DbManager.Open(fileName))
+		Me.RunDatabaseCommand(Sub() If Me.UpgradeDatabaseFile(fileName) Then DataAccess.DbManager.Open(fileName))
+	End Sub
+
+	''' <summary>
+	''' Brings an older database file to the newest version while the loading dialog shows its steps
+	''' and offers Cancel; False when cancelled, the file then at the version of the last step done.
+	''' A file at the newest version has nothing to do; one at version 0 is left to Open, which refuses it.
+	''' </summary>
+	Private Function UpgradeDatabaseFile(ByVal fileName As String) As Boolean
+		Dim reached As SchemaVersion
+		Using connection As VistaDB.Provider.VistaDBConnection = VistaDB.Provider.VistaDBConnection.OpenDatabase(fileName)
+			reached = New SchemaEditor(connection).StoredVersion
+		End Using
+		If reached.Number = 0 OrElse reached >= SchemaUpgradeRunner.NewestVersion Then Return True
+		Me.RunWithLoadingDialog("Upgrading the database", LoadingMode.WithTitle, True,
+			Sub(dialog) reached = SchemaUpgradeRunner.Upgrade(fileName, New MigrationLog(), dialog.Progress, dialog.CancelToken))
+		If reached >= SchemaUpgradeRunner.NewestVersion Then Return True
+		MessageService.a(Me).f("The upgrade was cancelled: the database stays at version " & reached.ToString() & " and was not opened.", Nothing)
+		Return False
+	End Function
+
+	''' <summary>
+	''' Runs long work while the loading dialog shows over the window: on a worker thread when
+	''' inBackground (the dialog then shows the progress the work reports and takes its Cancel), else
+	''' on this thread once the dialog shows (work that changes what the window shows). What the work
+	''' throws is thrown on here once the dialog has closed.
+	''' </summary>
+	Private Sub RunWithLoadingDialog(ByVal title As String, ByVal mode As LoadingMode, ByVal inBackground As Boolean, ByVal work As Action(Of LoadingDialog))
+		Dim failure As Runtime.ExceptionServices.ExceptionDispatchInfo = Nothing
+		Using dialog As LoadingDialog = LoadingDialog.Create(mode, Sub(created) DirectCast(created, LoadingDialog).Title = title)
+			Dim run As Action = Sub()
+									Try
+										work(dialog)
+									Catch ex As Exception
+										failure = Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex)
+									Finally
+										dialog.BeginInvoke(New Action(AddressOf dialog.CloseFromCode))
+									End Try
+								End Sub
+			dialog.ShowWithCallback(Me, Sub()
+											If inBackground Then
+												Task.Run(run)
+											Else
+												' Work on this thread keeps it till it ends: the dialog is drawn first.
+												Application.DoEvents()
+												run()
+											End If
+										End Sub)
+		End Using
+		If failure IsNot Nothing Then failure.Throw()
 	End Sub
 
 	''' <summary>
@@ -282,7 +333,7 @@ Partial Friend Class MainForm
 	''' <summary>
 	''' Deploys the program with the open database to a removable drive (or any folder the user
 	''' picks): the program's folder and a copy of the database go to a folder named after the
-	''' program.
+	''' program, while the loading dialog shows.
 	''' </summary>
 	Private Sub fileMenuDeployToUsbClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Dim source As String = Me.OpenDatabasePath()
@@ -295,15 +346,15 @@ Partial Friend Class MainForm
 			folder = Path.Combine(dialog.SelectedPath, Application.ProductName)
 		End Using
 
-		ListRefresher.DoWaitCursor(False)
 		Try
-			CopyFolder(Application.StartupPath, folder)
-			File.Copy(source, Path.Combine(folder, Path.GetFileName(source)), True)
+			Me.RunWithLoadingDialog("Deploying to " & folder, LoadingMode.Default2, True,
+				Sub(dialog)
+					CopyFolder(Application.StartupPath, folder)
+					File.Copy(source, Path.Combine(folder, Path.GetFileName(source)), True)
+				End Sub)
 			MessageService.a(Me).a("The program and the database were deployed to " & folder, Nothing)
 		Catch ex As Exception When TypeOf ex Is IOException OrElse TypeOf ex Is UnauthorizedAccessException
 			MessageService.a(Me).g("The program could not be deployed.", ex.Message, Nothing)
-		Finally
-			ListRefresher.DoNormalCursor()
 		End Try
 	End Sub
 
@@ -410,7 +461,8 @@ Partial Friend Class MainForm
 	''' <summary>
 	''' Reads the records of a CSV file (CsvReader) and adds a task per record to the selected
 	''' to-do list (or the default list for new tasks): its first field is the task's name, a
-	''' record whose first field is empty is skipped. The tasks are one step of the undo list.
+	''' record whose first field is empty is skipped. The tasks are one step of the undo list, added
+	''' while the loading dialog shows.
 	''' </summary>
 	Private Sub ImportCsvRecords(ByVal fileName As String)
 		Dim records As List(Of List(Of String)) = CsvReader.ReadCsvRecords(Nothing, fileName, New String() {","}, True, New String() {"#"}, False)
@@ -439,7 +491,7 @@ Partial Friend Class MainForm
 			MessageService.a(Me).f("The file holds no tasks.", Nothing)
 			Return
 		End If
-		DataModels.ModelManager.Run(New ModelOperation(Sub() DataModels.ModelTasks.ApplyToItems(tasks, TaskStateFlags.None)))
+		Me.RunWithLoadingDialog("Importing " & Path.GetFileName(fileName), LoadingMode.Default2, False, Sub(dialog) DataModels.ModelManager.Run(New ModelOperation(Sub() DataModels.ModelTasks.ApplyToItems(tasks, TaskStateFlags.None))))
 		Me.RefreshContent()
 		MessageService.a(Me).a(tasks.Count.ToString(Globalization.CultureInfo.CurrentCulture) & " tasks were imported.", Nothing)
 	End Sub

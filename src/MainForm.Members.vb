@@ -399,7 +399,7 @@ Partial Friend Class MainForm
 		End Try
 	End Sub
 
-	''' <summary>A database was opened: the attachments of its tasks can be shown, and the window shows the database.</summary>
+	''' <summary>A database was opened: the attachments of its tasks can be shown, it is kept as the database opened last, and the window shows it.</summary>
 	Private Sub OnDatabaseOpened(ByVal sender As Object, ByVal e As EventArgs)
 		If Me.IsDisposingOrDisposed Then Return
 		If Me.attachmentsHelper IsNot Nothing Then Me.attachmentsHelper.Dispose()
@@ -407,6 +407,7 @@ Partial Friend Class MainForm
 		AddHandler Me.attachmentsHelper.ListChanged, AddressOf Me.OnAttachmentListChanged
 		AddHandler Me.attachmentsHelper.ListChanged, AddressOf Me.OnAttachmentsShown
 		If String.IsNullOrEmpty(Me.DefaultDatabase) Then Me.DefaultDatabase = DataAccess.DbManager.Handle.ConnectionInfo.DatabasePath
+		AppContext.Settings.General.LastDatabase = DataAccess.DbManager.Handle.ConnectionInfo.DatabasePath
 		Me.ShowOpenedDatabase()
 	End Sub
 

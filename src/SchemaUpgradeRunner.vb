@@ -5,8 +5,9 @@ Imports VistaDB.Provider
 ''' Brings a database file to the newest schema version. It reads the version stored in the file
 ''' and applies every upgrade step from there to the newest, each in a transaction of its own that
 ''' also stores the step's VersionTo: a step that fails is undone whole and leaves the file at the
-''' version before it. A new file (version 0) is built in one step by the step whose constructor
-''' takes the version to build (TaskSchemaUpgrade), with its seed rows.
+''' version before it; a cancelled upgrade stops between two steps, at the version of the last one
+''' done. A new file (version 0) is built in one step by the step whose constructor takes the version
+''' to build (TaskSchemaUpgrade), with its seed rows; an existing file that holds no version is refused.
 ''' </summary>
 Friend NotInheritable Class SchemaUpgradeRunner
 
@@ -48,15 +49,23 @@ Friend NotInheritable Class SchemaUpgradeRunner
 		End Using
 	End Sub
 
-	''' <summary>Upgrades an existing database file to the newest version; returns that version.</summary>
-	Public Shared Function Upgrade(ByVal fileName As String, ByVal log As IMigrationLog) As SchemaVersion
+	''' <summary>
+	''' Upgrades an existing database file to the newest version; returns the version reached. A file
+	''' that holds no version (0), such as another program's database, is refused unchanged.
+	''' </summary>
+	Public Shared Function Upgrade(ByVal fileName As String, ByVal log As IMigrationLog, Optional ByVal progress As IProgress(Of ProgressUpdate) = Nothing, Optional ByVal cancel As Threading.CancellationToken = Nothing) As SchemaVersion
 		Using connection As VistaDBConnection = VistaDBConnection.OpenDatabase(fileName)
-			Return Upgrade(connection, log)
+			If New SchemaEditor(connection).StoredVersion.Number = 0 Then Throw New DatabaseException("The file holds no database of this program: " & fileName)
+			Return Upgrade(connection, log, progress, cancel)
 		End Using
 	End Function
 
-	''' <summary>Upgrades an open database file to the newest version; returns that version.</summary>
-	Public Shared Function Upgrade(ByVal connection As VistaDBConnection, ByVal log As IMigrationLog) As SchemaVersion
+	''' <summary>
+	''' Upgrades an open database file to the newest version; returns the version reached. Each step is
+	''' reported to the progress before it runs (the share of the steps done); once the cancel is
+	''' requested no further step starts.
+	''' </summary>
+	Public Shared Function Upgrade(ByVal connection As VistaDBConnection, ByVal log As IMigrationLog, Optional ByVal progress As IProgress(Of ProgressUpdate) = Nothing, Optional ByVal cancel As Threading.CancellationToken = Nothing) As SchemaVersion
 		ArgumentGuard.c(connection, "connection")
 		ArgumentGuard.c(log, "log")
 		Dim editor As New SchemaEditor(connection)
@@ -65,8 +74,11 @@ Friend NotInheritable Class SchemaUpgradeRunner
 		If current > newest Then
 			Throw New InvalidOperationException(String.Format(Globalization.CultureInfo.InvariantCulture, "The database is at version {0}, newer than this program's {1}.", current, newest))
 		End If
-		While current < newest
+		Dim start As SchemaVersion = current
+		While current < newest AndAlso Not cancel.IsCancellationRequested
 			Dim upgradeStep As UpgradeStep = FindStep(current, newest)
+			If progress IsNot Nothing Then progress.Report(New ProgressUpdate() With {.Message = String.Format(Globalization.CultureInfo.CurrentCulture, "Version {0} to {1}", upgradeStep.VersionFrom, upgradeStep.VersionTo),
+				.ProgressKind = ProgressMode.Continuous2, .ProgressAmount = (current.Number - start.Number) / (newest.Number - start.Number)})
 			RunStep(editor, upgradeStep, log)
 			current = editor.StoredVersion
 		End While

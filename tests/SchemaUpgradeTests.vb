@@ -3,8 +3,9 @@ Imports VistaDB.Provider
 
 ''' <summary>
 ''' The schema upgrade runner on real database files: a new file built by TaskSchemaUpgrade, the
-''' chain of steps up to the newest version, a failing step that leaves the file as it was, and two
-''' older steps' data rewrites (DataMigrator) run on files written at their start version.
+''' chain of steps up to the newest version, a failing step that leaves the file as it was, an
+''' upgrade cancelled between steps, and two older steps' data rewrites (DataMigrator) run on files
+''' written at their start version.
 ''' </summary>
 Public Class SchemaUpgradeTests
 	Implements IDisposable
@@ -178,6 +179,30 @@ Public Class SchemaUpgradeTests
 		Using connection As VistaDBConnection = VistaDBConnection.OpenDatabase(Me._fileName)
 			Xunit.Assert.Equal(147, connection.DatabaseVersion)
 			Xunit.Assert.Equal(written, Me.Rows(connection, StringTable.a(4192)).Single())
+		End Using
+	End Sub
+
+	''' <summary>Asks to cancel as the first step is reported, as Cancel clicked in the loading dialog while it runs.</summary>
+	Private NotInheritable Class CancelAtFirstStep
+		Implements IProgress(Of ProgressUpdate)
+
+		Public ReadOnly Source As New Threading.CancellationTokenSource()
+
+		Public Sub Report(ByVal value As ProgressUpdate) Implements IProgress(Of ProgressUpdate).Report
+			Me.Source.Cancel()
+		End Sub
+
+	End Class
+
+	<Fact>
+	Public Sub UpgradeCancelledBetweenStepsKeepsTheVersionOfTheLastStepDone()
+		Me.WriteVersion147(True)
+		Dim cancel As New CancelAtFirstStep()
+
+		Xunit.Assert.Equal(148, SchemaUpgradeRunner.Upgrade(Me._fileName, New MigrationLog(), cancel, cancel.Source.Token).Number)
+
+		Using connection As VistaDBConnection = VistaDBConnection.OpenDatabase(Me._fileName)
+			Xunit.Assert.Equal(148, connection.DatabaseVersion)
 		End Using
 	End Sub
 

@@ -57,7 +57,9 @@ Namespace VistaDB.Provider
 			Me._connection = New SqliteConnection(builder.ToString())
 			Try
 				Me._connection.Open()
-				Me.Execute("CREATE TABLE IF NOT EXISTS " & QuoteName(ColumnsTable) & " (table_name TEXT NOT NULL COLLATE NOCASE, column_name TEXT NOT NULL COLLATE NOCASE, type INTEGER NOT NULL, allow_null INTEGER NOT NULL, default_value TEXT, primary_key INTEGER NOT NULL, is_identity INTEGER NOT NULL, packed INTEGER NOT NULL, max_length INTEGER NOT NULL, PRIMARY KEY (table_name, column_name))")
+				' An existing file is only read here: one that is no database fails at once, and a file
+				' another program wrote stays as it is. A new file gets the side table.
+				If mode = SqliteOpenMode.ReadWrite Then Me.Execute("SELECT count(*) FROM sqlite_master") Else Me.Execute("CREATE TABLE IF NOT EXISTS " & QuoteName(ColumnsTable) & " (table_name TEXT NOT NULL COLLATE NOCASE, column_name TEXT NOT NULL COLLATE NOCASE, type INTEGER NOT NULL, allow_null INTEGER NOT NULL, default_value TEXT, primary_key INTEGER NOT NULL, is_identity INTEGER NOT NULL, packed INTEGER NOT NULL, max_length INTEGER NOT NULL, PRIMARY KEY (table_name, column_name))")
 			Catch ex As SqliteException
 				Me._connection.Dispose()
 				Throw New VistaDBException(ex)
@@ -470,9 +472,9 @@ Namespace VistaDB.Provider
 
 	End Class
 
-	''' <summary>An error of the database engine.</summary>
+	''' <summary>An error of the database engine, a DbException as the engine's own errors are.</summary>
 	Public Class VistaDBException
-		Inherits Exception
+		Inherits Data.Common.DbException
 
 		Public Sub New(ByVal message As String)
 			MyBase.New(message)
