@@ -139,12 +139,12 @@ Partial Friend Class MainForm
 	End Sub
 
 	''' <summary>
-	''' Opens a database kept in the cloud: the storage wizard signs in and picks the storage; the
-	''' database it opens is then shown.
+	''' Opens a database kept in the cloud: the storage wizard signs in and picks the storage, a new
+	''' database file is made for it and the storage pulled into it; the database is then shown.
 	''' </summary>
 	Private Sub fileMenuOpenCloudDatabaseClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Using wizard As New StorageSetupWizard()
-			wizard.ShowDialog(Me)
+			If wizard.ShowDialog(Me) = DialogResult.OK AndAlso wizard.SelectedStorage IsNot Nothing Then Me.OpenCloudDatabase(wizard.SelectedStorage)
 		End Using
 		If DataAccess.DbManager.IsRepositoryOpen Then Me.ShowOpenedDatabase() Else Me.ShowNoDatabase(Nothing)
 	End Sub
@@ -485,13 +485,13 @@ Partial Friend Class MainForm
 	End Sub
 
 	''' <summary>
-	''' Exports to the online version: the database is taken to the cloud through the storage
-	''' wizard (account and storage).
+	''' Exports to the online version: the database is linked to the storage chosen in the storage
+	''' wizard (account and storage) and pushed to it.
 	''' </summary>
 	Private Sub fileMenuExportToStdlOnlineClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		If Me.OpenDatabasePath() Is Nothing Then Return
 		Using wizard As New StorageSetupWizard()
-			wizard.ShowDialog(Me)
+			If wizard.ShowDialog(Me) = DialogResult.OK AndAlso wizard.SelectedStorage IsNot Nothing Then Me.ExportToStorage(wizard.SelectedStorage)
 		End Using
 	End Sub
 

@@ -408,6 +408,7 @@ Partial Friend Class MainForm
 		AddHandler Me.attachmentsHelper.ListChanged, AddressOf Me.OnAttachmentsShown
 		If String.IsNullOrEmpty(Me.DefaultDatabase) Then Me.DefaultDatabase = DataAccess.DbManager.Handle.ConnectionInfo.DatabasePath
 		Me.ShowOpenedDatabase()
+		Me.SyncOpenedDatabase()
 	End Sub
 
 	''' <summary>The open database is about to close: nothing of it is shown any more, and the no-database panel comes back.</summary>

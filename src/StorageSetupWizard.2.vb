@@ -3,7 +3,7 @@ Partial Friend Class StorageSetupWizard
 
 #Region "Event handlers"
 
-  Private Sub OnWizardLoad(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub OnWizardLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
     InitializePageText(uiWizard.SelectedPage)
     FocusStepControl()
     If [Step] = WizardStep.Intro Then

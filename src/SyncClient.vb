@@ -2,7 +2,7 @@ Imports System.Net
 
 ''' <summary>
 ''' The program's side of the sync service (ServerConnection.SyncServer): the user's account, the
-''' signed-in user and the user's storages. The session token of the signed-in user is kept in
+''' signed-in user, the user's storages and their change lists (push, pull). The session token of the signed-in user is kept in
 ''' the setting Sync.Token, so the user stays signed in from one start to the next until LogOut.
 ''' Reached as AppContext3.Instance.Sync.
 ''' </summary>
@@ -94,6 +94,8 @@ Friend NotInheritable Class SyncClient
 	''' (403) throw ServerRefusedException.
 	''' </summary>
 	Public Function SignIn(ByVal email As String, ByVal password As String) As UserAccount
+		' The earlier session, if any, is ended at the service first, so none is left behind.
+		Me.LogOut()
 		Dim answer As XElement = ServerConnection.Send(ServerConnection.SyncServer, "signin", ServerConnection.Fields("email", email, "password", password))
 		SyncLock Me._lock
 			AppContext.Settings.Store.SetValue(Of String)(TokenKey, CStr(answer.Attribute("token")), False)
@@ -152,6 +154,22 @@ Friend NotInheritable Class SyncClient
 	Public Sub RequestAccess(ByVal storage As Storage)
 		Me.SendSigned("request-access", "storage", storage.Id.ToString())
 	End Sub
+
+	''' <summary>
+	''' Adds the entries (a changes document) to the storage's change list; the service numbers
+	''' each with the storage's next USN and answers with the first and last numbers given.
+	''' </summary>
+	Public Function Push(ByVal storage As Guid, ByVal changes As XElement) As XElement
+		Return Me.SendSigned("push", "storage", storage.ToString(), "changes", changes.ToString(SaveOptions.DisableFormatting))
+	End Function
+
+	''' <summary>
+	''' The entries of the storage's change list numbered after the USN, in order, and the last
+	''' number the storage has given (attribute last).
+	''' </summary>
+	Public Function Pull(ByVal storage As Guid, ByVal afterUsn As Long) As XElement
+		Return Me.SendSigned("pull", "storage", storage.ToString(), "after", afterUsn.ToString(Globalization.CultureInfo.InvariantCulture))
+	End Function
 
 	Private Function SendSigned(ByVal action As String, ByVal ParamArray namesAndValues As String()) As XElement
 		Dim fields As IDictionary(Of String, String) = ServerConnection.Fields(namesAndValues)

@@ -1,5 +1,5 @@
 ' Stands in for the cloud sync service of the program's maker: user accounts, organizations,
-' storages and the access to them, kept in a folder of its own. The e-mails the service would send
+' storages and the access to them, and each storage's change list, kept in a folder of its own. The e-mails the service would send
 ' (address verification, new password, invitations, access requests) are kept in its outbox.
 Imports System.IO
 Imports System.Security.Cryptography
@@ -53,6 +53,8 @@ Namespace Servers
 				Case "storage" : result = Me.CreateStorage(fields)
 				Case "invite" : result = Me.Invite(fields)
 				Case "request-access" : result = Me.RequestAccess(fields)
+				Case "push" : result = Me.Push(fields)
+				Case "pull" : Return Me.Pull(fields)
 				Case Else : Throw New Refusal(404, "unknown action " & action)
 			End Select
 			Me._state.Save(Me._file)
@@ -175,6 +177,49 @@ Namespace Servers
 				If adminUser IsNot Nothing Then Me.Mail(CStr(adminUser.Attribute("email")), "access request", CStr(user.Attribute("email")))
 			Next
 			Return New XElement(request)
+		End Function
+
+#End Region
+
+#Region " Change lists "
+
+		''' <summary>
+		''' Adds the changes sent to the storage's change list, each numbered with the storage's next
+		''' update sequence number (USN); answers with the first and last numbers given.
+		''' </summary>
+		Private Function Push(ByVal fields As IDictionary(Of String, String)) As XElement
+			Dim storage As XElement = Me.OpenStorage(fields)
+			Dim usn As Long = If(CType(storage.Attribute("usn"), Long?), 0L)
+			Dim first As Long = usn + 1
+			For Each change As XElement In XElement.Parse(Required(fields, "changes")).Elements("change")
+				usn += 1
+				Dim entry As New XElement(change)
+				entry.SetAttributeValue("storage", CStr(storage.Attribute("id")))
+				entry.SetAttributeValue("usn", usn)
+				Me._state.Add(entry)
+			Next
+			storage.SetAttributeValue("usn", usn)
+			Return New XElement("result", New XAttribute("first", first), New XAttribute("last", usn))
+		End Function
+
+		''' <summary>The changes of the storage numbered after the USN sent, in order, and the last number given.</summary>
+		Private Function Pull(ByVal fields As IDictionary(Of String, String)) As XElement
+			Dim storage As XElement = Me.OpenStorage(fields)
+			Dim after As Long = Long.Parse(Required(fields, "after"), Globalization.CultureInfo.InvariantCulture)
+			Dim result As New XElement("changes", New XAttribute("last", If(CType(storage.Attribute("usn"), Long?), 0L)))
+			For Each entry As XElement In Me._state.Elements("change").Where(Function(change) CStr(change.Attribute("storage")) = CStr(storage.Attribute("id")) AndAlso CLng(change.Attribute("usn")) > after)
+				result.Add(New XElement(entry))
+			Next
+			Return result
+		End Function
+
+		''' <summary>The storage named in the fields, which the signed-in user owns or was granted.</summary>
+		Private Function OpenStorage(ByVal fields As IDictionary(Of String, String)) As XElement
+			Dim user As XElement = Me.SessionUser(fields)
+			Dim storage As XElement = Me.FindStorage(Required(fields, "storage"))
+			Dim access As String = Me.AccessOf(storage, user)
+			If access <> "Owner" AndAlso access <> "Granted" Then Throw New Refusal(403, "no access to the storage")
+			Return storage
 		End Function
 
 #End Region
