@@ -2,8 +2,9 @@ Imports System.Net
 
 ''' <summary>
 ''' The program's side of the sync service (ServerConnection.SyncServer): the user's account, the
-''' signed-in user, the user's storages and their change lists (push, pull). The session token of the signed-in user is kept in
-''' the setting Sync.Token, so the user stays signed in from one start to the next until LogOut.
+''' signed-in user, the user's storages and their change lists (push, pull). The session token of
+''' the signed-in user is kept in the setting Sync.Token, so the user stays signed in from one
+''' start to the next until LogOut.
 ''' Reached as AppContext3.Instance.Sync.
 ''' </summary>
 Friend NotInheritable Class SyncClient
