@@ -431,6 +431,7 @@ Partial Friend Class MainForm
 		If String.IsNullOrEmpty(Me.DefaultDatabase) Then Me.DefaultDatabase = DataAccess.DbManager.Handle.ConnectionInfo.DatabasePath
 		AppContext.Settings.General.LastDatabase = DataAccess.DbManager.Handle.ConnectionInfo.DatabasePath
 		Me.ShowOpenedDatabase()
+		Me.SyncOpenedDatabase()
 	End Sub
 
 	''' <summary>The open database is about to close: nothing of it is shown any more, and the no-database panel comes back.</summary>
