@@ -342,7 +342,8 @@ Partial Friend Class MainForm
 		Using dialog As New FolderBrowserDialog() With {.Description = "Choose the removable drive or folder to deploy to", .ShowNewFolderButton = True}
 			Dim removable As DriveInfo = DriveInfo.GetDrives().FirstOrDefault(Function(drive As DriveInfo) drive.DriveType = DriveType.Removable AndAlso drive.IsReady)
 			If removable IsNot Nothing Then dialog.SelectedPath = removable.RootDirectory.FullName
-			If dialog.ShowDialog(Me) <> DialogResult.OK Then Return
+			' No folder chosen (Mono's dialog gives an empty path) deploys nowhere.
+			If dialog.ShowDialog(Me) <> DialogResult.OK OrElse dialog.SelectedPath.Length = 0 Then Return
 			folder = Path.Combine(dialog.SelectedPath, Application.ProductName)
 		End Using
 
