@@ -129,6 +129,7 @@ Partial Class MainForm
         ActionsFileMenu(eFileMenuAction.ImportWizard).Visible = AppServices.FeatureManager.IsFeatureEffectivelyAllowed(eFeature.ImportWizard)
         ActionsFileMenu(eFileMenuAction.ImportFromLite).Visible = AppServices.FeatureManager.IsFeatureEffectivelyAllowed(eFeature.ImportFromOldSTDLLite)
         ActionsFileMenu(eFileMenuAction.ExportToSTDLO).Visible = AppServices.FeatureManager.IsFeatureEffectivelyAllowed(eFeature.ExportToSTDLO)
+        ActionsFileMenu(eFileMenuAction.OpenCloudDatabase).Visible = AppServices.FeatureManager.IsFeatureEffectivelyAllowed(eFeature.Sync)
         ActionsFileMenu(eFileMenuAction.ExportTreeToHTML).Visible = AppServices.FeatureManager.IsFeatureEffectivelyAllowed(eFeature.Tree)
         ActionsFileMenu(eFileMenuAction.ImportFromTreeNotes).Visible = AppServices.FeatureManager.IsFeatureEffectivelyAllowed(eFeature.ManualImportFromTreeNotes1)
         ActionsFileMenu(eFileMenuAction.ImportFromPowerToDoList).Visible = AppContext2.Session.IsStdl OrElse AppContext2.Session.IsStdlLite

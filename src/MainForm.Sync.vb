@@ -113,12 +113,12 @@ Partial Friend Class MainForm
 	End Sub
 
 	''' <summary>
-	''' A database just opened that is linked with auto sync on syncs; a service out of reach or a
-	''' refusal is only logged.
+	''' A database just opened that is linked with auto sync on syncs, in an edition with Sync; a
+	''' service out of reach or a refusal is only logged.
 	''' </summary>
 	Private Sub SyncOpenedDatabase()
 		Me.UpdateAutoSyncCheck()
-		If Not SyncJob.IsAutosyncEnabled(DataAccess.DbManager.Handle) Then Return
+		If Not SyncJob.IsAutosyncEnabled(DataAccess.DbManager.Handle) OrElse Not AppServices.FeatureManager.IsFeatureEffectivelyAllowed(Tellenia.Stdlw.eFeature.Sync) Then Return
 		Try
 			SyncJob.Run(DataAccess.DbManager.Handle)
 		Catch ex As Exception When TypeOf ex Is ServerRefusedException OrElse TypeOf ex Is WebException
