@@ -102,7 +102,10 @@ Partial Friend Class MainForm
 	Private Sub OnOpenDatabaseTick(ByVal sender As Object, ByVal e As EventArgs)
 		Me.tmrOpenDatabase.Stop()
 		If DataAccess.DbManager.IsRepositoryOpen OrElse String.IsNullOrEmpty(Me.DefaultDatabase) OrElse Not System.IO.File.Exists(Me.DefaultDatabase) Then Return
+		' The start's own open of the default database leaves the database opened last (Open Recent) as it was.
+		Dim last As String = AppContext.Settings.General.LastDatabase
 		Me.OpenDatabaseFile(Me.DefaultDatabase)
+		If Not String.IsNullOrEmpty(last) Then AppContext.Settings.General.LastDatabase = last
 	End Sub
 
 	''' <summary>The window's place and size are kept once the burst of moves and resizes is over.</summary>
