@@ -28,23 +28,28 @@ Friend NotInheritable Class SyncLog
 		Dim context As ConnectionContext = DataAccess.DbManager.Handle
 		For Each table As SyncedTable In SyncedTable.All(context)
 			Dim watched As SyncedTable = table
-			watched.Watch(Sub(before As FilterRecord, after As FilterRecord) Me.OnRowChanged(context, watched, before, after))
+			watched.Watch(Sub(rows As IList(Of Tuple(Of FilterRecord, FilterRecord))) Me.OnRowsChanged(context, watched, rows))
 		Next
 	End Sub
 
-	Private Sub OnRowChanged(ByVal context As ConnectionContext, ByVal table As SyncedTable, ByVal before As FilterRecord, ByVal after As FilterRecord)
+	''' <summary>Logs the rows of one change set (each before and after); the sync state is read once for the set.</summary>
+	Private Sub OnRowsChanged(ByVal context As ConnectionContext, ByVal table As SyncedTable, ByVal rows As IList(Of Tuple(Of FilterRecord, FilterRecord)))
 		If Me._paused OrElse Not SyncJob.LinkedStorage(context).HasValue Then Return
-		If before Is Nothing Then
-			Me.LogRow(context, table.Name, after.Guid, SyncChange.eOperation.Add)
-		ElseIf after Is Nothing Then
-			Me.LogRow(context, table.Name, before.Guid, SyncChange.eOperation.Delete)
-		Else
-			For Each column As IColumn In table.Columns
-				If Not column.IsPrimaryKey AndAlso Not SyncJob.SameValue(before.GetField(column), after.GetField(column)) Then
-					Me.LogColumn(context, table.Name, after.Guid, column.Name)
-				End If
-			Next
-		End If
+		For Each row As Tuple(Of FilterRecord, FilterRecord) In rows
+			Dim before As FilterRecord = row.Item1
+			Dim after As FilterRecord = row.Item2
+			If before Is Nothing Then
+				Me.LogRow(context, table.Name, after.Guid, SyncChange.eOperation.Add)
+			ElseIf after Is Nothing Then
+				Me.LogRow(context, table.Name, before.Guid, SyncChange.eOperation.Delete)
+			Else
+				For Each column As IColumn In table.Columns
+					If Not column.IsPrimaryKey AndAlso Not SyncJob.SameValue(before.GetField(column), after.GetField(column)) Then
+						Me.LogColumn(context, table.Name, after.Guid, column.Name)
+					End If
+				Next
+			End If
+		Next
 	End Sub
 
 	''' <summary>Logs every row of the synced tables as added, so the next push sends the whole database.</summary>

@@ -1,9 +1,9 @@
 ''' <summary>
 ''' A table of the open database that sync carries between the copies of a storage: the tables the
 ''' data models work on (All), seen as tables of FilterRecord whatever their record type. Rows are
-''' read as copies, stored through the table (so the models and the window follow), and each row
-''' change the table reports is handed to the watchers with the row before and after (Nothing
-''' for a row added or deleted).
+''' read as copies, stored through the table (so the models and the window follow), and each change
+''' set the table reports is handed to the watchers as its rows before and after (Nothing for a row
+''' added or deleted).
 ''' </summary>
 Friend MustInherit Class SyncedTable
 
@@ -43,8 +43,8 @@ Friend MustInherit Class SyncedTable
 	''' <summary>Stores the row: adds it, replaces the row with its key, or removes it when it is marked deleted.</summary>
 	Public MustOverride Sub Store(ByVal row As FilterRecord)
 
-	''' <summary>Hands each row change the table reports to the handler: the row before and after.</summary>
-	Public MustOverride Sub Watch(ByVal handler As Action(Of FilterRecord, FilterRecord))
+	''' <summary>Hands each change set the table reports to the handler: each changed row before and after.</summary>
+	Public MustOverride Sub Watch(ByVal handler As Action(Of IList(Of Tuple(Of FilterRecord, FilterRecord))))
 
 	''' <summary>A synced table over a table of records of type K.</summary>
 	Private NotInheritable Class TableOf(Of K As FilterRecord)
@@ -85,12 +85,8 @@ Friend MustInherit Class SyncedTable
 			Me._table.InternalTable.AddRange(New K() {DirectCast(row, K)})
 		End Sub
 
-		Public Overrides Sub Watch(ByVal handler As Action(Of FilterRecord, FilterRecord))
-			AddHandler Me._table.s, Sub(sender As Object, changes As ChangeSet2(Of Guid, K))
-										For Each change As RowChange(Of Guid, K) In changes.b.Values
-											handler(change.RowBefore, change.RowAfter)
-										Next
-									End Sub
+		Public Overrides Sub Watch(ByVal handler As Action(Of IList(Of Tuple(Of FilterRecord, FilterRecord))))
+			AddHandler Me._table.s, Sub(sender As Object, changes As ChangeSet2(Of Guid, K)) handler(changes.b.Values.Select(Function(change As RowChange(Of Guid, K)) Tuple.Create(Of FilterRecord, FilterRecord)(change.RowBefore, change.RowAfter)).ToList())
 		End Sub
 
 	End Class
