@@ -228,7 +228,7 @@ Friend Class AttachmentsHelper
 					End Using
 				Case eAction.AddFolder
 					Using dialog As New FolderBrowserDialog()
-						If dialog.ShowDialog(Me._owner) <> DialogResult.OK Then Return
+						If dialog.ShowDialog(Me._owner) <> DialogResult.OK OrElse dialog.SelectedPath.Length = 0 Then Return
 						Me.AddFiles(New String() {dialog.SelectedPath}, False)
 					End Using
 				Case eAction.AddEmail

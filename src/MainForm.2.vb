@@ -235,7 +235,9 @@ Partial Class MainForm
             ' every call.
             If (Not Me._isNotesLoaded) Then DataModels.ModelTasks.ee(selectedTaskGuid, Me.notesHelper, True)
             Me.attachmentsHelper.Parent = New AttachmentSet(selectedTaskGuid, AttachmentKind.a)
+            Me.uxTaskInfoPanel.ShowTask(Me.uiTaskPane.m().First())
         Else
+            Me.uxTaskInfoPanel.ShowTask(Nothing)
             ' Set notes & attachment to empty
             If (Me.notesHelper IsNot Nothing) Then Me.notesHelper.i()
             If (Me.attachmentsHelper IsNot Nothing) Then Me.attachmentsHelper.ck()

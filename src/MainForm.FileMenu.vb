@@ -171,7 +171,7 @@ Partial Friend Class MainForm
 			reached = New SchemaEditor(connection).StoredVersion
 		End Using
 		If reached.Number = 0 OrElse reached >= SchemaUpgradeRunner.NewestVersion Then Return True
-		Me.RunWithLoadingDialog("Upgrading the database", LoadingMode.WithTitle, True,
+		Me.RunWithLoadingDialog(LoadingMode.WithTitle, True,
 			Sub(dialog) reached = SchemaUpgradeRunner.Upgrade(fileName, New MigrationLog(), dialog.Progress, dialog.CancelToken))
 		If reached >= SchemaUpgradeRunner.NewestVersion Then Return True
 		MessageService.a(Me).f("The upgrade was cancelled: the database stays at version " & reached.ToString() & " and was not opened.", Nothing)
@@ -184,9 +184,9 @@ Partial Friend Class MainForm
 	''' on this thread once the dialog shows (work that changes what the window shows). What the work
 	''' throws is thrown on here once the dialog has closed.
 	''' </summary>
-	Private Sub RunWithLoadingDialog(ByVal title As String, ByVal mode As LoadingMode, ByVal inBackground As Boolean, ByVal work As Action(Of LoadingDialog))
+	Private Sub RunWithLoadingDialog(ByVal mode As LoadingMode, ByVal inBackground As Boolean, ByVal work As Action(Of LoadingDialog))
 		Dim failure As Runtime.ExceptionServices.ExceptionDispatchInfo = Nothing
-		Using dialog As LoadingDialog = LoadingDialog.Create(mode, Sub(created) DirectCast(created, LoadingDialog).Title = title)
+		Using dialog As LoadingDialog = LoadingDialog.CreateDefault(mode)
 			Dim run As Action = Sub()
 									Try
 										work(dialog)
@@ -348,7 +348,7 @@ Partial Friend Class MainForm
 		End Using
 
 		Try
-			Me.RunWithLoadingDialog("Deploying to " & folder, LoadingMode.Default2, True,
+			Me.RunWithLoadingDialog(LoadingMode.Default2, True,
 				Sub(dialog)
 					CopyFolder(Application.StartupPath, folder)
 					File.Copy(source, Path.Combine(folder, Path.GetFileName(source)), True)
@@ -492,7 +492,7 @@ Partial Friend Class MainForm
 			MessageService.a(Me).f("The file holds no tasks.", Nothing)
 			Return
 		End If
-		Me.RunWithLoadingDialog("Importing " & Path.GetFileName(fileName), LoadingMode.Default2, False, Sub(dialog) DataModels.ModelManager.Run(New ModelOperation(Sub() DataModels.ModelTasks.ApplyToItems(tasks, TaskStateFlags.None))))
+		Me.RunWithLoadingDialog(LoadingMode.Default2, False, Sub(dialog) DataModels.ModelManager.Run(New ModelOperation(Sub() DataModels.ModelTasks.ApplyToItems(tasks, TaskStateFlags.None))))
 		Me.RefreshContent()
 		MessageService.a(Me).a(tasks.Count.ToString(Globalization.CultureInfo.CurrentCulture) & " tasks were imported.", Nothing)
 	End Sub

@@ -24,8 +24,6 @@ Partial Friend Class MainForm
 	Private ReadOnly _refreshSuspendsLayout As New Stack(Of Boolean)()
 	''' <summary>True when the content was asked to be rebuilt while refresh was suspended.</summary>
 	Private _isRefreshPending As Boolean
-	''' <summary>The menu of languages that Set Proofing Language opens; made at its first use.</summary>
-	Private _proofingLanguages As PopupMenu
 
 #Region " Start "
 
@@ -386,15 +384,13 @@ Partial Friend Class MainForm
 	End Sub
 
 	''' <summary>
-	''' Set Proofing Language: the languages of the Language menu (the built-in English and each
-	''' dictionary at hand) open at the pointer; the one clicked becomes the notes' spelling language.
+	''' Set Proofing Language: the notes' spell-check popup opens at the pointer with its Language
+	''' menu (the built-in English and each dictionary at hand) filled; the language clicked there
+	''' becomes the notes' spelling language.
 	''' </summary>
 	Private Sub OnSetProofingLanguageClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles notesBarSpellCheck.ItemClick
 		Me.notesHelper.SpellChecker.f(Me.notesBarLanguageMenu, Me.notesBarLanguageEnglish)
-		If Me._proofingLanguages Is Nothing Then Me._proofingLanguages = New PopupMenu(Me.components)
-		Me._proofingLanguages.ItemLinks.Clear()
-		Me._proofingLanguages.AddItems(Me.notesBarLanguageMenu.ItemLinks.Cast(Of BarItemLink)().Select(Function(link) link.Item).ToArray())
-		Me._proofingLanguages.ShowPopup(Control.MousePosition)
+		Me.popupNotesBarSpellCheck.ShowPopup(Control.MousePosition)
 	End Sub
 
 	''' <summary>Auto Spell Check: checked, the notes are checked as the user types; unchecked, on demand only.</summary>

@@ -152,8 +152,9 @@ Partial Friend Class MainForm
 	End Sub
 
 	''' <summary>
-	''' Makes a new database file for the storage (beside the default database, named after the
-	''' storage), opens it as a copy of the storage and pulls the storage into it.
+	''' Makes a new database file for the storage (in the settings folder, where New proposes its
+	''' file, named after the storage), opens it as a copy of the storage and pulls the storage
+	''' into it.
 	''' </summary>
 	Private Sub OpenCloudDatabase(ByVal storage As Storage)
 		Dim folder As String = Path.GetDirectoryName(DbManager.DefaultDatabasePath)

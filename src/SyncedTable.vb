@@ -12,13 +12,16 @@ Friend MustInherit Class SyncedTable
 
 	''' <summary>
 	''' The synced tables of the context, in the order a whole database is logged: the value lists
-	''' before the lists and tasks that refer to them.
+	''' before the lists and tasks that refer to them, the tasks before their reminders, the saved
+	''' filters before their conditions.
 	''' </summary>
 	Public Shared Function All(ByVal context As ConnectionContext) As IList(Of SyncedTable)
 		Return New SyncedTable() {
 			SyncedTable.For(context.Priorities), SyncedTable.For(context.Statuses), SyncedTable.For(context.Types),
 			SyncedTable.For(context.Contexts), SyncedTable.For(context.Contacts), SyncedTable.For(context.Tree),
-			SyncedTable.For(context.Tasks), SyncedTable.For(context.Recurrences), SyncedTable.For(context.Filters)}
+			SyncedTable.For(context.Tasks), SyncedTable.For(context.Recurrences), SyncedTable.For(context.Reminders),
+			SyncedTable.For(context.Filters), SyncedTable.For(context.FilterDataColumnValue), SyncedTable.For(context.FilterDataDatetimeValue),
+			SyncedTable.For(context.FilterDataForeignKey), SyncedTable.For(context.FilterDataReferenced)}
 	End Function
 
 	Private Shared Function [For](Of K As FilterRecord)(ByVal table As ArchivableCollection(Of K)) As SyncedTable

@@ -16,8 +16,8 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 
 	''' <summary>
 	''' Stores the task shown in the editor with what the user set, in the to-do list given (its
-	''' own list for Nothing), and its recurrence as one step of the undo list; then its reminders
-	''' and its assignee.
+	''' own list for Nothing; its subtasks go along), and its recurrence as one step of the undo
+	''' list; then its reminders and its assignee.
 	''' </summary>
 	Public Sub ff(ByVal editor As TaskEditorForm, ByVal treeId As Guid?)
 		ArgumentGuard.c(editor, NameOf(editor))
@@ -26,13 +26,21 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 		Dim operation As New ModelOperation(
 			Sub()
 				editor.SaveTask(task)
+				Dim subtasks As IList(Of TaskItem2) = Nothing
 				If treeId.HasValue AndAlso Not Nullable.Equals(task.TreeGuid, treeId) Then
+					subtasks = Me.ch(task.TreeGuid, Nothing, Nothing, task.Guid, True, True)
 					task.TreeGuid = treeId.Value
 					task.ParentGuid = Nothing
 					task.Position = Integer.MaxValue
 				End If
 				task.ChangeDate = Date.Now
 				Me.ApplyToItem(task, TaskStateFlags.None)
+				If subtasks IsNot Nothing Then
+					For Each subtask As TaskItem2 In subtasks
+						subtask.TreeGuid = treeId.Value
+					Next
+					Me.ApplyToItems(subtasks, TaskStateFlags.None)
+				End If
 				editor.SaveRecurrence(task)
 			End Sub)
 		operation.a(Function() task.Name)

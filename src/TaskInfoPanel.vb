@@ -37,4 +37,11 @@ Friend Class TaskInfoPanel
 		Me._layout.ResumeLayout()
 	End Sub
 
+	''' <summary>Shows the task's value of each field, as the task list writes that column; Nothing empties the values.</summary>
+	Public Sub ShowTask(ByVal task As TaskItem2)
+		For Each field As KeyValuePair(Of TaskColumns.eColumns, Control()) In Me._fields
+			field.Value(1).Text = If(task Is Nothing, String.Empty, ColumnRenderer.au(field.Key, task, Nothing).a)
+		Next
+	End Sub
+
 End Class

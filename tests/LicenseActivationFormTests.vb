@@ -23,19 +23,19 @@ Public Class LicenseActivationFormTests
 	<Fact>
 	Public Sub WrongCodeDoesNotUnlock()
 		Using form As New LicenseActivationForm()
-				form.LicenseCode = "ABCDE-12345-FGHIJ-67890-KLMNO-0012"
-				Dim codeBox As TextBox = DirectCast(GetType(LicenseActivationForm).GetProperty("uiInputCode", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(form, Nothing), TextBox)
-				Dim enter As New KeyEventArgs(Keys.Enter)
-				GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(codeBox, New Object() {enter})
+			form.LicenseCode = "ABCDE-12345-FGHIJ-67890-KLMNO-0012"
+			Dim codeBox As TextBox = DirectCast(GetType(LicenseActivationForm).GetProperty("uiInputCode", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(form, Nothing), TextBox)
+			Dim enter As New KeyEventArgs(Keys.Enter)
+			GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(codeBox, New Object() {enter})
 
-				Xunit.Assert.False(enter.SuppressKeyPress)
-				Xunit.Assert.False(form.UnlockSuccessful)
-				Xunit.Assert.False(AppContext3.Instance.Licensing.License.IsRegistered)
+			Xunit.Assert.False(enter.SuppressKeyPress)
+			Xunit.Assert.False(form.UnlockSuccessful)
+			Xunit.Assert.False(AppContext3.Instance.Licensing.License.IsRegistered)
 
-				form.DialogResult = DialogResult.OK
-				Dim closing As New FormClosingEventArgs(CloseReason.UserClosing, False)
-				GetType(Form).GetMethod("OnFormClosing", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, New Object() {closing})
-				Xunit.Assert.True(closing.Cancel)
+			form.DialogResult = DialogResult.OK
+			Dim closing As New FormClosingEventArgs(CloseReason.UserClosing, False)
+			GetType(Form).GetMethod("OnFormClosing", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, New Object() {closing})
+			Xunit.Assert.True(closing.Cancel)
 		End Using
 	End Sub
 

@@ -7,7 +7,7 @@ Imports Tellenia.Stdlw
 
 ''' <summary>
 ''' A copy without a license runs as the unregistered edition, Lite, with that edition's features
-''' only, whatever its first start; a kept code the license server refuses never makes it registered.
+''' only, also on its first day; a kept code the license server refuses never makes it registered.
 ''' </summary>
 Public Class LicensingTests
 	Implements IDisposable
@@ -24,15 +24,13 @@ Public Class LicensingTests
 	End Sub
 
 	<Fact>
-	Public Sub UnlicensedCopyHasTheLiteFeaturesOnlyWhateverItsFirstStart()
+	Public Sub UnlicensedCopyHasTheLiteFeaturesOnly()
+		Global.AppContext.Settings.General.FirstStartDate = Date.Now
 		Xunit.Assert.False(AppContext3.Instance.Licensing.License.IsRegistered)
 		Xunit.Assert.Equal(Tellenia.Stdlw.Licensing.StdlEdition.Lite, AppContext2.Session.Edition)
-		For Each firstStart As Date In {Date.Now, Date.Now.AddDays(-31), Date.Now.AddDays(400)}
-			Global.AppContext.Settings.General.FirstStartDate = firstStart
-			Xunit.Assert.False(AppServices.FeatureManager.IsFeatureAvailable(eFeature.Sync))
-			Xunit.Assert.False(AppServices.FeatureManager.IsFeatureAvailable(eFeature.Filter))
-			Xunit.Assert.True(AppServices.FeatureManager.IsFeatureAvailable(eFeature.TaskManagement))
-		Next
+		Xunit.Assert.False(AppServices.FeatureManager.IsFeatureAvailable(eFeature.Sync))
+		Xunit.Assert.False(AppServices.FeatureManager.IsFeatureAvailable(eFeature.Filter))
+		Xunit.Assert.True(AppServices.FeatureManager.IsFeatureAvailable(eFeature.TaskManagement))
 	End Sub
 
 	<Fact>

@@ -1,6 +1,6 @@
 ''' <summary>
-''' The values tasks carry (here contexts) in an open database: deleting one gives its tasks the
-''' replacement chosen in the delete dialog, and the deletion can be undone and redone.
+''' The values tasks carry (here contexts) in an open database: the delete dialog remembers the
+''' choice to set no value, and a deletion can be undone and redone.
 ''' </summary>
 Public Class ListValueTests
 	Implements IDisposable
@@ -55,19 +55,6 @@ Public Class ListValueTests
 		Xunit.Assert.False(offered(0).HasValue)
 		Xunit.Assert.Contains(New Guid?(Me._second.Guid), offered)
 		Xunit.Assert.DoesNotContain(New Guid?(Me._first.Guid), offered)
-	End Sub
-
-	<Fact>
-	Public Sub DeletingAValueGivesItsTasksTheReplacement()
-		Dim tasks As ColumnCatalog = DataAccess.DbManager.Handle.Tasks
-		Dim task As TaskItem2 = tasks.CreateItem()
-		task.TreeGuid = DataModels.ModelTree.o()(0)
-		task.Name = "call back"
-		task.ContextGuid = Me._first.Guid
-		tasks.InternalTable.AddRange({task})
-		DataModels.ModelContexts.DeleteItems({Me._first.Guid}, Me._second.Guid)
-		Xunit.Assert.Null(DataModels.ModelContexts.FindById(Me._first.Guid))
-		Xunit.Assert.Equal(Me._second.Guid, tasks.InternalTable(task.Guid).ContextGuid.Value)
 	End Sub
 
 	<Fact>

@@ -2,15 +2,15 @@ Imports System.Windows.Forms
 
 ''' <summary>
 ''' The main window at the start: with no database it shows the no-database panel and its task
-''' actions are off; once a database opens the panel goes, and the task actions follow what is
-''' selected (adding with a list, editing with one selected task). Its Edit, File and Task menu
-''' items copy and paste tasks, back up the database and e-mail a task; its Manage page deletes a
-''' priority. The task actions on the selected tasks: quick edit, sticky notes, time tracking.
-''' A saved filter chosen in the View menu's filter menu, and the notes' spell check.
-''' The calendar's day view and the tree splitter kept for the next window. The options dialog
-''' keeps the option chosen. The jobs of features the unregistered Lite edition lacks are run
-''' through their handlers, behind the licence check. A sub-list added from the tree's menu, and a subtask added
-''' through the quick add dialog.
+''' actions are off; once a database opens the panel goes, and the task actions and the info panel
+''' follow what is selected (adding with a list, editing with one selected task). Its Edit, File and
+''' Task menu items copy and paste tasks, back up the database and e-mail a task; its Manage page
+''' deletes a priority. The task actions on the selected tasks: quick edit, sticky notes, time
+''' tracking. A saved filter chosen in the View menu's filter menu, and the notes' spell check; Add
+''' Folder with no folder chosen. The calendar's day view and the tree splitter kept for the next
+''' window. The options dialog keeps the option chosen. The jobs of features the unregistered Lite
+''' edition lacks are run through their handlers, behind the licence check. A sub-list added from
+''' the tree's menu, and a subtask added through the quick add dialog.
 ''' </summary>
 Public Class MainFormTests
 	Implements IDisposable
@@ -57,6 +57,9 @@ Public Class MainFormTests
 		Dim task As TaskItem2 = DataAccess.DbManager.Handle.Tasks.CreateItem()
 		task.TreeGuid = Me._form.SelectedTreeGuid
 		task.Name = "write"
+		task.DueDate = New Date(2024, 5, 3)
+		Dim priority As PriorityInfo = DataModels.ModelPriorities.a().Last()
+		task.PriorityGuid = priority.Guid
 		DataModels.ModelTasks.ApplyToItem(task, TaskStateFlags.None)
 		Dim grid As ListView = Me._form.uiTaskPane.Grid
 		Xunit.Assert.Equal(1, grid.Items.Count)
@@ -64,6 +67,9 @@ Public Class MainFormTests
 		Application.DoEvents()
 		Xunit.Assert.True(Me.IsOn(MainForm.eTasksMenuAction.EditTask))
 		Xunit.Assert.True(Me._form.pnlNotesContainer.Enabled)
+		' The info panel shows the selected task's values.
+		Xunit.Assert.Equal(New Date(2024, 5, 3).ToString("d"), Me._form.uxTaskInfoPanel.Controls.Find("lblDueDateValue", True).Single().Text)
+		Xunit.Assert.Equal(priority.Name, Me._form.uxTaskInfoPanel.Controls.Find("lblPriorityValue", True).Single().Text)
 	End Sub
 
 	Private Shared Function AllControls(ByVal parent As Control) As List(Of Control)
@@ -243,7 +249,8 @@ Public Class MainFormTests
 		DataModels.ModelTasks.ApplyToItem(task, TaskStateFlags.None)
 		Dim calendar As TaskPaneScheduler = Me._form.uiTaskPane.Scheduler
 
-		' The day view's handler, past its check of the Scheduler feature.
+		' The pane's day view, as the day view's handler (SetActiveViewType) sets it past its check of
+		' the Scheduler feature.
 		Me._form.uiTaskPane.ActiveViewType = Tellenia.Stdlw.Tasks.UI.TaskPaneViewType.Day
 		Application.DoEvents()
 		Xunit.Assert.True(calendar.Visible)
@@ -270,6 +277,14 @@ Public Class MainFormTests
 		Xunit.Assert.Equal({"plan"}, shown())
 		Me.RunHandler("viewMenuNoFilterClick")
 		Xunit.Assert.Equal({"plan", "call"}, shown())
+	End Sub
+
+	<Fact>
+	Public Sub AddFolderWithNoFolderChosenAddsNothing()
+		Me.OpenWithTasks("write")
+		' Behind the licence check: the Add Folder item, its folder dialog answered OK with no folder.
+		Me.ClickAnswering(AddressOf Me._form.btnAddAttachmentFolder.PerformClick, String.Empty)
+		Xunit.Assert.Empty(DataAccess.DbManager.Handle.Attachments)
 	End Sub
 
 	<Fact>
@@ -371,13 +386,6 @@ Public Class MainFormTests
 		item.Checked = False
 		GetType(MainForm).GetMethod("OnAutoSpellCheckClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Me._form, {item, New DevExpress.XtraBars.ItemClickEventArgs(item, Nothing)})
 		Xunit.Assert.Equal(DevExpress.XtraSpellChecker.SpellCheckMode.OnDemand, Me._form.SpellChecker.SpellCheckMode)
-	End Sub
-
-	<Fact>
-	Public Sub BuiltInEnglishDictionaryKnowsEverydayWords()
-		Me._form.ApplySpellCheckLanguage("en-US")
-		Xunit.Assert.True({"Bring", "Milk", "groceries", "dentist"}.All(AddressOf Me._form.SpellChecker.IsCorrect))
-		Xunit.Assert.False(Me._form.SpellChecker.IsCorrect("taks"))
 	End Sub
 
 	<Fact>

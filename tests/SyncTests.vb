@@ -5,7 +5,8 @@ Imports System.Windows.Forms
 ''' <summary>
 ''' Sync through the program's own sync code and the sync service stand-in: two database files
 ''' linked to one storage, each synced through the main window's Sync handler, pass on a task
-''' added in one, then its new name, then its deletion.
+''' added in one with its reminder and a saved filter with its condition, then the task's new
+''' name, then its deletion.
 ''' </summary>
 Public Class SyncTests
 	Implements IDisposable
@@ -63,9 +64,21 @@ Public Class SyncTests
 		task.TreeGuid = Me._form.SelectedTreeGuid
 		task.Name = "write"
 		DataModels.ModelTasks.ApplyToItem(task, TaskStateFlags.None)
+		Dim reminder As Assignee = DataAccess.DbManager.Handle.Reminders.CreateItem()
+		reminder.TaskGuid = task.Guid
+		reminder.DateTime = New Date(2024, 6, 1, 9, 0, 0)
+		DataAccess.DbManager.Handle.Reminders.InternalTable.AddRange({reminder})
+		Dim filter As New FilterState With {.Name = "due soon", .DueDateActive = True}
+		filter.DueDate.DateType = FilterDataDatetimeValue2.eDateType.BeforeOrOn
+		filter.DueDate.DateValue = New Date(2024, 6, 30)
+		DataModels.ModelFilters.ApplyToItem(filter, TaskStateFlags.None)
 		Me._form.syncMenuSyncClick(Nothing, Nothing)
 		Me.OpenAndSync(second)
 		Xunit.Assert.Equal("write", DataModels.ModelTasks.GetById(task.Guid).Name)
+		Xunit.Assert.Equal(reminder.DateTime, DataAccess.DbManager.Handle.Reminders.InternalTable(reminder.Guid).DateTime)
+		Dim arrived As FilterState = DataModels.ModelFilters.GetById(filter.Guid.Value)
+		Xunit.Assert.True(arrived.DueDateActive)
+		Xunit.Assert.Equal(New Date(2024, 6, 30), arrived.DueDate.DateValue.Value)
 
 		Me.OpenAndSync(first)
 		Dim renamed As TaskItem2 = DataModels.ModelTasks.GetById(task.Guid)

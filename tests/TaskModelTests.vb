@@ -2,7 +2,7 @@
 ''' The task model of an open database: the batch dialog adds one task per line that is not blank
 ''' (whatever ends the line), moving or indenting a task keeps the order of the list's tree, the
 ''' export writes each task once in tree order, a task edited in the task editor keeps its fields
-''' after a reload, and one moved to another list there goes to its end.
+''' after a reload, and one moved to another list there goes to its end with its subtasks.
 ''' </summary>
 Public Class TaskModelTests
 	Implements IDisposable
@@ -118,6 +118,7 @@ Public Class TaskModelTests
 	<Fact>
 	Public Sub TaskMovedToAnotherListInTheEditorGoesToItsEnd()
 		Dim moved As TaskItem2 = Me.AddTask("move me", Nothing)
+		Dim subtask As TaskItem2 = Me.AddTask("and me", moved)
 		Dim other As TreeItem = DataAccess.DbManager.Handle.Tree.CreateItem()
 		other.Name = "other"
 		DataModels.ModelTree.ApplyToItem(other, TaskStateFlags.None)
@@ -131,7 +132,8 @@ Public Class TaskModelTests
 			DataModels.ModelTasks.ip(DataModels.ModelTasks.GetById(moved.Guid), editor)
 			DataModels.ModelTasks.ff(editor, other.Guid)
 		End Using
-		Xunit.Assert.Equal({"first", "second", "move me"}, DataModels.ModelTasks.ch(other.Guid, Nothing, Nothing, Nothing, True, True).Select(Function(task) task.Name).ToArray())
+		Xunit.Assert.Equal({"first", "second", "move me", "and me"}, DataModels.ModelTasks.ch(other.Guid, Nothing, Nothing, Nothing, True, True).Select(Function(task) task.Name).ToArray())
+		Xunit.Assert.Equal(moved.Guid, DataModels.ModelTasks.GetById(subtask.Guid).ParentGuid)
 	End Sub
 
 End Class
