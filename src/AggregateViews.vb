@@ -62,6 +62,7 @@ Friend MustInherit Class AggregateViewBase(Of TPrimaryKey As Structure, TRow)
             ' one change to 12 with delta 2.
             Dim newSum As Integer = Sum
             OnCountChange(New CountChangedEventArgs(newSum, newSum - _sumBeforeSuspend.Value))
+            _sumBeforeSuspend = Nothing
         End If
         MyBase.HandleSumChanged(sender, e)
     End Sub
