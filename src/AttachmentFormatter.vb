@@ -96,6 +96,21 @@ Partial Friend NotInheritable Class DataMigrator
                     ' Clear the values List
                     values = New List(Of String)(numValues)
 
+                    ' An entry with no values is complete as soon as its count is read
+                    If numValues = 0 Then
+                        attachmentCount += 1
+
+                        If isFirst Then
+                            isFirst = False
+                        Else
+                            result.Append(separator)
+                        End If
+
+                        AppendAttachmentEntry(result, typeName, attachmentCount, values)
+
+                        state = eAttachmentsParseState.Type
+                    End If
+
                 ElseIf state = eAttachmentsParseState.Values Then
 
                     ' The values are not written out until the declared count has been read.
