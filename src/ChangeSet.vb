@@ -102,6 +102,8 @@ Partial Friend Class ChangeSet
             New AggregateSums(Id, differences, differences, Nothing, Nothing, 0, 0, 0, 0),
             New AggregateSums(Id, Nothing, Nothing, differences, differences, 0, 0, 0, 0))
         _values = targetValues
+        _valuesView = Nothing
+        _boolValues = Nothing
         Return result
     End Function
 
