@@ -426,6 +426,14 @@ Friend Class SkipFirstList(Of f)
     End Sub
 
     ' -------------------------------------------------------------------------
+    Public Overrides Sub Clear()
+        ' Only the items in this view are removed. The skipped leading items stay.
+        Do While (Me.Source.Count > Me.Offset)
+            Me.Source.RemoveAt(Me.Source.Count - 1)
+        Loop
+    End Sub
+
+    ' -------------------------------------------------------------------------
     Public Overrides Function Contains(ByVal item As f) As Boolean
         ' This goes through this view's enumerator, so matches among the skipped items are not
         ' counted.
