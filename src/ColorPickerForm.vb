@@ -131,7 +131,7 @@ Friend Class ColorPickerForm
         ' If no entry matches, swatch 0 from the rebuild stays selected. If several match, the
         ' last one wins.
         For intColor As Integer = 0 To intCountWidthLoopBounds
-            If ColorList(intColor) = UseColor Then
+            If ColorList(intColor).ToArgb() = UseColor.ToArgb() Then
                 Me.SetColor(intColor, False)
             End If
         Next
@@ -161,6 +161,14 @@ Friend Class ColorPickerForm
         ' Clearing both collections lets a repeat call rebuild the grid without duplicate swatches
         ' or stale names.
         Me.tlpColors.Controls.Clear()
+        For Each refOld As PictureBox In Me.PictureBoxes
+            Dim imgOld As Image = refOld.BackgroundImage
+            refOld.Dispose()
+            If imgOld IsNot Nothing Then
+                imgOld.Dispose()
+            End If
+        Next
+        Me.CurrentHover = Nothing
         Me.PictureBoxes.Clear()
 
         Dim lstBitmapies As List(Of Bitmap) = ColorList.ConvertAll(Of Bitmap)( _
@@ -169,7 +177,9 @@ Friend Class ColorPickerForm
                 Using graph As Graphics = Graphics.FromImage(imgPretty)
                     ' A 146-pixel pen ((24 + 49) * 2) along the diagonal covers the whole 24x49
                     ' bitmap, so every pixel holds the swatch color.
-                    graph.DrawLine(New Pen(ColorItem, (Me.gint_ThumbnailWidth + Me.gint_ThumbnailHeight) * 2), 0, 0, 25, 60)
+                    Using refSwatchPen As New Pen(ColorItem, (Me.gint_ThumbnailWidth + Me.gint_ThumbnailHeight) * 2)
+                        graph.DrawLine(refSwatchPen, 0, 0, 25, 60)
+                    End Using
                 End Using
                 Return imgPretty
             End Function)
@@ -353,8 +363,9 @@ Friend Class ColorPickerForm
             ' 5 * (65 - 50) = 75, a translucent white. The pen is twice the swatch width, so one
             ' diagonal line washes the whole box.
             Dim intEffect As Integer = 5 * (intAlpha - 50)
-            Dim refPen As New System.Drawing.Pen(System.Drawing.Color.FromArgb(intEffect, 255, 255, 255), refPtr.Width * 2)
-            e.Graphics.DrawLine(refPen, 0, 0, refPtr.Width, refPtr.Height)
+            Using refPen As New System.Drawing.Pen(System.Drawing.Color.FromArgb(intEffect, 255, 255, 255), refPtr.Width * 2)
+                e.Graphics.DrawLine(refPen, 0, 0, refPtr.Width, refPtr.Height)
+            End Using
         End If
     End Sub
 
