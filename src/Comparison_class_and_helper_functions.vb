@@ -150,7 +150,7 @@ Friend Class PrioritizedItem(Of f)
     ''' Shows the value together with its priority.
     ''' </summary>
     Public Overrides Function ToString() As String
-        Dim text As String = Me.Value.ToString
+        Dim text As String = If(Me.Value IsNot Nothing, Me.Value.ToString, String.Empty)
         Dim s As New StringBuilder(text)
         s.AppendFormat(StringTable.a(46808), Me.Priority)
         Return s.ToString
