@@ -356,6 +356,10 @@ Partial Friend NotInheritable Class DataMigrator
                     End If
                 Catch ex As FormatException
                     renew = True
+                Catch ex As ArgumentNullException
+                    renew = True
+                Catch ex As OverflowException
+                    renew = True
                 End Try
                 If renew Then
                     databaseGuid = Guid.NewGuid()
@@ -429,7 +433,7 @@ Partial Friend NotInheritable Class DataMigrator
                 contactIds.Add(DirectCast(row(StringTable.GetString(995)), Guid))
                 Dim contactRow As New Dictionary(Of String, Object)
                 contactRows.Add(contactRow)
-                contactRow(StringTable.GetString(19288)) = CStr(row(StringTable.GetString(19288))).Trim()
+                contactRow(StringTable.GetString(19288)) = If(CStr(row(StringTable.GetString(19288))) Is Nothing, Nothing, CStr(row(StringTable.GetString(19288))).Trim())
             Next
 
             editor.UpdateRows(StringTable.GetString(1461), contactRows, contactIds)
