@@ -28,13 +28,15 @@ Partial Friend NotInheritable Class DataMigrator
                 If logicGuid Is Nothing Then
                     Continue For
                 End If
-                Dim filter = String.Format("parent_guid = '{0}'", "logic_guid", logicGuid.Value, "home_data_tabs.guid")
+                Dim filter = String.Format("parent_guid = '{0}'", logicGuid.Value)
 
 #Region "Custom"
                 For Each row In editor.[as]("custom", filter, Nothing, Nothing)
                     Dim flags As Object = row("logic_operator")
                     If flags IsNot Nothing Then
                         kind = CType(flags, FilterItemKind)
+                    Else
+                        kind = Nothing
                     End If
                     Dim rowGuid = DirectCast(row("guid"), Guid)
                     ' Only kinds 0 to 4 produce a filter set. When kind is Nothing every
@@ -44,7 +46,7 @@ Partial Friend NotInheritable Class DataMigrator
                         ' Item1 never queries for existing rows, so its filter set is always built
                         ' with noExistingRows = False.
                         If kind <> FilterItemKind.Item1 Then
-                            noExistingRows = editor.ap("custom", String.Format("parent_guid = '{0}'", "logic_guid", rowGuid, "home_data_tabs.guid")).Count <= 0
+                            noExistingRows = editor.ap("custom", String.Format("parent_guid = '{0}'", rowGuid)).Count <= 0
                         End If
 
                         Dim filterSet = CreateFilterSet(kind.Value, logicGuid.Value, noExistingRows)
