@@ -29,6 +29,7 @@ Partial Friend NotInheritable Class DataMigrator
                     Case StringTable.a(2532), StringTable.a(2070)
                         ' Eight-byte tick count divided by 10,000,000 ticks per second,
                         ' truncating. For example, 36,000,000,000 ticks becomes "3600".
+                        If effortBytes Is Nothing Then Exit Select
                         Dim longValue As Long = BitConverter.ToInt64(effortBytes, 0) \ 10000000L
                         effortString = longValue.ToString(CultureInfo.InvariantCulture)
                     Case StringTable.a(2061), StringTable.a(673)
@@ -40,6 +41,7 @@ Partial Friend NotInheritable Class DataMigrator
                     Case StringTable.a(5561), StringTable.a(2448), StringTable.a(1367), StringTable.a(1334)
                         ' Only the first byte is kept, so the text is always in the range 0 to
                         ' 255.
+                        If effortBytes Is Nothing Then Exit Select
                         effortString = effortBytes(0).ToString(CultureInfo.InvariantCulture)
                     Case StringTable.a(673)
                         Dim intValue As Integer = BitConverter.ToInt32(effortBytes, 0)
