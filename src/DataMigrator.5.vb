@@ -274,6 +274,11 @@ Partial Friend NotInheritable Class DataMigrator
                 Dim sb As New StringBuilder()
                 Dim first As Boolean = True
 
+                If CStr(param(StringTable.a(3987))).Length = 0 Then
+                    h(StringTable.a(3987)) = ""
+                    Continue For
+                End If
+
                 For Each item As String In CStr(param(StringTable.a(3987))).Split(";"c)
 
                     If first Then
