@@ -67,6 +67,7 @@ Friend Class DatabaseImporter
         ' This must be matched by ResumeNotifications at the end, so every exit from this method
         ' has to reach that call.
         modelTree.SuspendNotifications()
+        Try
 
         ' #################
         ' projects/folders
@@ -512,10 +513,12 @@ Friend Class DatabaseImporter
             cm.Dispose()
         End If
 
-        ' ImportDatabase still disposes this connection after the wait form returns.
-        cn.Close()
+        Finally
+            ' ImportDatabase still disposes this connection after the wait form returns.
+            cn.Close()
 
-        DataModels.ModelTree.ResumeNotifications()
+            DataModels.ModelTree.ResumeNotifications()
+        End Try
 
         Return True
     End Function
@@ -693,9 +696,9 @@ Friend Class DatabaseImporter
         ' Only these three source names get a mapping. Any other Level30Value falls back to the
         ' normal priority. Add throws on an existing key, so the dictionary passed in must be
         ' empty.
-        prios.Add(Msg.PriorNone, priorities.Item(0).Guid)
-        prios.Add(Msg.PriorHigh, priorities.Item(2).Guid)
-        prios.Add(Msg.PriorLow, priorities.Item(4).Guid)
+        prios.Add(Msg.PriorNone, priorities.Item(2).Guid)
+        prios.Add(Msg.PriorHigh, priorities.Item(4).Guid)
+        prios.Add(Msg.PriorLow, priorities.Item(0).Guid)
 
     End Sub
 
