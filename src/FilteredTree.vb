@@ -81,13 +81,13 @@ Friend Class FilteredTree(Of TKey, TData, TValue)
             Case ChangeState.Ancestor
                 ' The root key's own entry is passed on as it is instead of expanding its subtree.
                 If KeyComparer.Equals(entry.a, _rootKey) Then
-                    propagateSelf = newVisible
+                    propagateSelf = True
                 Else
                     addSubtree = newVisible
                 End If
             Case ChangeState.Descendant
                 If KeyComparer.Equals(entry.a, _rootKey) Then
-                    propagateSelf = oldVisible
+                    propagateSelf = True
                 Else
                     removeSubtree = oldVisible
                 End If
@@ -131,7 +131,7 @@ Friend Class FilteredTree(Of TKey, TData, TValue)
                 pairs = formerChildren.SelectMany(Function(key As TKey) Relations.d(Of TKey, TValue)(InnerDataSet, key, ExpressionFlags.h, TraversalOrder.a))
             End If
             For Each pair As KeyValuePair(Of TKey, TValue) In pairs
-                MyBase.Propagate(sender, New MappingEntry(Of TKey, TValue)(pair.Key, InnerDataSet.ParentKey(pair.Key), Nothing, pair.Value, Nothing, ChangeState.Descendant))
+                MyBase.Propagate(sender, New MappingEntry(Of TKey, TValue)(pair.Key, If(KeyComparer.Equals(pair.Key, entry.a), entry.b, InnerDataSet.ParentKey(pair.Key)), Nothing, pair.Value, Nothing, ChangeState.Descendant))
             Next
         ElseIf propagateSelf Then
             MyBase.Propagate(sender, entry)
