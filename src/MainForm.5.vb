@@ -707,7 +707,7 @@ Partial Friend Class MainForm
                 attachmentsHelper.Parent = New AttachmentSet(selectedGuid, If(Not isNotesView, AttachmentKind.Spreadsheet, AttachmentKind.Note))
             End If
 
-            If isSpreadsheetView AndAlso Not _isFilterActive Then
+            If isSpreadsheetView AndAlso Not _isFilterActive AndAlso uxTreeView.SelectedTreeGuid.HasValue Then
                 DataModels.ModelTree.ap(uxTreeView.SelectedTreeGuid.Value, uiSpreadsheet)
             End If
 
