@@ -90,7 +90,7 @@ Partial Friend Class MainForm
 												   "Press OK and this will be reset to default." & vbCrLf &
 												   "Press CANCEL if you wish to fix the problem manually" & vbCrLf & vbCrLf &
 												   "Click CANCEL and try if this continues to happen then can send us an email for help." _
-												   , CType(MsgBoxStyle.OkCancel + MsgBoxStyle.Critical + MsgBoxStyle.Question, MsgBoxStyle), AppServices.FeatureManager.GetProductName(False, True))
+												   , CType(MsgBoxStyle.OkCancel + MsgBoxStyle.Critical, MsgBoxStyle), AppServices.FeatureManager.GetProductName(False, True))
 
 					Case MsgBoxResult.Cancel
 						MsgBox(AppServices.FeatureManager.GetProductName(True, False) &
