@@ -25,7 +25,7 @@ Class Migration144To145
 		editor.EnsureColumn(StringTable.Get(632), StringTable.Get(2270), VistaDBType.SmallMoney, False, StringTable.Get(16984), False, False)
 		editor.EnsureColumn(StringTable.Get(632), StringTable.Get(2298), VistaDBType.SmallMoney, False, StringTable.Get(16984), False, False)
 		editor.EnsureColumn(StringTable.Get(4396), StringTable.Get(4475), VistaDBType.SmallMoney, False, StringTable.Get(16984), False, False)
-		editor.AddColumn(StringTable.Get(4396), StringTable.Get(673), VistaDBType.NChar, False, Nothing, False, Nothing)
+		editor.EnsureColumn(StringTable.Get(4396), StringTable.Get(673), VistaDBType.NChar, False, Nothing, False, Nothing)
 		' Both data steps run after the columns above are ensured and before the drops below, so
 		' table 4396 still has every column it had before this step while they run.
 		DataMigrator.ApplyTimestampNow(editor)
