@@ -656,6 +656,8 @@ Friend Class Migration129To130
         ' The .d entries follow the order of the al calls.
         With log
             .d(StringTable.a(632), StringTable.a(2998))
+            .d(StringTable.a(632), StringTable.a(2981))
+            .d(StringTable.a(632), StringTable.a(3023))
             .d(StringTable.a(632), StringTable.a(3057))
             .d(StringTable.a(632), StringTable.a(2578))
             .d(StringTable.a(632), StringTable.a(2623))
