@@ -7,9 +7,9 @@ Friend Class NodeCountForwarder(Of TKey)
 
     Public Overridable ReadOnly Property NodeCount(ByVal key As TKey) As Integer Implements INodeCounter(Of TKey).NodeCount
         Get
-            ' Reads the wrapped indexer, not this class's Count. An override of Count, such as
+            ' Reads the wrapped NodeCount, not this class's Count. An override of Count, such as
             ' KeyCountView's total key, does not change NodeCount.
-            Return _decorated(key)
+            Return _decorated.NodeCount(key)
         End Get
     End Property
 
