@@ -39,7 +39,8 @@ Partial Friend Class ListManagementForm
         Me.CntVisualDivider1 = New SeparatorPanel()
         Me.cmbDefaultValue = New DefaultValueComboBox()
         Me.lblDefaultValue = New System.Windows.Forms.Label()
-        Me.ToolTipMain = New System.Windows.Forms.ToolTip()
+        Me.components = New System.ComponentModel.Container()
+        Me.ToolTipMain = New System.Windows.Forms.ToolTip(Me.components)
         Me.btnC = New ActionButton()
         Dim TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
         TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
