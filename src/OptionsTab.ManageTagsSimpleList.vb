@@ -107,7 +107,7 @@ Partial Friend Class ListManagementForm
 
                 Else
 
-                    Me.Text = "hat_Types"
+                    Me.Text = Me.FormHeader.Title
 
                     Me.FormHeader.Title = Me.Text
 
@@ -139,7 +139,7 @@ Partial Friend Class ListManagementForm
 
                 Else
 
-                    Me.Text = "hti_ucFHManageSimpleTit"
+                    Me.Text = Me.FormHeader.Title
 
                     Me.FormHeader.Title = Me.Text
 
