@@ -74,13 +74,13 @@ Friend Class OrderedMap(Of TKey, TValue)
     End Sub
 
     Public Sub AddAfterKey(anchor As TValue, key As TKey, value As TValue)
-        Dim existing As LinkedListNode(Of TValue) = _nodes(key)
+        Dim existing As LinkedListNode(Of TValue) = _list.Find(anchor)
         Dim node As LinkedListNode(Of TValue) = _list.AddAfter(existing, value)
         _nodes.Add(key, node)
     End Sub
 
     Public Sub AddBeforeKey(anchor As TValue, key As TKey, value As TValue)
-        Dim existing As LinkedListNode(Of TValue) = _nodes(key)
+        Dim existing As LinkedListNode(Of TValue) = _list.Find(anchor)
         Dim node As LinkedListNode(Of TValue) = _list.AddBefore(existing, value)
         _nodes.Add(key, node)
     End Sub
