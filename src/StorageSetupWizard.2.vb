@@ -249,7 +249,7 @@ Partial Friend Class StorageSetupWizard
         Dim transition As PageTransition = _stepStates(currentStep)
         transition.Transition.Invoke(args)
       ElseIf args.Direction = StepDirection.Backward Then
-        args.NextStep = If(_stepHistory.Count > 0, _stepHistory.Peek(), WizardStep.None)
+        args.NextStep = If(_stepHistory.Count > 1, _stepHistory.ElementAt(1), Me.GetStepForPage(page))
       Else
         args.NextStep = Me.GetStepForPage(page)
       End If
@@ -283,7 +283,7 @@ Partial Friend Class StorageSetupWizard
       Loop
 
       ' Backward removes the top history entry, and Forward or Jump pushes the step being entered.
-      ' An empty history sends Back to None, which completes the wizard.
+      ' The step the wizard opens on is not pushed, so Back from the only entry takes the page asked for.
       If args.NextStep <> WizardStep.None Then
         If args.Direction = StepDirection.Backward Then
           _stepHistory.Pop()
