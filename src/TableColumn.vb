@@ -218,7 +218,7 @@ Friend Class TableColumn : Implements IColumn
     Public Overrides Function GetHashCode() As Integer
         ' Built from the same two fields as Equals, so equal columns hash alike. A column named
         ' like its own table hashes to 0, since x Xor x = 0.
-        Return Me.Name.GetHashCode Xor Me.TableName.GetHashCode
+        Return If(Me.Name, String.Empty).GetHashCode Xor Me.TableName.GetHashCode
     End Function
 
 
