@@ -376,7 +376,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 
                     ' A web link's name becomes a prefix only when it holds non-whitespace text.
                     If String.IsNullOrEmpty(attachment.Name) = False AndAlso attachment.Name.Trim <> "" Then
-                        prefix = attachment.Name & StringTable.a(39131)
+                        prefix = HtmlUtil.h(attachment.Name, True) & StringTable.a(39131)
                     End If
 
                     writer.Write(prefix & StringTable.a(42663) & EmailUtil.h(attachment.Url) & StringTable.a(41857) & HtmlUtil.h(EmailUtil.f(attachment.Url), True) & StringTable.a(42932))
