@@ -90,6 +90,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 
 		Dim streamList As New List(Of IO.Stream)
 
+		Try
 		Using mail As New Net.Mail.MailMessage
 
 			With mail
@@ -186,7 +187,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 			End With
 
 			'Create SMTP Client
-			Dim smtp As New Net.Mail.SmtpClient
+			Using smtp As New Net.Mail.SmtpClient
 			With smtp
 				.DeliveryMethod = Net.Mail.SmtpDeliveryMethod.Network
 				.Host = smtpMailServer
@@ -228,8 +229,13 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 					item.Dispose()
 				Next
 			End Try
+			End Using
 
 		End Using
+		Catch ex As Exception
+			ListRefresher.c()
+			Throw
+		End Try
 
 	End Function
 
