@@ -645,7 +645,9 @@ Friend MustInherit Class KeyedCollection(Of K As FilterRecord)
 		found = False
 		' The cast goes through Object because K and FilterRecord are separate types to the
 		' compiler. If the first record isn't a K, DirectCast throws InvalidCastException.
-		Return DirectCast(CObj(table.First()), K)
+		Dim record As K = DirectCast(CObj(table.First()), K)
+		found = True
+		Return record
 	End Function
 
 	''' <summary>
