@@ -53,7 +53,12 @@ Partial Friend Module TreeTraversal
         End If
 
         If (flags And ExpressionFlags.Descendants) <> 0 Then
-            items = CollectionHelper.ConcatWith(items, SkipUnlessSelf(TraverseFrom(tree, key, order), includeSelf))
+            If order = TraversalOrder.Postorder Then
+                ' Postorder yields key last, so the walk is reversed around the skip.
+                items = CollectionHelper.ConcatWith(items, SkipUnlessSelf(TraverseFrom(tree, key, order).Reverse(), includeSelf).Reverse())
+            Else
+                items = CollectionHelper.ConcatWith(items, SkipUnlessSelf(TraverseFrom(tree, key, order), includeSelf))
+            End If
         ElseIf (flags And ExpressionFlags.Children) <> 0 Then
             ' Key goes before its direct children, so self comes first.
             If includeSelf Then
