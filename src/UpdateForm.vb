@@ -142,7 +142,7 @@ Partial Class UpdateForm
             If TextHelper.IsNullOrEmpty(info.Changelog) Then
 
                 ' Append empty
-                Me.uiReleaseNotes.Text &= "<br>"
+                Me.uiReleaseNotes.Text &= Environment.NewLine
 
             Else
 
