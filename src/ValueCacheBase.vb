@@ -11,6 +11,7 @@ Friend MustInherit Class ValueCacheBase
 
 		' Cached per factory delegate: a hit returns the stored object without running the factory
 		' again.
+		SyncLock objLock
 		If Not dicObj.TryGetValue(cf, obj) Then
 
 			obj = cf.Invoke
@@ -22,6 +23,7 @@ Friend MustInherit Class ValueCacheBase
 			End If
 
 		End If
+		End SyncLock
 
 		Return DirectCast(obj, T)
 
