@@ -208,8 +208,9 @@ Friend Class WatermarkTextBox
                         'startposition points now just before the start of this word.
                         Me.Select(startposition + 1, SelectionStart - startposition - 1)
                         If SelectedText.Contains(vbCrLf) Then
-                            Dim newcaretposition As Integer = Text.LastIndexOf(vbCr)
-                            SelectionStart = newcaretposition
+                            Dim selectionend As Integer = SelectionStart + SelectionLength
+                            Dim newcaretposition As Integer = Text.LastIndexOf(vbCr, selectionend - 1)
+                            Me.Select(newcaretposition, selectionend - newcaretposition)
                         End If
 
                         SelectedText = String.Empty
@@ -241,6 +242,8 @@ Friend Class WatermarkTextBox
                                 If caretposition <> Text.Length - 1 Then
                                     'skip to the end of word in the string
                                     endposition = Text.IndexOf(" "c, caretposition)
+                                    Dim linebreak As Integer = Text.IndexOfAny(New Char() {ControlChars.Cr, ControlChars.Lf}, caretposition)
+                                    If linebreak > caretposition AndAlso (endposition = -1 OrElse linebreak < endposition) Then endposition = linebreak - 1
                                     If endposition = -1 Then endposition = Text.IndexOf(ControlChars.Lf, caretposition)
                                     If endposition = -1 Then endposition = Text.Length - 1
                                 End If
