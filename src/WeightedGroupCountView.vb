@@ -16,6 +16,12 @@ Friend Class WeightedGroupCountView(Of TIndex As Structure, TRow, T2)
     ' the relationship is recorded when suspension ends
     Private ReadOnly _pendingMoves As Dictionary(Of T2, T2)
 
+    ' number of rows added while suspended, by source key
+    Private ReadOnly _pendingAddCounts As Dictionary(Of T2, Integer)
+
+    ' number of rows removed while suspended, by source key
+    Private ReadOnly _pendingReleaseCounts As Dictionary(Of T2, Integer)
+
     Public Sub New( _
             ByVal source As IObservableTable(Of TIndex, TRow), _
             ByVal keySelector As Func(Of TRow, T2), _
@@ -45,14 +51,18 @@ Friend Class WeightedGroupCountView(Of TIndex As Structure, TRow, T2)
 
             _suspendedChanges = New Dictionary(Of T2, CountChangedEventArgs)
             _pendingMoves = New Dictionary(Of T2, T2)
+            _pendingAddCounts = New Dictionary(Of T2, Integer)
+            _pendingReleaseCounts = New Dictionary(Of T2, Integer)
         Else
-            ' All four maps share one comparer, so a source key matches the same entry in each of
+            ' All the maps share one comparer, so a source key matches the same entry in each of
             ' them.
             _referenceCounts = CollectionUtilities.CreateDictionaryWithComparer(Of T2, Integer)(affa)
             _nodeKeys = CollectionUtilities.CreateDictionaryWithComparer(Of T2, T2)(affa)
 
             _suspendedChanges = New Dictionary(Of T2, CountChangedEventArgs)(affa)
             _pendingMoves = New Dictionary(Of T2, T2)(affa)
+            _pendingAddCounts = New Dictionary(Of T2, Integer)(affa)
+            _pendingReleaseCounts = New Dictionary(Of T2, Integer)(affa)
         End If
 
         If activate Then Me.Initialize()
@@ -73,9 +83,12 @@ Friend Class WeightedGroupCountView(Of TIndex As Structure, TRow, T2)
         Dim nodeKey As T2 = agcs(row)
 
         If IsSuspended Then
-            ' A second row with the same source key added while suspended overwrites this entry,
-            ' so resuming adds one reference for that key.
+            ' Rows with the same source key added while suspended share this entry; their number
+            ' is kept so resuming adds one reference per row.
             _pendingMoves(sourceKey) = nodeKey
+            Dim addCount As Integer
+            _pendingAddCounts.TryGetValue(sourceKey, addCount)
+            _pendingAddCounts(sourceKey) = addCount + 1
 
         Else
             Me.AddReference(nodeKey, sourceKey)
@@ -91,7 +104,21 @@ Friend Class WeightedGroupCountView(Of TIndex As Structure, TRow, T2)
         If IsSuspended Then
             ' Nothing means the weight is read when suspension ends; an entry that already holds a
             ' node data change is kept.
-            If Not _suspendedChanges.ContainsKey(sourceKey) Then _suspendedChanges.Add(sourceKey, Nothing)
+            Dim addCount As Integer
+            If _pendingAddCounts.TryGetValue(sourceKey, addCount) AndAlso affa.Equals(_pendingMoves(sourceKey), nodeKey) Then
+                ' A row added to the same node while suspended is taken back instead of released.
+                If addCount > 1 Then
+                    _pendingAddCounts(sourceKey) = addCount - 1
+                Else
+                    _pendingAddCounts.Remove(sourceKey)
+                    _pendingMoves.Remove(sourceKey)
+                End If
+            Else
+                If Not _suspendedChanges.ContainsKey(sourceKey) Then _suspendedChanges.Add(sourceKey, Nothing)
+                Dim releaseCount As Integer
+                _pendingReleaseCounts.TryGetValue(sourceKey, releaseCount)
+                _pendingReleaseCounts(sourceKey) = releaseCount + 1
+            End If
 
         Else
             Me.ReleaseReference(sourceKey, Me.GetWeight(sourceKey))
@@ -119,6 +146,12 @@ Friend Class WeightedGroupCountView(Of TIndex As Structure, TRow, T2)
             Dim pendingMoves As List(Of KeyValuePair(Of T2, T2)) = CollectionHelper.q(_pendingMoves)
             _pendingMoves.Clear()
 
+            Dim addCounts As New Dictionary(Of T2, Integer)(_pendingAddCounts, _pendingAddCounts.Comparer)
+            _pendingAddCounts.Clear()
+
+            Dim releaseCounts As New Dictionary(Of T2, Integer)(_pendingReleaseCounts, _pendingReleaseCounts.Comparer)
+            _pendingReleaseCounts.Clear()
+
             ' Releases run before adds, so a source key removed and re-added under another node
             ' while suspended has dropped its old reference before AddReference checks it.
             For Each change As KeyValuePair(Of T2, CountChangedEventArgs) In suspendedChanges
@@ -126,11 +159,18 @@ Friend Class WeightedGroupCountView(Of TIndex As Structure, TRow, T2)
                 ' node still holds the old weight, which CountBefore gives back. Example: weight 3
                 ' counted, row removed, data then goes from 3 to 5: 3 is subtracted.
                 Dim weight As Integer = If(change.Value Is Nothing, Me.GetWeight(change.Key), change.Value.CountBefore)
-                Me.ReleaseReference(change.Key, weight)
+                Dim releaseCount As Integer
+                releaseCounts.TryGetValue(change.Key, releaseCount)
+                For releaseIndex As Integer = 1 To releaseCount
+                    Me.ReleaseReference(change.Key, weight)
+                Next
             Next
 
             For Each move As KeyValuePair(Of T2, T2) In pendingMoves
-                Me.AddReference(move.Value, move.Key)
+                Dim addCount As Integer = addCounts(move.Key)
+                For addIndex As Integer = 1 To addCount
+                    Me.AddReference(move.Value, move.Key)
+                Next
             Next
         End If
 
