@@ -92,9 +92,9 @@ Public Class SchemaUpgradeTests
 	''' Writes a file at version 74: the tables of the integer-keyed generation with the id links
 	''' the 74 to 75 step turns into Guid links. Task 2's parent is task 1; the attachment belongs
 	''' to task 2 through its parent-type column; the settings row holds the -1 marker in one column
-	''' and names list 1 in its id list.
+	''' and names list 1 in its id list, or the given list.
 	''' </summary>
-	Private Sub WriteVersion74()
+	Private Sub WriteVersion74(Optional ByVal idList As String = "1")
 		Using connection As VistaDBConnection = VistaDBConnection.CreateDatabase(Me._fileName)
 			Dim schema As New DatabaseSchema(connection)
 			For Each table As Integer In New Integer() {583, 632, 5142, 5744, 5782, 1624, 1495, 1461, 1588, 1571, 1713, 3400, 4396, 1342, 1484, 1150, 1509, 5369, 5983, 6440}
@@ -118,7 +118,7 @@ Public Class SchemaUpgradeTests
 				New Dictionary(Of String, Object) From {{S(7693), 2}, {S(6652), 1}}})
 			schema.InsertRows(S(5782), {New Dictionary(Of String, Object) From {{S(7693), 1}, {S(5830), 1}, {S(5832), 2}}})
 			schema.InsertRows(S(1342), {New Dictionary(Of String, Object) From {{S(7693), 1}}})
-			schema.InsertRows(S(3400), {New Dictionary(Of String, Object) From {{S(7693), 1}, {S(6579), -1}, {S(3987), "1"}, {S(6107), False}}})
+			schema.InsertRows(S(3400), {New Dictionary(Of String, Object) From {{S(7693), 1}, {S(6579), -1}, {S(3987), idList}, {S(6107), False}}})
 			schema.StoredVersion = New SchemaVersion(74)
 		End Using
 	End Sub
@@ -140,6 +140,51 @@ Public Class SchemaUpgradeTests
 			Dim settings = Me.Rows(connection, S(3400)).Single()
 			Xunit.Assert.Equal(True, settings(S(3947)))
 			Xunit.Assert.Equal(Me.Rows(connection, S(1342)).Single()(S(995)).ToString(), settings(S(3987)))
+		End Using
+	End Sub
+
+	<Fact>
+	Public Sub Upgrade74To75KeepsAnEmptyIdList()
+		Me.WriteVersion74("")
+
+		Using connection As VistaDBConnection = VistaDBConnection.OpenDatabase(Me._fileName)
+			SchemaUpgradeRunner.Steps.Single(Function(s) s.VersionFrom.Number = 74).Run(New SchemaEditor(connection), New MigrationLog())
+
+			Xunit.Assert.Equal("", Me.Rows(connection, S(3400)).Single()(S(3987)))
+		End Using
+	End Sub
+
+	<Fact>
+	Public Sub Upgrade105To106TrimsEmailsAndKeepsAContactWithoutOne()
+		Using connection As VistaDBConnection = VistaDBConnection.CreateDatabase(Me._fileName)
+			Dim editor As New SchemaEditor(connection)
+			editor.CreateTable(S(1461))
+			editor.AddColumn(S(1461), S(19288), VistaDBType.NVarChar, True, Nothing, False, False)
+			editor.InsertRow(S(1461), New Dictionary(Of String, Object) From {{S(995), Guid.NewGuid()}, {S(19288), " ann@example.com "}})
+			editor.InsertRow(S(1461), New Dictionary(Of String, Object) From {{S(995), Guid.NewGuid()}, {S(19288), Nothing}})
+
+			SchemaUpgradeRunner.Steps.Single(Function(s) s.VersionFrom.Number = 105).Run(editor, New MigrationLog())
+
+			Dim emails = Me.Rows(connection, S(1461)).Select(Function(r) r(S(19288))).ToList()
+			Xunit.Assert.Contains("ann@example.com", emails)
+			Xunit.Assert.Contains(Nothing, emails)
+		End Using
+	End Sub
+
+	<Fact>
+	Public Sub Upgrade116To117LeavesAMissingTimeEffortEmpty()
+		Using connection As VistaDBConnection = VistaDBConnection.CreateDatabase(Me._fileName)
+			Dim editor As New SchemaEditor(connection)
+			For Each table As Integer In New Integer() {1884, 2028}
+				editor.CreateTable(S(table))
+				editor.AddColumn(S(table), S(19392), VistaDBType.Image, True, Nothing, False, False)
+			Next
+			editor.AddColumn(S(1884), S(1947), VistaDBType.NVarChar, True, Nothing, False, False)
+			editor.InsertRow(S(1884), New Dictionary(Of String, Object) From {{S(995), Guid.NewGuid()}, {S(1947), S(2532)}, {S(19392), Nothing}})
+
+			SchemaUpgradeRunner.Steps.Single(Function(s) s.VersionFrom.Number = 116).Run(editor, New MigrationLog())
+
+			Xunit.Assert.Null(Me.Rows(connection, S(1884)).Single()(S(6757)))
 		End Using
 	End Sub
 
