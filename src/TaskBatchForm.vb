@@ -128,7 +128,7 @@ Partial Friend Class TaskBatchForm
         ' KeyPreview lets the form see keys before the text box, and the text box handles
         ' Ctrl+Enter itself, so returning here keeps AddItems from running twice for one
         ' keystroke.
-        If txtTasks.Focused = True Then Exit Sub '-> fix for 84456
+        If txtTasks.Focused = True Then Exit Sub
         If Control.ModifierKeys = Keys.Control And e.KeyCode = Keys.Enter Then
             e.Handled = True  '-> otherwise F10 window displays on Ctrl+Enter
             e.SuppressKeyPress = True ' Prevent the window from beeping
