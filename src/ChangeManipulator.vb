@@ -86,7 +86,7 @@ Friend Class ChangeManipulator(Of T)
     End Function
 
     Public Function CreateNegative(node As ChangeSet) As Tuple(Of ChangePair(Of AggregateSums), BeforeAfter(Of T)) Implements ITripleOps(Of ChangeSet, AggregateSums, BeforeAfter(Of T)).GetInverse
-        Dim pair = node.ResetDirectChildrenSums()
+        Dim pair = node.GetNegativeChanges()
         ' Removal has only before values; After is Nothing.
         Dim result = New BeforeAfter(Of T)(_steps.Select(Function(item) item._apply.Invoke(node)), Nothing)
         Return New Tuple(Of ChangePair(Of AggregateSums), BeforeAfter(Of T))(pair, result)

@@ -73,7 +73,7 @@ Partial Friend Class ChangeSet
     ''' descendants and removes ancestor sums the same way. For example, own 2 with descendants 5
     ''' gives -7.
     ''' </summary>
-    Public Shadows Function ResetDirectChildrenSums() As ChangePair(Of AggregateSums)
+    Public Function GetNegativeChanges() As ChangePair(Of AggregateSums)
         Return New ChangePair(Of AggregateSums)(
             New AggregateSums(Id, Indices().Select(Function(index) -afle(index) - _values(index)), Indices().Select(Function(index) -_values(index)), Nothing, Nothing, -_allDescendantsTotal - 1, -1, 0, 0),
             New AggregateSums(Id, Nothing, Nothing, Indices().Select(Function(index) -_allAncestorValues(index) - _values(index)), Indices().Select(Function(index) -_values(index)), 0, 0, -_allAncestorsTotal - 1, -1))
@@ -117,7 +117,7 @@ Partial Friend Class ChangeSet
     ''' No scalar delta; EmptySummary stands in the delta slot.
     ''' </summary>
     Private Function NegativeChanges() As Tuple(Of ChangePair(Of IAggregate), IChangeDelta) Implements ISummaryNode.Negated
-        Return New Tuple(Of ChangePair(Of IAggregate), IChangeDelta)(ResetDirectChildrenSums().a(Of IAggregate)(), New EmptySummary())
+        Return New Tuple(Of ChangePair(Of IAggregate), IChangeDelta)(GetNegativeChanges().a(Of IAggregate)(), New EmptySummary())
     End Function
 
     Private Function PositiveChanges() As Tuple(Of ChangePair(Of IAggregate), IChangeDelta) Implements ISummaryNode.Incremented

@@ -144,7 +144,7 @@ Partial Friend Class RecurrenceEditor
 		End Get
 	End Property
 
-	Private _suppressEvents As Boolean = False
+	Private _showPromo As Boolean = False
 	Private _previewText As String = String.Empty
 
 	''' <summary>

@@ -71,7 +71,7 @@ Partial Friend Class RecurrenceEditor
 	''' editor's inputs are disabled.
 	''' </summary>
 	Private Sub UpdateShowPromo(ByVal value As Boolean)
-		Me._suppressEvents = value
+		Me._showPromo = value
 		Me.uiLayoutMain.Enabled = Not value
 	End Sub
 

@@ -67,7 +67,7 @@ Partial Friend Class RecurrenceEditor
     <DefaultValue(False)> _
     Public Property ShowPromo As Boolean
         Get
-            Return _suppressEvents
+            Return _showPromo
         End Get
         Set(value As Boolean)
             Me.UpdateShowPromo(value)

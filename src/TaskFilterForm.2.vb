@@ -18,10 +18,9 @@ Partial Class TaskFilterForm
     '** Helper functions: transfer settings from control to object
     '*******************************************************************************
 
-    Private Sub TransferContext()
-        ' Despite its name, this copies from the filter to the screen. When the criterion is
-        ' inactive, the checkbox is cleared but the selected contexts and their label are left as
-        ' they were.
+    Private Sub TransferContextToControl()
+        ' Copies from the filter to the screen. When the criterion is inactive, the checkbox is
+        ' cleared but the selected contexts and their label are left as they were.
         chkContext.Checked = ItemFilter.ContextActive
 
         If (ItemFilter.ContextActive = True) Then

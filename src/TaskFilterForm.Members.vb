@@ -99,7 +99,7 @@ Partial Friend Class TaskFilterForm
 			Me.TransferCompletionDateToControl()
 			Me.TransferCreationDateToControl()
 			Me.TransferIncludeItemsWithExpiredDatesToControl()
-			Me.TransferContext()
+			Me.TransferContextToControl()
 			Me.TransferContactToControl()
 			Me.TransferPercentDoneToControl()
 			Me.TransferTimeEstimateToControl()
@@ -132,7 +132,7 @@ Partial Friend Class TaskFilterForm
 		Me.TransferHideItemsFromLists()
 	End Sub
 
-	''' <summary>The chosen contexts into the filter (the counterpart of TransferContext).</summary>
+	''' <summary>The chosen contexts into the filter (the counterpart of TransferContextToControl).</summary>
 	Private Sub TransferContextFromControl()
 		Me.ItemFilter.ContextActive = Me.chkContext.Checked
 		If Me.ItemFilter.ContextActive Then Me.ItemFilter.Context.Guids = New HashSet(Of BarItemTag)(Me._optionCountsThird.Keys)
