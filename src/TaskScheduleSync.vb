@@ -1,3 +1,5 @@
+Imports Tellenia.Stdlw.Recurrences
+
 Partial Friend NotInheritable Class DataMigrator
     ''' <summary>
     ''' Moves type-2 reminder rows onto their task as schedule fields and deletes those rows. Type-3
@@ -106,13 +108,13 @@ Partial Friend NotInheritable Class DataMigrator
                                     ' 90.
                                     taskUpdates.Add(New Dictionary(Of String, Object) From {
                                         {StringTable.a(5561), True},
-                                        {StringTable.a(6804), RepeatFrequency.Yearly},
-                                        {StringTable.a(6843), ReminderUnit.Weeks},
+                                        {StringTable.a(6804), RecurrenceFrequency.Hourly},
+                                        {StringTable.a(6843), RecurrenceAction.Notify},
                                         {StringTable.a(6873), creationDate.Date},
                                         {StringTable.a(6854), Nothing},
                                         {StringTable.a(6889), hours * 60 + minutes},
                                         {StringTable.a(7447), False},
-                                        {StringTable.a(5192), ReminderStatus.Cancelled},
+                                        {StringTable.a(5192), RecurrenceMode.FromStartOnlyWhenRunning},
                                         {StringTable.a(5240), currentTime},
                                         {StringTable.a(7533), reminderDate}
                                     })
@@ -128,8 +130,8 @@ Partial Friend NotInheritable Class DataMigrator
                                     taskIds.Add(taskId)
                                     taskUpdates.Add(New Dictionary(Of String, Object) From {
                                         {StringTable.a(5561), True},
-                                        {StringTable.a(6804), RepeatFrequency.None},
-                                        {StringTable.a(6843), ReminderUnit.Weeks},
+                                        {StringTable.a(6804), RecurrenceFrequency.Daily},
+                                        {StringTable.a(6843), RecurrenceAction.Notify},
                                         {StringTable.a(6825), alarmDate.TimeOfDay.Ticks},
                                         {StringTable.a(6873), creationDate.Date},
                                         {StringTable.a(6854), Nothing},
