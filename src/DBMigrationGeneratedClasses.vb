@@ -28,7 +28,7 @@ Friend Class Upgrade35To36
         ' DirectCast throws InvalidCastException when builder is not a TableBuilder. Every step
         ' that adds or alters columns therefore needs a TableBuilder passed in. DropColumn,
         ' CreateTable and CreateIndex are called on DatabaseSchema and need no cast.
-        Call DirectCast(builder, TableBuilder).AlterColumnType(StringTable.GetString(632), StringTable.GetString(5561), CType(17, VistaDB.VistaDBType), False, StringTable.GetString(16984), True, Nothing)
+        Call DirectCast(builder, TableBuilder).AlterColumnType(StringTable.GetString(632), StringTable.GetString(5561), VistaDB.VistaDBType.Bit, False, StringTable.GetString(16984), True, Nothing)
 	End Sub
 
 End Class
@@ -51,7 +51,7 @@ Friend Class Upgrade36To37
         ' Changes a second column of the same table in the same way as Upgrade35To36. Because the
         ' two changes are separate versions, a file can stand at 36 with only the first one
         ' applied.
-        Call DirectCast(builder, TableBuilder).AlterColumnType(StringTable.GetString(632), StringTable.GetString(2448), CType(17, VistaDB.VistaDBType), False, StringTable.GetString(16984), True, Nothing)
+        Call DirectCast(builder, TableBuilder).AlterColumnType(StringTable.GetString(632), StringTable.GetString(2448), VistaDB.VistaDBType.Bit, False, StringTable.GetString(16984), True, Nothing)
 	End Sub
 
 End Class
@@ -72,7 +72,7 @@ Friend Class Upgrade37To38
 	End Property
 	Protected Overrides Sub ApplyChanges(ByVal builder As DatabaseSchema, ByVal Helper As IMigrationLog)
         ' The last argument is True here, while most AddColumn calls in later steps pass False.
-        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1713), StringTable.GetString(5548), CType(17, VistaDB.VistaDBType), False, StringTable.GetString(16984), False, True)
+        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1713), StringTable.GetString(5548), VistaDB.VistaDBType.Bit, False, StringTable.GetString(16984), False, True)
 	End Sub
 
 End Class
@@ -113,7 +113,7 @@ Friend Class Upgrade39To40
 		End Get
 	End Property
 	Protected Overrides Sub ApplyChanges(ByVal builder As DatabaseSchema, ByVal Helper As IMigrationLog)
-        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(3400), StringTable.GetString(5603), CType(10, VistaDB.VistaDBType), False, StringTable.GetString(16984), False, True)
+        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(3400), StringTable.GetString(5603), VistaDB.VistaDBType.Int, False, StringTable.GetString(16984), False, True)
 	End Sub
 
 End Class
@@ -136,12 +136,12 @@ Friend Class Upgrade40To41
         builder.CreateTable(StringTable.GetString(5142))
         ' Every column of the new table passes Nothing as the fifth argument except the last one.
         ' The last one also differs in its sixth argument.
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5142), StringTable.GetString(730), CType(6, VistaDB.VistaDBType), False, Nothing, False, False)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5142), StringTable.GetString(5127), CType(10, VistaDB.VistaDBType), False, Nothing, False, False)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5142), StringTable.GetString(572), CType(20, VistaDB.VistaDBType), False, Nothing, False, False)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5142), StringTable.GetString(561), CType(10, VistaDB.VistaDBType), False, Nothing, False, False)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5142), StringTable.GetString(2766), CType(10, VistaDB.VistaDBType), False, Nothing, False, False)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5142), StringTable.GetString(591), CType(17, VistaDB.VistaDBType), False, StringTable.GetString(16984), True, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5142), StringTable.GetString(730), VistaDB.VistaDBType.NVarChar, False, Nothing, False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5142), StringTable.GetString(5127), VistaDB.VistaDBType.Int, False, Nothing, False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5142), StringTable.GetString(572), VistaDB.VistaDBType.Image, False, Nothing, False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5142), StringTable.GetString(561), VistaDB.VistaDBType.Int, False, Nothing, False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5142), StringTable.GetString(2766), VistaDB.VistaDBType.Int, False, Nothing, False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5142), StringTable.GetString(591), VistaDB.VistaDBType.Bit, False, StringTable.GetString(16984), True, False)
     End Sub
 
 End Class
@@ -163,7 +163,7 @@ Friend Class Upgrade41To42
         ' Changes the type code of a column that Upgrade40To41 added with code 10. Files already
         ' at version 41 were built by that step, so the change has to come as a new step; editing
         ' the earlier call would not reach those files.
-        DirectCast(builder, TableBuilder).AlterColumnType(StringTable.GetString(5142), StringTable.GetString(2766), CType(6, VistaDB.VistaDBType), False, Nothing, False, Nothing)
+        DirectCast(builder, TableBuilder).AlterColumnType(StringTable.GetString(5142), StringTable.GetString(2766), VistaDB.VistaDBType.NVarChar, False, Nothing, False, Nothing)
 	End Sub
 
 End Class
@@ -182,8 +182,8 @@ Friend Class Upgrade42To43
 		End Get
 	End Property
     Protected Overrides Sub ApplyChanges(ByVal builder As DatabaseSchema, ByVal DBHelper As IMigrationLog)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(583), StringTable.GetString(5176), CType(10, VistaDB.VistaDBType), False, StringTable.GetString(16984), False, False)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(632), StringTable.GetString(5153), CType(10, VistaDB.VistaDBType), False, StringTable.GetString(16984), False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(583), StringTable.GetString(5176), VistaDB.VistaDBType.Int, False, StringTable.GetString(16984), False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(632), StringTable.GetString(5153), VistaDB.VistaDBType.Int, False, StringTable.GetString(16984), False, False)
 
         ' Runs after both AddColumn calls, so the two new columns are present in the schema when
         ' ApplyPrimary runs.
@@ -207,7 +207,7 @@ Friend Class Upgrade43To44
 	End Property
     Protected Overrides Sub ApplyChanges(ByVal builder As DatabaseSchema, ByVal DBHelper As IMigrationLog)
         ' Upgrade44To45 adds this same column, with the same arguments, to three more tables.
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1624), StringTable.GetString(1501), CType(10, VistaDB.VistaDBType), False, StringTable.GetString(5205), False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1624), StringTable.GetString(1501), VistaDB.VistaDBType.Int, False, StringTable.GetString(5205), False, False)
     End Sub
 
 End Class
@@ -226,9 +226,9 @@ Friend Class Upgrade44To45
 		End Get
 	End Property
     Protected Overrides Sub ApplyChanges(ByVal builder As DatabaseSchema, ByVal DBHelper As IMigrationLog)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1495), StringTable.GetString(1501), CType(10, VistaDB.VistaDBType), False, StringTable.GetString(5205), False, False)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1461), StringTable.GetString(1501), CType(10, VistaDB.VistaDBType), False, StringTable.GetString(5205), False, False)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1571), StringTable.GetString(1501), CType(10, VistaDB.VistaDBType), False, StringTable.GetString(5205), False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1495), StringTable.GetString(1501), VistaDB.VistaDBType.Int, False, StringTable.GetString(5205), False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1461), StringTable.GetString(1501), VistaDB.VistaDBType.Int, False, StringTable.GetString(5205), False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1571), StringTable.GetString(1501), VistaDB.VistaDBType.Int, False, StringTable.GetString(5205), False, False)
     End Sub
 End Class
 
@@ -288,7 +288,7 @@ Friend Class Upgrade47To48
     Inherits MigrationStep
 
     Protected Overrides Sub ApplyChanges(ByVal builder As DatabaseSchema, ByVal DBHelper As IMigrationLog)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(632), StringTable.GetString(5192), CType(10, VistaDB.VistaDBType), False, StringTable.GetString(16984), False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(632), StringTable.GetString(5192), VistaDB.VistaDBType.Int, False, StringTable.GetString(16984), False, False)
     End Sub
 
     Public Overrides ReadOnly Property VersionFrom As SchemaVersion
@@ -309,7 +309,7 @@ Friend Class Upgrade48To49
     Inherits MigrationStep
 
     Protected Overrides Sub ApplyChanges(ByVal builder As DatabaseSchema, ByVal DBHelper As IMigrationLog)
-        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(632), StringTable.GetString(5240), CType(19, VistaDB.VistaDBType), True, StringTable.GetString(5278), False, False)
+        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(632), StringTable.GetString(5240), VistaDB.VistaDBType.DateTime, True, StringTable.GetString(5278), False, False)
     End Sub
 
     Public Overrides ReadOnly Property VersionFrom As SchemaVersion
@@ -330,7 +330,7 @@ Friend Class Upgrade49To50
     Inherits MigrationStep
 
     Protected Overrides Sub ApplyChanges(ByVal builder As DatabaseSchema, ByVal DBHelper As IMigrationLog)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(4396), StringTable.GetString(5267), CType(17, VistaDB.VistaDBType), False, StringTable.GetString(16984), False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(4396), StringTable.GetString(5267), VistaDB.VistaDBType.Bit, False, StringTable.GetString(16984), False, False)
         ' The new column is added above and four old columns are dropped below, so ApplyRecordSet
         ' runs while the new column and the old ones all exist. Moving any DropColumn above this
         ' call removes that column before the conversion runs.
@@ -361,7 +361,7 @@ Friend Class Upgrade50To51
     Inherits MigrationStep
 
     Protected Overrides Sub ApplyChanges(ByVal builder As DatabaseSchema, ByVal DBHelper As IMigrationLog)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(4396), StringTable.GetString(4431), CType(10, VistaDB.VistaDBType), False, StringTable.GetString(16984), False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(4396), StringTable.GetString(4431), VistaDB.VistaDBType.Int, False, StringTable.GetString(16984), False, False)
     End Sub
 
     Public Overrides ReadOnly Property VersionFrom As SchemaVersion
@@ -382,8 +382,8 @@ Friend Class Upgrade51To52
     Inherits MigrationStep
 
     Protected Overrides Sub ApplyChanges(ByVal builder As DatabaseSchema, ByVal DBHelper As IMigrationLog)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(632), StringTable.GetString(2270), CType(17, VistaDB.VistaDBType), False, StringTable.GetString(16984), False, False)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(632), StringTable.GetString(5281), CType(17, VistaDB.VistaDBType), False, StringTable.GetString(16984), False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(632), StringTable.GetString(2270), VistaDB.VistaDBType.Bit, False, StringTable.GetString(16984), False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(632), StringTable.GetString(5281), VistaDB.VistaDBType.Bit, False, StringTable.GetString(16984), False, False)
     End Sub
 
     Public Overrides ReadOnly Property VersionFrom As SchemaVersion
@@ -429,14 +429,14 @@ Friend Class Upgrade53To54
         ' The same column goes onto eight tables here, always with identical arguments.
         ' Upgrade61To62 later adds it to the table from GetString(4396) as well. Any further table
         ' that needs it should be given these same arguments.
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(583), StringTable.GetString(5315), CType(10, VistaDB.VistaDBType), False, StringTable.GetString(16984), False, False)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(632), StringTable.GetString(5315), CType(10, VistaDB.VistaDBType), False, StringTable.GetString(16984), False, False)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1624), StringTable.GetString(5315), CType(10, VistaDB.VistaDBType), False, StringTable.GetString(16984), False, False)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1495), StringTable.GetString(5315), CType(10, VistaDB.VistaDBType), False, StringTable.GetString(16984), False, False)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1461), StringTable.GetString(5315), CType(10, VistaDB.VistaDBType), False, StringTable.GetString(16984), False, False)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1588), StringTable.GetString(5315), CType(10, VistaDB.VistaDBType), False, StringTable.GetString(16984), False, False)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1571), StringTable.GetString(5315), CType(10, VistaDB.VistaDBType), False, StringTable.GetString(16984), False, False)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1713), StringTable.GetString(5315), CType(10, VistaDB.VistaDBType), False, StringTable.GetString(16984), False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(583), StringTable.GetString(5315), VistaDB.VistaDBType.Int, False, StringTable.GetString(16984), False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(632), StringTable.GetString(5315), VistaDB.VistaDBType.Int, False, StringTable.GetString(16984), False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1624), StringTable.GetString(5315), VistaDB.VistaDBType.Int, False, StringTable.GetString(16984), False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1495), StringTable.GetString(5315), VistaDB.VistaDBType.Int, False, StringTable.GetString(16984), False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1461), StringTable.GetString(5315), VistaDB.VistaDBType.Int, False, StringTable.GetString(16984), False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1588), StringTable.GetString(5315), VistaDB.VistaDBType.Int, False, StringTable.GetString(16984), False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1571), StringTable.GetString(5315), VistaDB.VistaDBType.Int, False, StringTable.GetString(16984), False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1713), StringTable.GetString(5315), VistaDB.VistaDBType.Int, False, StringTable.GetString(16984), False, False)
     End Sub
 
     Public Overrides ReadOnly Property VersionFrom As SchemaVersion
@@ -460,10 +460,10 @@ Friend Class Upgrade54To55
         builder.CreateTable(StringTable.GetString(5369))
         ' Every column of this new table passes Nothing as the fifth argument. Upgrade56To57 later
         ' adds one more column to this table.
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5369), StringTable.GetString(1206), CType(6, VistaDB.VistaDBType), False, Nothing, False, False)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5369), StringTable.GetString(1197), CType(6, VistaDB.VistaDBType), False, Nothing, False, False)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5369), StringTable.GetString(5355), CType(10, VistaDB.VistaDBType), False, Nothing, False, False)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5369), StringTable.GetString(5346), CType(19, VistaDB.VistaDBType), False, Nothing, False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5369), StringTable.GetString(1206), VistaDB.VistaDBType.NVarChar, False, Nothing, False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5369), StringTable.GetString(1197), VistaDB.VistaDBType.NVarChar, False, Nothing, False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5369), StringTable.GetString(5355), VistaDB.VistaDBType.Int, False, Nothing, False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5369), StringTable.GetString(5346), VistaDB.VistaDBType.DateTime, False, Nothing, False, False)
     End Sub
 
     Public Overrides ReadOnly Property VersionFrom As SchemaVersion
@@ -484,10 +484,10 @@ Friend Class Upgrade55To56
     Inherits MigrationStep
 
     Protected Overrides Sub ApplyChanges(ByVal builder As DatabaseSchema, ByVal DBHelper As IMigrationLog)
-        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(3400), StringTable.GetString(5906), CType(17, VistaDB.VistaDBType), False, StringTable.GetString(16984), False, False)
-        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(3400), StringTable.GetString(5896), CType(10, VistaDB.VistaDBType), False, StringTable.GetString(16984), False, False)
-        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(3400), StringTable.GetString(5951), CType(19, VistaDB.VistaDBType), True, StringTable.GetString(5278), False, False)
-        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(3400), StringTable.GetString(5928), CType(6, VistaDB.VistaDBType), False, StringTable.GetString(5976), False, False)
+        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(3400), StringTable.GetString(5906), VistaDB.VistaDBType.Bit, False, StringTable.GetString(16984), False, False)
+        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(3400), StringTable.GetString(5896), VistaDB.VistaDBType.Int, False, StringTable.GetString(16984), False, False)
+        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(3400), StringTable.GetString(5951), VistaDB.VistaDBType.DateTime, True, StringTable.GetString(5278), False, False)
+        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(3400), StringTable.GetString(5928), VistaDB.VistaDBType.NVarChar, False, StringTable.GetString(5976), False, False)
         ' Runs after the four AddColumn calls, so all four columns exist when ApplyTagUpdate runs.
         Call DataMigrator.ApplyTagUpdate(builder)
     End Sub
@@ -516,12 +516,12 @@ Friend Class Upgrade56To57
         ' Adds to the table created in Upgrade54To55, not to the table created on the line above.
         ' This relies on that earlier step having run. The new table below gets a column with the
         ' same name and type code, but with different later arguments.
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5369), StringTable.GetString(5967), CType(10, VistaDB.VistaDBType), False, StringTable.GetString(16984), False, True)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5983), StringTable.GetString(1206), CType(6, VistaDB.VistaDBType), False, Nothing, False, False)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5983), StringTable.GetString(5355), CType(10, VistaDB.VistaDBType), False, Nothing, False, False)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5983), StringTable.GetString(5967), CType(10, VistaDB.VistaDBType), False, Nothing, False, False)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5983), StringTable.GetString(6009), CType(19, VistaDB.VistaDBType), False, Nothing, False, False)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5983), StringTable.GetString(5999), CType(17, VistaDB.VistaDBType), False, StringTable.GetString(16984), False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5369), StringTable.GetString(5967), VistaDB.VistaDBType.Int, False, StringTable.GetString(16984), False, True)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5983), StringTable.GetString(1206), VistaDB.VistaDBType.NVarChar, False, Nothing, False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5983), StringTable.GetString(5355), VistaDB.VistaDBType.Int, False, Nothing, False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5983), StringTable.GetString(5967), VistaDB.VistaDBType.Int, False, Nothing, False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5983), StringTable.GetString(6009), VistaDB.VistaDBType.DateTime, False, Nothing, False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(5983), StringTable.GetString(5999), VistaDB.VistaDBType.Bit, False, StringTable.GetString(16984), False, False)
     End Sub
 
     Public Overrides ReadOnly Property VersionFrom As SchemaVersion
@@ -588,13 +588,13 @@ Friend Class Upgrade59To60
         ' The same column, with identical arguments, is added to seven tables. Its argument
         ' pattern (type code 19, True, default 5278) matches the other type-19 columns added in
         ' Upgrade48To49 and Upgrade55To56.
-        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(583), StringTable.GetString(1292), CType(19, VistaDB.VistaDBType), True, StringTable.GetString(5278), False, False)
-        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(632), StringTable.GetString(1292), CType(19, VistaDB.VistaDBType), True, StringTable.GetString(5278), False, False)
-        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1624), StringTable.GetString(1292), CType(19, VistaDB.VistaDBType), True, StringTable.GetString(5278), False, False)
-        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1495), StringTable.GetString(1292), CType(19, VistaDB.VistaDBType), True, StringTable.GetString(5278), False, False)
-        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1461), StringTable.GetString(1292), CType(19, VistaDB.VistaDBType), True, StringTable.GetString(5278), False, False)
-        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1588), StringTable.GetString(1292), CType(19, VistaDB.VistaDBType), True, StringTable.GetString(5278), False, False)
-        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1571), StringTable.GetString(1292), CType(19, VistaDB.VistaDBType), True, StringTable.GetString(5278), False, False)
+        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(583), StringTable.GetString(1292), VistaDB.VistaDBType.DateTime, True, StringTable.GetString(5278), False, False)
+        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(632), StringTable.GetString(1292), VistaDB.VistaDBType.DateTime, True, StringTable.GetString(5278), False, False)
+        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1624), StringTable.GetString(1292), VistaDB.VistaDBType.DateTime, True, StringTable.GetString(5278), False, False)
+        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1495), StringTable.GetString(1292), VistaDB.VistaDBType.DateTime, True, StringTable.GetString(5278), False, False)
+        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1461), StringTable.GetString(1292), VistaDB.VistaDBType.DateTime, True, StringTable.GetString(5278), False, False)
+        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1588), StringTable.GetString(1292), VistaDB.VistaDBType.DateTime, True, StringTable.GetString(5278), False, False)
+        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(1571), StringTable.GetString(1292), VistaDB.VistaDBType.DateTime, True, StringTable.GetString(5278), False, False)
     End Sub
 
     Public Overrides ReadOnly Property VersionFrom As SchemaVersion
@@ -617,11 +617,11 @@ Friend Class Upgrade60To61
     Protected Overrides Sub ApplyChanges(ByVal builder As DatabaseSchema, ByVal DBHelper As IMigrationLog)
         ' This repeats the argument patterns Upgrade55To56 used on this same table: type codes 17,
         ' 10, 19 and 6 with the same defaults. The fifth column here repeats the type-6 pattern.
-        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(3400), StringTable.GetString(6107), CType(17, VistaDB.VistaDBType), False, StringTable.GetString(16984), False, False)
-        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(3400), StringTable.GetString(6100), CType(10, VistaDB.VistaDBType), False, StringTable.GetString(16984), False, False)
-        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(3400), StringTable.GetString(6137), CType(19, VistaDB.VistaDBType), True, StringTable.GetString(5278), False, False)
-        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(3400), StringTable.GetString(6116), CType(6, VistaDB.VistaDBType), False, StringTable.GetString(5976), False, False)
-        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(3400), StringTable.GetString(5695), CType(6, VistaDB.VistaDBType), False, StringTable.GetString(5976), False, False)
+        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(3400), StringTable.GetString(6107), VistaDB.VistaDBType.Bit, False, StringTable.GetString(16984), False, False)
+        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(3400), StringTable.GetString(6100), VistaDB.VistaDBType.Int, False, StringTable.GetString(16984), False, False)
+        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(3400), StringTable.GetString(6137), VistaDB.VistaDBType.DateTime, True, StringTable.GetString(5278), False, False)
+        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(3400), StringTable.GetString(6116), VistaDB.VistaDBType.NVarChar, False, StringTable.GetString(5976), False, False)
+        Call DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(3400), StringTable.GetString(5695), VistaDB.VistaDBType.NVarChar, False, StringTable.GetString(5976), False, False)
     End Sub
 
     Public Overrides ReadOnly Property VersionFrom As SchemaVersion
@@ -642,7 +642,7 @@ Friend Class Upgrade61To62
     Inherits MigrationStep
 
     Protected Overrides Sub ApplyChanges(ByVal builder As DatabaseSchema, ByVal DBHelper As IMigrationLog)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(4396), StringTable.GetString(5315), CType(10, VistaDB.VistaDBType), False, StringTable.GetString(16984), False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(4396), StringTable.GetString(5315), VistaDB.VistaDBType.Int, False, StringTable.GetString(16984), False, False)
     End Sub
 
     Public Overrides ReadOnly Property VersionFrom As SchemaVersion
@@ -687,8 +687,8 @@ Friend Class Upgrade63To64
     Protected Overrides Sub ApplyChanges(ByVal builder As DatabaseSchema, ByVal DBHelper As IMigrationLog)
         ' Both new columns pass Nothing where most other added columns pass GetString(16984). They
         ' are added before ApplyRollup runs.
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(583), StringTable.GetString(2335), CType(20, VistaDB.VistaDBType), True, Nothing, False, False)
-        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(632), StringTable.GetString(2089), CType(20, VistaDB.VistaDBType), True, Nothing, False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(583), StringTable.GetString(2335), VistaDB.VistaDBType.Image, True, Nothing, False, False)
+        DirectCast(builder, TableBuilder).AddColumn(StringTable.GetString(632), StringTable.GetString(2089), VistaDB.VistaDBType.Image, True, Nothing, False, False)
 
         ' Same order as Upgrade49To50. The two columns added above exist before ApplyRollup runs,
         ' and the columns dropped below go only after it has finished.

@@ -80,7 +80,7 @@ Partial Friend NotInheritable Class DataMigrator
 
             For Each table_name As String In TableNames
 
-                CType(uc, TableBuilder).an(table_name, StringTable.a(995), CType(22, VistaDB.VistaDBType), False, Nothing, True, 0)
+                CType(uc, TableBuilder).an(table_name, StringTable.a(995), VistaDB.VistaDBType.UniqueIdentifier, False, Nothing, True, 0)
 
             Next table_name
 

@@ -28,10 +28,10 @@ Friend Class Migration112To113
     ''' </summary>
     Protected Overrides Sub Apply(ByVal editor As SchemaEditor, ByVal log As IMigrationLog)
         With editor
-            ' CType(6, VistaDBType) picks the enum member by its underlying value. The same holds
+            ' VistaDBType.NVarChar picks the enum member by its underlying value. The same holds
             ' for the 10, 17, 20 and 22 casts below. If the VistaDB enum numbering differs, each
             ' of these casts names a different column type.
-            .al(StringTable.a(5782), StringTable.a(692), CType(6, VistaDBType), False, StringTable.a(5976), True, True)
+            .al(StringTable.a(5782), StringTable.a(692), VistaDBType.NVarChar, False, StringTable.a(5976), True, True)
         End With
         DataMigrator.ApplyLock(editor)
         editor.am(StringTable.a(5782), StringTable.a(5830))
@@ -59,7 +59,7 @@ Friend Class Migration113To114
     ''' This step makes a single al call and writes nothing to the migration log.
     ''' </summary>
     Protected Overrides Sub Apply(ByVal editor As SchemaEditor, ByVal log As IMigrationLog)
-        editor.al(StringTable.a(4192), StringTable.a(6775), CType(6, VistaDBType), True, StringTable.a(5278), False, True)
+        editor.al(StringTable.a(4192), StringTable.a(6775), VistaDBType.NVarChar, True, StringTable.a(5278), False, True)
     End Sub
 
 End Class
@@ -150,8 +150,8 @@ Friend Class Migration116To117
     ''' </summary>
     Protected Overrides Sub Apply(ByVal editor As SchemaEditor, ByVal log As IMigrationLog)
         With editor
-            .al(StringTable.a(2028), StringTable.a(6757), CType(6, VistaDBType), True, StringTable.a(5278), False, True)
-            .al(StringTable.a(1884), StringTable.a(6757), CType(6, VistaDBType), True, StringTable.a(5278), False, True)
+            .al(StringTable.a(2028), StringTable.a(6757), VistaDBType.NVarChar, True, StringTable.a(5278), False, True)
+            .al(StringTable.a(1884), StringTable.a(6757), VistaDBType.NVarChar, True, StringTable.a(5278), False, True)
         End With
         DataMigrator.ApplyUnlock(editor)
     End Sub
@@ -407,8 +407,8 @@ Friend Class Migration122To123
     ''' </summary>
     Protected Overrides Sub Apply(ByVal editor As SchemaEditor, ByVal log As IMigrationLog)
         With editor
-            .al(StringTable.a(4396), StringTable.a(4178), CType(17, VistaDBType), False, StringTable.a(16984), False, False)
-            .al(StringTable.a(4396), StringTable.a(4161), CType(17, VistaDBType), False, StringTable.a(16984), False, False)
+            .al(StringTable.a(4396), StringTable.a(4178), VistaDBType.Bit, False, StringTable.a(16984), False, False)
+            .al(StringTable.a(4396), StringTable.a(4161), VistaDBType.Bit, False, StringTable.a(16984), False, False)
             ' The two log.d entries repeat the table/key pairs of the al calls just above them.
             log.d(StringTable.a(4396), StringTable.a(4178))
             log.d(StringTable.a(4396), StringTable.a(4161))
@@ -496,9 +496,9 @@ Friend Class Migration125To126
     ''' </summary>
     Protected Overrides Sub Apply(ByVal editor As SchemaEditor, ByVal log As IMigrationLog)
         With editor
-            .al(StringTable.a(1156), StringTable.a(1238), CType(22, VistaDBType), True, StringTable.a(5278), False, False)
-            .al(StringTable.a(1851), StringTable.a(1238), CType(22, VistaDBType), True, StringTable.a(5278), False, False)
-            .al(StringTable.a(1851), StringTable.a(1846), CType(22, VistaDBType), True, StringTable.a(5278), False, False)
+            .al(StringTable.a(1156), StringTable.a(1238), VistaDBType.UniqueIdentifier, True, StringTable.a(5278), False, False)
+            .al(StringTable.a(1851), StringTable.a(1238), VistaDBType.UniqueIdentifier, True, StringTable.a(5278), False, False)
+            .al(StringTable.a(1851), StringTable.a(1846), VistaDBType.UniqueIdentifier, True, StringTable.a(5278), False, False)
         End With
     End Sub
 
@@ -523,7 +523,7 @@ Friend Class Migration126To127
     Protected Overrides Sub Apply(ByVal editor As SchemaEditor, ByVal log As IMigrationLog)
         ' The fifth argument here is Nothing, where every other al call passes a StringTable
         ' entry.
-        editor.al(StringTable.a(583), StringTable.a(2391), CType(20, VistaDBType), True, Nothing, False, False)
+        editor.al(StringTable.a(583), StringTable.a(2391), VistaDBType.Image, True, Nothing, False, False)
         log.d(StringTable.a(583), StringTable.a(2391))
     End Sub
 
@@ -552,7 +552,7 @@ Friend Class Migration127To128
     Protected Overrides Sub Apply(ByVal editor As SchemaEditor, ByVal log As IMigrationLog)
         DataMigrator.SyncRecordIds(editor)
         ' The type 17 and a(16990) pairing also appears at 576.
-        editor.an(StringTable.a(632), StringTable.a(1759), CType(17, VistaDBType), False, StringTable.a(16990), False, Nothing)
+        editor.an(StringTable.a(632), StringTable.a(1759), VistaDBType.Bit, False, StringTable.a(16990), False, Nothing)
     End Sub
 
 End Class
@@ -577,20 +577,20 @@ Friend Class Migration128To129
         ' The first nine al calls add key a(1406) to eight tables and add a(1427) to a(1342). They
         ' use the same type 22 and a(5278) arguments as step 125-126.
         With editor
-            .al(StringTable.a(583), StringTable.a(1406), CType(22, VistaDBType), True, StringTable.a(5278), False, False)
-            .al(StringTable.a(632), StringTable.a(1406), CType(22, VistaDBType), True, StringTable.a(5278), False, False)
-            .al(StringTable.a(1624), StringTable.a(1406), CType(22, VistaDBType), True, StringTable.a(5278), False, False)
+            .al(StringTable.a(583), StringTable.a(1406), VistaDBType.UniqueIdentifier, True, StringTable.a(5278), False, False)
+            .al(StringTable.a(632), StringTable.a(1406), VistaDBType.UniqueIdentifier, True, StringTable.a(5278), False, False)
+            .al(StringTable.a(1624), StringTable.a(1406), VistaDBType.UniqueIdentifier, True, StringTable.a(5278), False, False)
 
-            .al(StringTable.a(1495), StringTable.a(1406), CType(22, VistaDBType), True, StringTable.a(5278), False, False)
-            .al(StringTable.a(1588), StringTable.a(1406), CType(22, VistaDBType), True, StringTable.a(5278), False, False)
-            .al(StringTable.a(1571), StringTable.a(1406), CType(22, VistaDBType), True, StringTable.a(5278), False, False)
+            .al(StringTable.a(1495), StringTable.a(1406), VistaDBType.UniqueIdentifier, True, StringTable.a(5278), False, False)
+            .al(StringTable.a(1588), StringTable.a(1406), VistaDBType.UniqueIdentifier, True, StringTable.a(5278), False, False)
+            .al(StringTable.a(1571), StringTable.a(1406), VistaDBType.UniqueIdentifier, True, StringTable.a(5278), False, False)
 
-            .al(StringTable.a(1713), StringTable.a(1406), CType(22, VistaDBType), True, StringTable.a(5278), False, False)
+            .al(StringTable.a(1713), StringTable.a(1406), VistaDBType.UniqueIdentifier, True, StringTable.a(5278), False, False)
 
-            .al(StringTable.a(1342), StringTable.a(1406), CType(22, VistaDBType), True, StringTable.a(5278), False, False)
-            .al(StringTable.a(1342), StringTable.a(1427), CType(22, VistaDBType), True, StringTable.a(5278), False, False)
+            .al(StringTable.a(1342), StringTable.a(1406), VistaDBType.UniqueIdentifier, True, StringTable.a(5278), False, False)
+            .al(StringTable.a(1342), StringTable.a(1427), VistaDBType.UniqueIdentifier, True, StringTable.a(5278), False, False)
 
-            .al(StringTable.a(1484), StringTable.a(1506), CType(6, VistaDBType), True, StringTable.a(5278), False, False)
+            .al(StringTable.a(1484), StringTable.a(1506), VistaDBType.NVarChar, True, StringTable.a(5278), False, False)
         End With
         ' The .d entries follow the order of the al calls above. Each table given a(1406) gets an
         ' .e entry for key a(1345), and a(1342) also gets one for a(1388).
@@ -641,17 +641,17 @@ Friend Class Migration129To130
     Protected Overrides Sub Apply(ByVal editor As SchemaEditor, ByVal log As IMigrationLog)
         With editor
             ' This is the only call in the step that passes True for the sixth argument.
-            .al(StringTable.a(632), StringTable.a(2998), CType(17, VistaDBType), False, StringTable.a(16984), True, True)
-            .al(StringTable.a(632), StringTable.a(2981), CType(10, VistaDBType), False, StringTable.a(5205), False, True)
-            .al(StringTable.a(632), StringTable.a(3023), CType(10, VistaDBType), False, StringTable.a(5205), False, True)
-            .al(StringTable.a(632), StringTable.a(3057), CType(10, VistaDBType), False, StringTable.a(5205), False, True)
-            .al(StringTable.a(632), StringTable.a(2578), CType(10, VistaDBType), False, StringTable.a(5205), False, True)
-            .al(StringTable.a(632), StringTable.a(2623), CType(10, VistaDBType), False, StringTable.a(5205), False, True)
-            .al(StringTable.a(632), StringTable.a(2593), CType(10, VistaDBType), False, StringTable.a(5205), False, True)
-            .al(StringTable.a(632), StringTable.a(2632), CType(17, VistaDBType), False, StringTable.a(16984), False, True)
-            .al(StringTable.a(632), StringTable.a(2673), CType(17, VistaDBType), False, StringTable.a(16990), False, True)
-            .al(StringTable.a(632), StringTable.a(2716), CType(10, VistaDBType), False, StringTable.a(6803), False, True)
-            .al(StringTable.a(632), StringTable.a(2692), CType(10, VistaDBType), False, StringTable.a(5205), False, True)
+            .al(StringTable.a(632), StringTable.a(2998), VistaDBType.Bit, False, StringTable.a(16984), True, True)
+            .al(StringTable.a(632), StringTable.a(2981), VistaDBType.Int, False, StringTable.a(5205), False, True)
+            .al(StringTable.a(632), StringTable.a(3023), VistaDBType.Int, False, StringTable.a(5205), False, True)
+            .al(StringTable.a(632), StringTable.a(3057), VistaDBType.Int, False, StringTable.a(5205), False, True)
+            .al(StringTable.a(632), StringTable.a(2578), VistaDBType.Int, False, StringTable.a(5205), False, True)
+            .al(StringTable.a(632), StringTable.a(2623), VistaDBType.Int, False, StringTable.a(5205), False, True)
+            .al(StringTable.a(632), StringTable.a(2593), VistaDBType.Int, False, StringTable.a(5205), False, True)
+            .al(StringTable.a(632), StringTable.a(2632), VistaDBType.Bit, False, StringTable.a(16984), False, True)
+            .al(StringTable.a(632), StringTable.a(2673), VistaDBType.Bit, False, StringTable.a(16990), False, True)
+            .al(StringTable.a(632), StringTable.a(2716), VistaDBType.Int, False, StringTable.a(6803), False, True)
+            .al(StringTable.a(632), StringTable.a(2692), VistaDBType.Int, False, StringTable.a(5205), False, True)
         End With
         ' The .d entries follow the order of the al calls.
         With log
