@@ -1,4 +1,0 @@
-Partial Class TaskFilterForm
-    Inherits DesignerFormBase
-
-End Class
