@@ -41,9 +41,9 @@ Partial Friend Class ChangeSet
         Dim sums = DirectCast(change, AggregateSums)
         Accumulate(sums)
         If kind = ChangeKind.Forward Then
-            DirectCast(change, AggregateSums).ResetDirectChildrenSums()
+            sums.ResetDirectChildrenSums()
         Else
-            Dim copy = New AggregateSums(DirectCast(change, AggregateSums))
+            Dim copy = New AggregateSums(sums)
             change = copy
             copy.ResetDirectParentSums()
         End If

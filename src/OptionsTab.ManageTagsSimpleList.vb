@@ -109,8 +109,6 @@ Partial Friend Class ListManagementForm
 
                     Me.Text = Me.FormHeader.Title
 
-                    Me.FormHeader.Title = Me.Text
-
                 End If
 
             Case eListType.Contexts
@@ -140,8 +138,6 @@ Partial Friend Class ListManagementForm
                 Else
 
                     Me.Text = Me.FormHeader.Title
-
-                    Me.FormHeader.Title = Me.Text
 
                 End If
 

@@ -3,7 +3,7 @@ Imports Tellenia
 
 ''' <summary>
 ''' The HTML page of an export of tasks (ax), built with the page parts of
-''' TaskColumnFormatter.3.vb.
+''' TaskColumnFormatter.DocumentExport.vb.
 ''' </summary>
 Partial Friend NotInheritable Class TaskColumnFormatter
 	Inherits ColumnFormatterBase(Of TaskItem2)

@@ -2,7 +2,7 @@ Imports ComponentOwl.BetterListView
 Imports Tellenia
 
 ''' <summary>
-''' The tasks an export gathers (ExportTasks in TaskColumnFormatter.3.vb): the to-do lists a view
+''' The tasks an export gathers (ExportTasks in TaskColumnFormatter.DocumentExport.vb): the to-do lists a view
 ''' mode shows, their tasks in the order of the task list (each task followed by its subtasks),
 ''' without hidden tasks unless asked for, and the tasks a condition and the saved filters select.
 ''' </summary>
