@@ -699,7 +699,7 @@ Partial Friend Class MainForm
 
                 ' Notes are loaded into the helper only while _isNotesLoaded is False.
                 If Not _isNotesLoaded Then
-                    DataModels.ModelTree.ao(selectedGuid, notesHelper)
+                    DataModels.ModelTree.LoadMemo(selectedGuid, notesHelper)
                 End If
 
                 ' The spreadsheet view attaches to the spreadsheet, and every other view here to
@@ -708,7 +708,7 @@ Partial Friend Class MainForm
             End If
 
             If isSpreadsheetView AndAlso Not _isFilterActive AndAlso uxTreeView.SelectedTreeGuid.HasValue Then
-                DataModels.ModelTree.ap(uxTreeView.SelectedTreeGuid.Value, uiSpreadsheet)
+                DataModels.ModelTree.LoadSpreadsheet(uxTreeView.SelectedTreeGuid.Value, uiSpreadsheet)
             End If
 
             ' When no tree item is selected, no notes or attachment set is loaded above.

@@ -423,7 +423,7 @@ Partial Friend Class MainForm
 	''' </summary>
 	Private Sub FindNextTask()
 		If Not DataAccess.DbManager.IsRepositoryOpen Then Return
-		Dim lists As IList(Of Guid) = DataModels.ModelTree.o()
+		Dim lists As IList(Of Guid) = DataModels.ModelTree.ToDoListIds()
 		Dim found As New List(Of TaskItem2)()
 		For Each listGuid As Guid In lists
 			found.AddRange(DataModels.ModelTasks.ch(listGuid, Nothing, Nothing, Nothing, True, True).Where(Function(task As TaskItem2) task.Name IsNot Nothing AndAlso task.Name.IndexOf(Me._findText, StringComparison.CurrentCultureIgnoreCase) >= 0))

@@ -500,7 +500,7 @@ Partial Friend Class MainForm
 	''' <summary>The selected to-do list, or else the to-do list new tasks go to; Nothing when there is none.</summary>
 	Private Function TargetToDoList() As Guid?
 		Dim selected As Guid? = Me.SelectedTreeGuid
-		If selected.HasValue AndAlso DataModels.ModelTree.gm(selected.Value) Then Return selected
+		If selected.HasValue AndAlso DataModels.ModelTree.IsToDoList(selected.Value) Then Return selected
 		Return DataModels.ModelTree.GetDefaultToDoList(False)
 	End Function
 
@@ -519,7 +519,7 @@ Partial Friend Class MainForm
 		If Me.SelectedTreeGuid.HasValue Then
 			options.a = New Guid() {Me.SelectedTreeGuid.Value}
 		Else
-			options.a = DataModels.ModelTree.o()
+			options.a = DataModels.ModelTree.ToDoListIds()
 		End If
 		Me.RunExport(options, "Print or export tasks")
 	End Sub

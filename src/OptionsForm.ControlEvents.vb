@@ -461,7 +461,7 @@ Partial Friend Class OptionsForm
         If DataModels.ModelSettings.f() = RecurrenceSettings.eNewTasksToDoListMode.SpecificToDoList Then
             ' A specific list that is unset or no longer in the tree falls back to the currently
             ' selected list. The stored id is cleared with NoToDoList, which is never assigned.
-            If Not DataModels.ModelSettings.p().HasValue OrElse Not DataModels.ModelTree.gm(DataModels.ModelSettings.p().Value) Then
+            If Not DataModels.ModelSettings.p().HasValue OrElse Not DataModels.ModelTree.IsToDoList(DataModels.ModelSettings.p().Value) Then
                 DataModels.ModelSettings.g(RecurrenceSettings.eNewTasksToDoListMode.CurrentlySelectedToDoList)
                 DataModels.ModelSettings.q(NoToDoList)
             End If
@@ -469,7 +469,7 @@ Partial Friend Class OptionsForm
 
         ' The hotkey default is checked only when j() is true.
         If DataModels.ModelSettings.j() AndAlso DataModels.ModelSettings.h() = RecurrenceSettings.eNewTasksToDoListMode.SpecificToDoList Then
-            If Not DataModels.ModelSettings.n().HasValue OrElse Not DataModels.ModelTree.gm(DataModels.ModelSettings.n().Value) Then
+            If Not DataModels.ModelSettings.n().HasValue OrElse Not DataModels.ModelTree.IsToDoList(DataModels.ModelSettings.n().Value) Then
                 DataModels.ModelSettings.i(RecurrenceSettings.eNewTasksToDoListMode.CurrentlySelectedToDoList)
                 DataModels.ModelSettings.o(NoToDoList)
             End If

@@ -475,7 +475,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
             Me._outputWriter = System.IO.File.CreateText(fileName)
 
 
-            If DataModels.ModelTree.o().Count = 0 Then
+            If DataModels.ModelTree.ToDoListIds().Count = 0 Then
                 Me._outputWriter.Close()
                 Cursor.Current = Cursors.Default
                 Return False
@@ -498,7 +498,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
                 .MaximumUnit = Tellenia.Utils.TimeSpanUnit.Day
             }
 
-            For Each listId As Guid In DataModels.ModelTree.o()
+            For Each listId As Guid In DataModels.ModelTree.ToDoListIds()
 
                 WriteLine(StringTable.a(44160) & resolver.c(listId, DataModels.ModelTree.DbTable.Name) & StringTable.a(44223) & resolver.c(DataModels.ModelTree.GetById(listId).ParentGuid, DataModels.ModelTree.DbTable.Name) & StringTable.a(44202) & DataModels.ModelTree.GetById(listId).IconId & StringTable.a(41857), 2)
                 WriteLine(StringTable.a(53360) & HtmlUtil.g(DataModels.ModelTree.GetById(listId).DisplayName) & StringTable.a(53352), 3)

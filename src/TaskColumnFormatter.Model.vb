@@ -78,7 +78,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 	''' </summary>
 	Public Function AddTasks(ByVal form As TaskBatchForm, ByVal treeGuid As Guid?, ByVal count As Integer) As Boolean
 		ArgumentGuard.c(form, StringTable.a(7220))
-		If Not treeGuid.HasValue OrElse Not DataModels.ModelTree.gm(treeGuid.Value) Then
+		If Not treeGuid.HasValue OrElse Not DataModels.ModelTree.IsToDoList(treeGuid.Value) Then
 			Logger.Warn("No to-do list to add the tasks to.", Nothing)
 			Return False
 		End If

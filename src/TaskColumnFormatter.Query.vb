@@ -152,7 +152,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 	Private Function ListsInView(ByVal treeGuids As IEnumerable(Of Guid), ByVal viewMode As Object) As IList(Of Guid)
 		Dim chosen As New HashSet(Of Guid)(If(treeGuids, Enumerable.Empty(Of Guid)()))
 		Dim mode As eMain_ViewMode = If(viewMode Is Nothing, eMain_ViewMode.Unknown, CType(viewMode, eMain_ViewMode))
-		Dim lists As IList(Of Guid) = DataModels.ModelTree.o()
+		Dim lists As IList(Of Guid) = DataModels.ModelTree.ToDoListIds()
 		Select Case mode
 			Case eMain_ViewMode.AllLogs
 				Return lists

@@ -132,7 +132,7 @@ Friend Class TaskEditor
 		DataModels.ModelStatuses.GetListFiller().CreateList(Me._status, Nothing)
 		DataModels.ModelContacts.GetListFiller().CreateList(Me._contact, Nothing)
 		Me._list.Items.Clear()
-		For Each listGuid As Guid In DataModels.ModelTree.o()
+		For Each listGuid As Guid In DataModels.ModelTree.ToDoListIds()
 			Me._list.Items.Add(New BarItemTag(New Guid?(listGuid)) With {.Name = DataModels.ModelTree.GetById(listGuid).DisplayName})
 		Next
 	End Sub

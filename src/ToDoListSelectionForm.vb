@@ -80,7 +80,7 @@ Friend Class ToDoListSelectionForm
 	Private Sub FillLists()
 		Dim nodes As New Dictionary(Of Guid, TreeNode)()
 		Dim parents As New Dictionary(Of Guid, Guid?)()
-		For Each listId As Guid In DataModels.ModelTree.o()
+		For Each listId As Guid In DataModels.ModelTree.ToDoListIds()
 			nodes(listId) = New TreeNode(DataModels.ModelTree.GetById(listId).DisplayName) With {.Tag = listId}
 			Dim parentId As Guid? = DataModels.ModelTree.GetById(listId).ParentGuid
 			parents(listId) = parentId

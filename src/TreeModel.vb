@@ -37,7 +37,7 @@ Friend NotInheritable Class TreeModel
 	End Function
 
 	''' <summary>The ids of the to-do lists, in tree order.</summary>
-	Public Function o() As IList(Of Guid)
+	Public Function ToDoListIds() As IList(Of Guid)
 		Return Me.ItemsInTreeOrder().Where(Function(item As TreeItem) item.Type = TreeItem.eType.ToDoList).Select(Function(item As TreeItem) item.Guid).ToList()
 	End Function
 
@@ -47,7 +47,7 @@ Friend NotInheritable Class TreeModel
 	End Function
 
 	''' <summary>True when the id names a to-do list of the tree (not in the trash).</summary>
-	Public Function gm(ByVal id As Guid) As Boolean
+	Public Function IsToDoList(ByVal id As Guid) As Boolean
 		Dim item As TreeItem = Me.FindById(id)
 		Return item IsNot Nothing AndAlso item.Type = TreeItem.eType.ToDoList
 	End Function
@@ -65,10 +65,10 @@ Friend NotInheritable Class TreeModel
 			mode = settings.h()
 			chosen = settings.n()
 		End If
-		If mode = RecurrenceSettings.eNewTasksToDoListMode.SpecificToDoList AndAlso chosen.HasValue AndAlso Me.gm(chosen.Value) Then Return chosen
+		If mode = RecurrenceSettings.eNewTasksToDoListMode.SpecificToDoList AndAlso chosen.HasValue AndAlso Me.IsToDoList(chosen.Value) Then Return chosen
 		Dim last As Guid? = settings.LastToDoList()
-		If last.HasValue AndAlso Me.gm(last.Value) Then Return last
-		Dim lists As IList(Of Guid) = Me.o()
+		If last.HasValue AndAlso Me.IsToDoList(last.Value) Then Return last
+		Dim lists As IList(Of Guid) = Me.ToDoListIds()
 		If lists.Count = 0 Then Return Nothing
 		Return lists(0)
 	End Function
@@ -122,14 +122,14 @@ Friend NotInheritable Class TreeModel
 	End Sub
 
 	''' <summary>Shows the memo of the tree item in the notes editor (an empty note when it has none).</summary>
-	Public Sub ao(ByVal treeGuid As Guid, ByVal helper As NotesHelper)
+	Public Sub LoadMemo(ByVal treeGuid As Guid, ByVal helper As NotesHelper)
 		ArgumentGuard.c(helper, NameOf(helper))
 		Dim item As TreeItem = Me.GetById(treeGuid)
 		helper.Load(treeGuid, If(item.Memo.IsComplete, item.Memo.Data, Nothing))
 	End Sub
 
 	''' <summary>Shows the spreadsheet of the tree item in the spreadsheet control (an empty sheet when it has none).</summary>
-	Public Sub ap(ByVal treeGuid As Guid, ByVal spreadsheet As SpreadsheetControl2)
+	Public Sub LoadSpreadsheet(ByVal treeGuid As Guid, ByVal spreadsheet As SpreadsheetControl2)
 		ArgumentGuard.c(spreadsheet, NameOf(spreadsheet))
 		Dim item As TreeItem = Me.GetById(treeGuid)
 		If item.Spreadsheet.IsComplete AndAlso item.Spreadsheet.HasData Then

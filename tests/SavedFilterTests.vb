@@ -12,7 +12,7 @@ Public Class SavedFilterTests
 	Public Sub New()
 		SettingsStore.Folder = Me._folder
 		DataAccess.DbManager.Create()
-		Me._list = DataModels.ModelTree.o()(0)
+		Me._list = DataModels.ModelTree.ToDoListIds()(0)
 	End Sub
 
 	Public Sub Dispose() Implements IDisposable.Dispose

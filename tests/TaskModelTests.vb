@@ -13,7 +13,7 @@ Public Class TaskModelTests
 	Public Sub New()
 		SettingsStore.Folder = Me._folder
 		DataAccess.DbManager.Create()
-		Me._list = DataModels.ModelTree.o()(0)
+		Me._list = DataModels.ModelTree.ToDoListIds()(0)
 	End Sub
 
 	Public Sub Dispose() Implements IDisposable.Dispose
