@@ -425,7 +425,7 @@ Partial Friend Class MainForm
 
             ApplyPaneLayout()
 
-            cl()
+            FitNameColumn()
         End If
 
     End Sub
@@ -458,7 +458,7 @@ Partial Friend Class MainForm
 
         ' The task-pane minimums apply only in the task view, not in the notes or spreadsheet
         ' views.
-        If Not (aw() Or ax()) Then
+        If Not (IsMemoSelected() Or IsSpreadsheetSelected()) Then
 
             If uiTaskPane.Height < CollapsedHeight Then
                 ' Example: container 700, splitter 5 and CollapsedHeight 150 give a notes
@@ -482,7 +482,7 @@ Partial Friend Class MainForm
                                        panelResizeDifferenceHorizontal
         End If
 
-        If Not (aw() Or ax()) AndAlso pnlNotesContainer.Height < splitHorizontal.MinExtra + splitHorizontal.Height Then
+        If Not (IsMemoSelected() Or IsSpreadsheetSelected()) AndAlso pnlNotesContainer.Height < splitHorizontal.MinExtra + splitHorizontal.Height Then
             pnlNotesContainer.Height = splitHorizontal.MinExtra + splitHorizontal.Height
         End If
 
@@ -675,10 +675,10 @@ Partial Friend Class MainForm
         ' Refresh requests arriving while the form is being disposed are dropped.
         If Disposing OrElse IsDisposed Then Return
 
-        Me.dq()
+        Me.LayOutWorkArea()
 
-        Dim isNotesView As Boolean = aw()
-        Dim isSpreadsheetView As Boolean = ax()
+        Dim isNotesView As Boolean = IsMemoSelected()
+        Dim isSpreadsheetView As Boolean = IsSpreadsheetSelected()
 
         Dim showTaskPane As Boolean = Not (isNotesView OrElse isSpreadsheetView)
 
@@ -713,14 +713,14 @@ Partial Friend Class MainForm
 
             ' When no tree item is selected, no notes or attachment set is loaded above.
             If Not SelectedTreeGuid.HasValue Then
-                Me.be()
+                Me.ClearItemContent()
             End If
 
             ControlLoadHelper.g(pnlNotesOrSpreadsheet, True, True)
 
         End If
 
-        Me.bb(loadOnlyIfContextBarIsEmpty, changes1, changes3)
+        Me.OnContentRebuilt(loadOnlyIfContextBarIsEmpty, changes1, changes3)
 
     End Sub
 

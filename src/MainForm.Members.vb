@@ -157,12 +157,12 @@ Partial Friend Class MainForm
 #Region " The selected tree item "
 
 	''' <summary>True when the selected tree item is a memo (the notes fill the work area).</summary>
-	Friend Function aw() As Boolean
+	Friend Function IsMemoSelected() As Boolean
 		Return Nullable.Equals(Me.SelectedTreeItemType(), TreeItem.eType.Memo)
 	End Function
 
 	''' <summary>True when the selected tree item is a spreadsheet (the spreadsheet fills the work area).</summary>
-	Friend Function ax() As Boolean
+	Friend Function IsSpreadsheetSelected() As Boolean
 		Return Nullable.Equals(Me.SelectedTreeItemType(), TreeItem.eType.Spreadsheet)
 	End Function
 
@@ -182,9 +182,9 @@ Partial Friend Class MainForm
 	''' Lays the work area out for the selected tree item: a to-do list shows its tasks with the
 	''' notes of the selected task below; a memo or a spreadsheet fills the area, without tasks.
 	''' </summary>
-	Private Sub dq()
-		Dim isMemo As Boolean = Me.aw()
-		Dim isSpreadsheet As Boolean = Me.ax()
+	Private Sub LayOutWorkArea()
+		Dim isMemo As Boolean = Me.IsMemoSelected()
+		Dim isSpreadsheet As Boolean = Me.IsSpreadsheetSelected()
 		Dim isItem As Boolean = isMemo OrElse isSpreadsheet
 		Me.pnlTaskViewContainer.SuspendLayout()
 		Try
@@ -210,21 +210,21 @@ Partial Friend Class MainForm
 	End Sub
 
 	''' <summary>Says over the notes whose notes they are: the selected task's, when one task is selected.</summary>
-	Private Sub cz()
+	Private Sub UpdateNotesLabel()
 		Dim selected As List(Of TaskItem2) = Me.uiTaskPane.m()
 		Me.lblSelectedTaskNotes.Text = If(selected.Count = 1, "Notes: " & selected(0).Name, "Notes")
 	End Sub
 
 	''' <summary>Shows no memo, spreadsheet or attachments (no tree item is selected).</summary>
-	Private Sub be()
+	Private Sub ClearItemContent()
 		If Me.notesHelper IsNot Nothing Then Me.notesHelper.i()
 		If Me.attachmentsHelper IsNot Nothing Then Me.attachmentsHelper.ck()
 		Me.uiSpreadsheet.CreateNewDocument()
 	End Sub
 
 	''' <summary>After the content was rebuilt: the header says what is shown and the menus follow the selection.</summary>
-	Private Sub bb(ByVal forceUpdate As Boolean, ByVal previousChanges As ChangeSet3, ByVal currentChanges As ChangeSet3)
-		Me.x()
+	Private Sub OnContentRebuilt(ByVal forceUpdate As Boolean, ByVal previousChanges As ChangeSet3, ByVal currentChanges As ChangeSet3)
+		Me.UpdateContentHeader()
 		Me.RefreshTaskView(forceUpdate, previousChanges, currentChanges)
 	End Sub
 
@@ -232,13 +232,13 @@ Partial Friend Class MainForm
 	''' The header over the work area says what it shows: the selected list (with its sub-lists, or
 	''' all lists, as the view mode says) and the saved filter applied, or the memo or spreadsheet.
 	''' </summary>
-	Private Sub x()
+	Private Sub UpdateContentHeader()
 		Dim text As String = String.Empty
 		If DataAccess.DbManager.IsRepositoryOpen AndAlso Me.SelectedTreeGuid.HasValue Then
 			Dim item As TreeItem = DataModels.ModelTree.FindById(Me.SelectedTreeGuid.Value)
 			If item IsNot Nothing Then
 				text = item.DisplayName
-				If Not Me.aw() AndAlso Not Me.ax() Then
+				If Not Me.IsMemoSelected() AndAlso Not Me.IsSpreadsheetSelected() Then
 					Select Case Me.ViewMode
 						Case Tellenia.eMain_ViewMode.SelectedLogAndSubLogs : text &= " and its sub-lists"
 						Case Tellenia.eMain_ViewMode.AllLogs : text = "All lists"
@@ -256,11 +256,11 @@ Partial Friend Class MainForm
 	''' the task actions are off.
 	''' </summary>
 	Friend Sub RefreshTaskView(ByVal forceUpdate As Boolean, ByVal previousChanges As ChangeSet3, ByVal currentChanges As ChangeSet3)
-		If Not (Me.aw() OrElse Me.ax()) Then
+		If Not (Me.IsMemoSelected() OrElse Me.IsSpreadsheetSelected()) Then
 			Me.UpdateTaskMenuState(forceUpdate, previousChanges, currentChanges)
 			Return
 		End If
-		Dim isMemo As Boolean = Me.aw()
+		Dim isMemo As Boolean = Me.IsMemoSelected()
 		Me._editTaskEnableToggle.b(False)
 		Me._menuItemHandleView.b(False)
 		Me.uiTaskPane.Enabled = False
@@ -287,7 +287,7 @@ Partial Friend Class MainForm
 	End Function
 
 	''' <summary>Widens the task list's name column to the room the window's new size leaves.</summary>
-	Private Sub cl()
+	Private Sub FitNameColumn()
 		Me.uiTaskPane.Grid.AdjustTaskPaneLayout()
 	End Sub
 

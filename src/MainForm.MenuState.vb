@@ -225,7 +225,7 @@ Partial Class MainForm
         ' Set notes & attachments to correct content
         ' -----------------------------------------------------------------------------------------------
 
-        Me.cz()
+        Me.UpdateNotesLabel()
         Me.uiTaskPane.Grid.e()
 
         If (onlyOneTaskSelected) Then
@@ -398,7 +398,7 @@ Partial Class MainForm
 #Region " --- Methods: Main menu --- "
     Friend Sub UpdateViewModeMenu()
 
-        ' These defaults apply when no database is open, no tree item is selected, aw() or ax()
+        ' These defaults apply when no database is open, no tree item is selected, IsMemoSelected() or IsSpreadsheetSelected()
         ' returns True, or ViewMode matches none of the cases below.
         Dim checkedViewMode As eViewMenuAction = eViewMenuAction.ViewSelectedToDoList
         Dim defaultImageKey As String = StringTable.a(166689)
@@ -406,7 +406,7 @@ Partial Class MainForm
         Dim isDatabaseOpen As Boolean = DataAccess.DbManager.IsRepositoryOpen
 
         ' Only with an open database and a selected log
-        If isDatabaseOpen AndAlso Me.SelectedTreeGuid.HasValue AndAlso Not Me.aw() AndAlso Not Me.ax() Then
+        If isDatabaseOpen AndAlso Me.SelectedTreeGuid.HasValue AndAlso Not Me.IsMemoSelected() AndAlso Not Me.IsSpreadsheetSelected() Then
             Select Case Me.ViewMode
                 Case Tellenia.eMain_ViewMode.SelectedLog
                     checkedViewMode = eViewMenuAction.ViewSelectedToDoList
@@ -441,7 +441,7 @@ Partial Class MainForm
         ' freshly built menu items.
         Me.UpdateFilterMenu()
 
-        Me.x()
+        Me.UpdateContentHeader()
     End Sub
 
     Friend Sub UpdateFilterMenu()
@@ -449,9 +449,9 @@ Partial Class MainForm
         Dim noFilterId As Guid? = Nothing
 
         ' The filter display needs an active filter id, an open database, a selected tree item,
-        ' and aw() and ax() both False. Otherwise the menu shows "no filter" even if an id is
+        ' and IsMemoSelected() and IsSpreadsheetSelected() both False. Otherwise the menu shows "no filter" even if an id is
         ' still stored.
-        If Me.ActiveFilterId.HasValue AndAlso DataAccess.DbManager.IsRepositoryOpen AndAlso Me.SelectedTreeGuid.HasValue AndAlso Not Me.aw() AndAlso Not Me.ax() Then
+        If Me.ActiveFilterId.HasValue AndAlso DataAccess.DbManager.IsRepositoryOpen AndAlso Me.SelectedTreeGuid.HasValue AndAlso Not Me.IsMemoSelected() AndAlso Not Me.IsSpreadsheetSelected() Then
             ActionsViewMenu(eViewMenuAction.FilterMenu).ImageKey = StringTable.a(37083)
 
             ' The caption is cut to 40 characters after HtmlUtil.n has been applied. For example,
