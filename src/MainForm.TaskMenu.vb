@@ -80,36 +80,36 @@ Partial Friend Class MainForm
 #Region " Adding "
 
 	''' <summary>Adds a task to the selected to-do list (the quick add dialog).</summary>
-	Private Sub ii(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnAddTaskClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Me.AddTasks(New QuickAddDialog(Me), False, Nothing)
 	End Sub
 
 	''' <summary>Adds a subtask to the selected task.</summary>
-	Private Sub iq(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnAddSubtaskClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Dim parent As TaskItem2 = Me.SelectedTaskRecords().FirstOrDefault()
 		If parent Is Nothing Then Return
 		Me.AddTasks(New QuickAddDialog(Me), False, parent)
 	End Sub
 
 	''' <summary>Adds several tasks, one per line, to the selected to-do list.</summary>
-	Private Sub il(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnAddMultipleTasksClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Me.AddTasks(New TaskBatchForm() With {.Mode = TaskBatchForm.Modes.Tasks}, False, Nothing)
 	End Sub
 
 	''' <summary>Adds several subtasks, one per line, to the selected task.</summary>
-	Private Sub im(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnAddMultipleSubtasksClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Dim parent As TaskItem2 = Me.SelectedTaskRecords().FirstOrDefault()
 		If parent Is Nothing Then Return
 		Me.AddTasks(New TaskBatchForm() With {.Mode = TaskBatchForm.Modes.Subtasks}, False, parent)
 	End Sub
 
 	''' <summary>Adds a task from outside the window (the tray): to the list set for such tasks.</summary>
-	Private Sub ij(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnAddTaskGlobalClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Me.AddTasks(New QuickAddDialog(Me), True, Nothing)
 	End Sub
 
 	''' <summary>Adds several tasks from outside the window (the tray): to the list set for such tasks.</summary>
-	Private Sub io(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnAddMultipleTasksGlobalClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Me.AddTasks(New TaskBatchForm() With {.Mode = TaskBatchForm.Modes.Tasks}, True, Nothing)
 	End Sub
 
@@ -167,7 +167,7 @@ Partial Friend Class MainForm
 #Region " Editing, deleting "
 
 	''' <summary>Edits the selected task in the task editor (the first one when several are selected).</summary>
-	Private Sub ip(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnEditTaskClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Dim task As TaskItem2 = Me.SelectedTaskRecords().FirstOrDefault()
 		If task Is Nothing Then Return
 		Me.ShowTaskEditor(task)
@@ -175,12 +175,12 @@ Partial Friend Class MainForm
 	End Sub
 
 	''' <summary>Moves the selected tasks (with their subtasks) to the trash.</summary>
-	Private Sub [is](ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnDeleteTaskClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Me.DeleteSelectedTasks(False)
 	End Sub
 
 	''' <summary>Deletes the selected tasks (with their subtasks) for good.</summary>
-	Private Sub ir(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnDeleteTaskPermanentlyClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Me.DeleteSelectedTasks(True)
 	End Sub
 
@@ -223,17 +223,17 @@ Partial Friend Class MainForm
 #Region " Done, undone "
 
 	''' <summary>Marks the selected tasks done (a recurring task gets its next due date instead).</summary>
-	Private Sub iu(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnSetTaskDoneClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Me.SetSelectedTasksDone(True)
 	End Sub
 
 	''' <summary>Marks the selected tasks not done.</summary>
-	Private Sub iv(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnSetTaskUndoneClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Me.SetSelectedTasksDone(False)
 	End Sub
 
 	''' <summary>Marks the selected tasks done when one of them is not done yet, otherwise not done.</summary>
-	Private Sub it(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnToggleTaskDoneClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Me.SetSelectedTasksDone(Me.SelectedTaskRecords().Any(Function(task As TaskItem2) Not task.Done))
 	End Sub
 
@@ -338,7 +338,7 @@ Partial Friend Class MainForm
 #Region " Print, e-mail "
 
 	''' <summary>Prints or exports the selected tasks (with their subtasks) as an HTML page or a CSV file.</summary>
-	Private Sub ji(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnPrintTaskClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Dim tasks As List(Of TaskItem2) = Me.SelectedTaskRecords()
 		If tasks.Count = 0 Then Return
 		Dim options As ExportOptions = Me.NewExportOptions()
@@ -354,7 +354,7 @@ Partial Friend Class MainForm
 	''' to the address the user types, with the task's fields and notes as text and its
 	''' attachments, through the account's server (TaskColumnFormatter.SendMail).
 	''' </summary>
-	Private Sub jn(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnMailTaskClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Dim task As TaskItem2 = Me.SelectedTaskRecords().FirstOrDefault()
 		If task Is Nothing Then Return
 		If Not DataModels.ModelTasks.PromptEmailSetup(Me, False, True) Then Return
@@ -390,7 +390,7 @@ Partial Friend Class MainForm
 #Region " Sticky notes "
 
 	''' <summary>Opens a sticky note for each selected task.</summary>
-	Private Sub jb(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnStickyNoteCreateClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		For Each task As TaskItem2 In Me.SelectedTaskRecords()
 			DataModels.ModelTasks.CreateStickyNote(task)
 		Next
@@ -398,34 +398,34 @@ Partial Friend Class MainForm
 	End Sub
 
 	''' <summary>Closes the sticky notes of the selected tasks.</summary>
-	Private Sub jc(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnStickyNoteCloseClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		DataModels.ModelTasks.CloseStickyNotes(Me.uiTaskPane.GetSelectedTasks().Select(Function(task As TaskItem2) task.Guid))
 		Me.UpdateTaskMenuState(True, Nothing, Nothing)
 	End Sub
 
 	''' <summary>Closes every sticky note.</summary>
-	Private Sub jd(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnStickyNoteCloseAllClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		DataModels.ModelTasks.CloseAllStickyNotes()
 		Me.UpdateTaskMenuState(True, Nothing, Nothing)
 	End Sub
 
 	''' <summary>Hides every sticky note.</summary>
-	Private Sub je(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnStickyNoteHideAllClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		DataModels.ModelTasks.SetStickyNotesVisible(False)
 	End Sub
 
 	''' <summary>Shows every hidden sticky note again.</summary>
-	Private Sub jf(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnStickyNoteShowAllClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		DataModels.ModelTasks.SetStickyNotesVisible(True)
 	End Sub
 
 	''' <summary>Keeps every sticky note above the other windows.</summary>
-	Private Sub jg(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnStickyNoteAlwaysOnTopClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		DataModels.ModelTasks.SetStickyNotesTopMost(True)
 	End Sub
 
 	''' <summary>Lets every sticky note go behind other windows.</summary>
-	Private Sub jh(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnStickyNoteNotAlwaysOnTopClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		DataModels.ModelTasks.SetStickyNotesTopMost(False)
 	End Sub
 
@@ -437,7 +437,7 @@ Partial Friend Class MainForm
 	''' Starts tracking the time spent on the selected task, or stops the tracking under way: the
 	''' time tracked is added to the task's time spent.
 	''' </summary>
-	Private Sub jj(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnTimeTrackingClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		If Me._trackedTaskId.HasValue Then
 			Me.StopTimeTracking()
 		Else
@@ -450,7 +450,7 @@ Partial Friend Class MainForm
 	''' (5 to 90), or a time the user sets for the custom item. When it has run out, the tracking
 	''' stops and the user is told.
 	''' </summary>
-	Private Sub jl(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnTimeTrackingCountdownClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Dim length As TimeSpan
 		Dim item As BarItem = TryCast(sender, BarItem)
 		Dim match As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(If(item IsNot Nothing, item.Name, String.Empty), "(\d+)Minutes$")
@@ -832,7 +832,7 @@ Partial Friend Class MainForm
 	End Function
 
 	''' <summary>Sets the selected tasks' percent done to the clicked item's (0 to 100, named in the item).</summary>
-	Private Sub ko(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnPercentDoneItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Dim item As BarItem = TryCast(sender, BarItem)
 		If item Is Nothing Then Return
 		Dim match As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(item.Name, "(\d+)$")
@@ -867,7 +867,7 @@ Partial Friend Class MainForm
 #Region " Quick edit: recurrence, reminders "
 
 	''' <summary>Ends the recurrence of the selected tasks (their recurrences go to the trash).</summary>
-	Private Sub kw(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnDisableRecurrenceClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Dim ids As New HashSet(Of Guid)(Me.uiTaskPane.GetSelectedTasks().Select(Function(task As TaskItem2) task.Guid))
 		If ids.Count = 0 OrElse Not DataAccess.DbManager.IsRepositoryOpen Then Return
 		Dim recurrences As List(Of RecurrenceEntity) = DataModels.ModelRecurrences.a().Where(Function(recurrence As RecurrenceEntity)
@@ -885,7 +885,7 @@ Partial Friend Class MainForm
 	End Sub
 
 	''' <summary>Turns off the reminders of the selected tasks (they go to the trash).</summary>
-	Private Sub kv(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnDisableReminderClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Dim ids As New HashSet(Of Guid)(Me.uiTaskPane.GetSelectedTasks().Select(Function(task As TaskItem2) task.Guid))
 		If ids.Count = 0 OrElse Not DataAccess.DbManager.IsRepositoryOpen Then Return
 		Dim reminders As ReminderStore = DataAccess.DbManager.Handle.Reminders

@@ -28,39 +28,39 @@ Partial Friend Class MainForm
             Return
         End If
 
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.AddTask).agri, AddressOf Me.ii
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.AddSubtask).agri, AddressOf Me.iq
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.AddMultipleTasks).agri, AddressOf Me.il
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.AddMultipleSubtasks).agri, AddressOf Me.im
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.AddTaskGlobal).agri, AddressOf Me.ij
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.AddMultipleTasksGlobal).agri, AddressOf Me.io
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.DeleteTask).agri, AddressOf Me.[is]
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.DeleteTaskPermanently).agri, AddressOf Me.ir
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.EditTask).agri, AddressOf Me.ip
-        ' EditTask and EditTaskMenu share handler ip, so changing ip changes both routes.
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.EditTaskMenu).agri, AddressOf Me.ip
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.SetTaskDone).agri, AddressOf Me.iu
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.SetTaskUndone).agri, AddressOf Me.iv
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.SetTaskDoneUndone).agri, AddressOf Me.it
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.AddTask).agri, AddressOf Me.OnAddTaskClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.AddSubtask).agri, AddressOf Me.OnAddSubtaskClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.AddMultipleTasks).agri, AddressOf Me.OnAddMultipleTasksClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.AddMultipleSubtasks).agri, AddressOf Me.OnAddMultipleSubtasksClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.AddTaskGlobal).agri, AddressOf Me.OnAddTaskGlobalClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.AddMultipleTasksGlobal).agri, AddressOf Me.OnAddMultipleTasksGlobalClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.DeleteTask).agri, AddressOf Me.OnDeleteTaskClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.DeleteTaskPermanently).agri, AddressOf Me.OnDeleteTaskPermanentlyClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.EditTask).agri, AddressOf Me.OnEditTaskClick
+        ' EditTask and EditTaskMenu share handler OnEditTaskClick, so changing OnEditTaskClick changes both routes.
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.EditTaskMenu).agri, AddressOf Me.OnEditTaskClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.SetTaskDone).agri, AddressOf Me.OnSetTaskDoneClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.SetTaskUndone).agri, AddressOf Me.OnSetTaskUndoneClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.SetTaskDoneUndone).agri, AddressOf Me.OnToggleTaskDoneClick
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.MoveTaskDown).agri, AddressOf Me.ix
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.MoveTaskUp).agri, AddressOf Me.iw
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.MoveTaskLeft).agri, AddressOf Me.iy
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.MoveTaskRight).agri, AddressOf Me.iz
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.PrintTask).agri, AddressOf Me.ji
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StartOrStopTimeTrackingTask).agri, AddressOf Me.jj
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StartTimeTrackingCountdown).agri, AddressOf Me.jl
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.PrintTask).agri, AddressOf Me.OnPrintTaskClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StartOrStopTimeTrackingTask).agri, AddressOf Me.OnTimeTrackingClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StartTimeTrackingCountdown).agri, AddressOf Me.OnTimeTrackingCountdownClick
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.CopyTaskGUID).agri, AddressOf Me.fr
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StickyNoteCreate).agri, AddressOf Me.jb
-        ' StickyNoteCreate and StickyNoteMenu share handler jb, so the sticky note menu button and
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StickyNoteCreate).agri, AddressOf Me.OnStickyNoteCreateClick
+        ' StickyNoteCreate and StickyNoteMenu share handler OnStickyNoteCreateClick, so the sticky note menu button and
         ' the create items end in the same handler.
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StickyNoteMenu).agri, AddressOf Me.jb
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StickyNoteClose).agri, AddressOf Me.jc
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StickyNoteCloseAll).agri, AddressOf Me.jd
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StickyNoteShowAll).agri, AddressOf Me.jf
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StickyNoteHideAll).agri, AddressOf Me.je
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StickyNoteMakeAllAlwaysOnTop).agri, AddressOf Me.jg
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StickyNoteMakeAllNotAlwaysOnTop).agri, AddressOf Me.jh
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.MailTask).agri, AddressOf Me.jn
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StickyNoteMenu).agri, AddressOf Me.OnStickyNoteCreateClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StickyNoteClose).agri, AddressOf Me.OnStickyNoteCloseClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StickyNoteCloseAll).agri, AddressOf Me.OnStickyNoteCloseAllClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StickyNoteShowAll).agri, AddressOf Me.OnStickyNoteShowAllClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StickyNoteHideAll).agri, AddressOf Me.OnStickyNoteHideAllClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StickyNoteMakeAllAlwaysOnTop).agri, AddressOf Me.OnStickyNoteAlwaysOnTopClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StickyNoteMakeAllNotAlwaysOnTop).agri, AddressOf Me.OnStickyNoteNotAlwaysOnTopClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.MailTask).agri, AddressOf Me.OnMailTaskClick
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.CustomizeTaskView).agri, AddressOf Me.jo
         ' The Item entries for priority, type, assignee, context and status get handlers here, but
         ' no controls are attached to them in this method. QEPercentDoneItem is the only Item
@@ -83,14 +83,14 @@ Partial Friend Class MainForm
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEContextNew).agri, AddressOf Me.kk
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QETimeEstimate).agri, AddressOf Me.km
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QETimeSpent).agri, AddressOf Me.kn
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEPercentDoneItem).agri, AddressOf Me.ko
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEPercentDoneItem).agri, AddressOf Me.OnPercentDoneItemClick
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEPercentDoneIncrease).agri, AddressOf Me.kp
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEPercentDoneDecrease).agri, AddressOf Me.kq
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEPercentDoneCustomNumber).agri, AddressOf Me.kr
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEStatusItem).agri, AddressOf Me.kt
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEStatusNew).agri, AddressOf Me.ku
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEDisableRecurrence).agri, AddressOf Me.kw
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEDisableReminder).agri, AddressOf Me.kv
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEDisableRecurrence).agri, AddressOf Me.OnDisableRecurrenceClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEDisableReminder).agri, AddressOf Me.OnDisableReminderClick
 
         ' These five submenu entries are hooked through their d event, not agri, so none of them
         ' gets an agri handler in this method.
@@ -114,7 +114,7 @@ Partial Friend Class MainForm
         ActionsTaskMenu(MainForm.eTasksMenuAction.AddMultipleTasks).ynx(Me.mnuAddMultipleTasks)
         ActionsTaskMenu(MainForm.eTasksMenuAction.AddMultipleTasks).ynx(uiTaskPane.taskViewMenuAddMulti)
         ' AddMultipleTasks is reachable from a menu item, the task pane and a toolbar button, all
-        ' through handler il.
+        ' through handler OnAddMultipleTasksClick.
         ActionsTaskMenu(MainForm.eTasksMenuAction.AddMultipleTasks).ynx(Me.btnAddMultipleTasks)
 
         'Add multiple subtasks
@@ -127,18 +127,18 @@ Partial Friend Class MainForm
 
         'Delete task
         ActionsTaskMenu(MainForm.eTasksMenuAction.DeleteTask).ynx(Me.btnDeleteTask)
-        ' Only DeleteTask is attached to controls here. DeleteTaskPermanently gets handler ir
+        ' Only DeleteTask is attached to controls here. DeleteTaskPermanently gets handler OnDeleteTaskPermanentlyClick
         ' above but no control in this method.
         ActionsTaskMenu(MainForm.eTasksMenuAction.DeleteTask).ynx(uiTaskPane.barBtnDeleteTask)
 
         'edit
         ActionsTaskMenu(MainForm.eTasksMenuAction.EditTask).ynx(uiTaskPane.barBtnEditTask)
         ' btnEditTask goes through EditTaskMenu, while the pane button and mnuEditTask go through
-        ' EditTask. Both entries end in handler ip.
+        ' EditTask. Both entries end in handler OnEditTaskClick.
         ActionsTaskMenu(MainForm.eTasksMenuAction.EditTaskMenu).ynx(Me.btnEditTask)
 
         ActionsTaskMenu(MainForm.eTasksMenuAction.EditTask).ynx(Me.mnuEditTask)
-        ' The main form has one toggle button bound to SetTaskDoneUndone (handler it). The task
+        ' The main form has one toggle button bound to SetTaskDoneUndone (handler OnToggleTaskDoneClick). The task
         ' pane instead has separate done and undone buttons bound to SetTaskDone and
         ' SetTaskUndone.
         ActionsTaskMenu(MainForm.eTasksMenuAction.SetTaskDoneUndone).ynx(Me.btnMarkTaskDone)
@@ -161,7 +161,7 @@ Partial Friend Class MainForm
         ActionsTaskMenu(MainForm.eTasksMenuAction.CopyTaskGUID).ynx(uiTaskPane.barBtnTaskCopyGUID)
 
         ' btnTaskStickyNote is bound to StickyNoteMenu, not StickyNoteCreate. It still reaches
-        ' handler jb.
+        ' handler OnStickyNoteCreateClick.
         ActionsTaskMenu(MainForm.eTasksMenuAction.StickyNoteMenu).ynx(Me.btnTaskStickyNote)
 
         ActionsTaskMenu(MainForm.eTasksMenuAction.StickyNoteCreate).ynx(uiTaskPane.barBtnStickyNote)
@@ -308,7 +308,7 @@ Partial Friend Class MainForm
         ActionsTaskMenu(MainForm.eTasksMenuAction.QEPercentDoneItem).ynx(uiTaskPane.barBtnMultiPercent100)
         ActionsTaskMenu(MainForm.eTasksMenuAction.QEPercentDoneCustomNumber).ynx(uiTaskPane.barBtnMultiPercentOther)
 
-        ' QEDisableRecurrence runs kw and QEDisableReminder runs kv, as wired above.
+        ' QEDisableRecurrence runs OnDisableRecurrenceClick and QEDisableReminder runs OnDisableReminderClick, as wired above.
         ActionsTaskMenu(MainForm.eTasksMenuAction.QEDisableRecurrence).ynx(Me.barBtnMultiDisableRecurrence)
         ActionsTaskMenu(MainForm.eTasksMenuAction.QEDisableRecurrence).ynx(uiTaskPane.barBtnMultiDisableRecurrence)
 

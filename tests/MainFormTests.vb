@@ -179,7 +179,7 @@ Public Class MainFormTests
 		DirectCast(standIn.GetValue(Nothing), IDisposable).Dispose()
 		standIn.SetValue(Nothing, Nothing)
 
-		Me.ClickAnswering(Sub() Me.RunHandler("jn", Me._form.btnEmailTask), "ann@example.com")
+		Me.ClickAnswering(Sub() Me.RunHandler("OnMailTaskClick", Me._form.btnEmailTask), "ann@example.com")
 		Dim sent As String = IO.File.ReadAllText(IO.Directory.GetFiles(IO.Path.Combine(Me._folder, "Servers", "Mail"), "*.eml").Single())
 		Xunit.Assert.Contains("ann@example.com", sent)
 		Xunit.Assert.Contains("Subject: call Ann", sent)
@@ -207,7 +207,7 @@ Public Class MainFormTests
 	<Fact>
 	Public Sub QuickEditSetsThePercentDoneOfEverySelectedTask()
 		Dim tasks As List(Of TaskItem2) = Me.OpenWithTasks("write", "send")
-		Me.RunHandler("ko", Me._form.uiTaskPane.barBtnMultiPercent50)
+		Me.RunHandler("OnPercentDoneItemClick", Me._form.uiTaskPane.barBtnMultiPercent50)
 		For Each task As TaskItem2 In tasks
 			Xunit.Assert.Equal(50, DataModels.ModelTasks.GetById(task.Guid).PercentDone)
 		Next
@@ -216,7 +216,7 @@ Public Class MainFormTests
 	<Fact>
 	Public Sub StickyNotesOpenForTheSelectedTasksAndCloseForTheSelectedOne()
 		Dim tasks As List(Of TaskItem2) = Me.OpenWithTasks("write", "send")
-		Me.RunHandler("jb")
+		Me.RunHandler("OnStickyNoteCreateClick")
 		Xunit.Assert.True(tasks.All(Function(task As TaskItem2) DataModels.ModelTasks.u(task.Guid)))
 
 		Dim grid As ListView = Me._form.uiTaskPane.Grid
@@ -224,7 +224,7 @@ Public Class MainFormTests
 		Application.DoEvents()
 		Dim closed As Guid = Me._form.uiTaskPane.GetSelectedTasks().Single().Guid
 		Dim kept As Guid = tasks.Single(Function(task As TaskItem2) task.Guid <> closed).Guid
-		Me.RunHandler("jc")
+		Me.RunHandler("OnStickyNoteCloseClick")
 		Xunit.Assert.Equal(New Guid() {kept}, tasks.Where(Function(task As TaskItem2) DataModels.ModelTasks.u(task.Guid)).Select(Function(task As TaskItem2) task.Guid).ToArray())
 		DataModels.ModelTasks.CloseAllStickyNotes()
 	End Sub
@@ -232,9 +232,9 @@ Public Class MainFormTests
 	<Fact>
 	Public Sub TimeTrackedIsAddedToTheTimeSpent()
 		Dim task As TaskItem2 = Me.OpenWithTasks("write")(0)
-		Me.RunHandler("jj")
+		Me.RunHandler("OnTimeTrackingClick")
 		Threading.Thread.Sleep(1100)
-		Me.RunHandler("jj")
+		Me.RunHandler("OnTimeTrackingClick")
 		Xunit.Assert.True(DataModels.ModelTasks.GetById(task.Guid).TimeSpent >= TimeSpan.FromSeconds(1))
 		Xunit.Assert.False(Me._form.ActionsTaskMenu(MainForm.eTasksMenuAction.StartOrStopTimeTrackingTask).Checked)
 	End Sub

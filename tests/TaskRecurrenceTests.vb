@@ -108,7 +108,7 @@ Public Class TaskRecurrenceTests
 		Dim selected As Guid = Me._form.uiTaskPane.GetSelectedTasks().Single().Guid
 		' Quick edit is no feature of the unregistered Lite edition: its handler runs, as the item's click would.
 		Dim item As DevExpress.XtraBars.BarItem = Me._form.uiTaskPane.barBtnMultiDisableRecurrence
-		GetType(MainForm).GetMethod("kw", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Me._form, New Object() {item, New DevExpress.XtraBars.ItemClickEventArgs(item, Nothing)})
+		GetType(MainForm).GetMethod("OnDisableRecurrenceClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Me._form, New Object() {item, New DevExpress.XtraBars.ItemClickEventArgs(item, Nothing)})
 		Xunit.Assert.Null(DataModels.ModelRecurrences.OfTask(selected))
 		Xunit.Assert.NotNull(DataModels.ModelRecurrences.OfTask(tasks.Single(Function(task As TaskItem2) task.Guid <> selected).Guid))
 	End Sub
