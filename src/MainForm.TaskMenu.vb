@@ -203,7 +203,7 @@ Partial Friend Class MainForm
 	End Sub
 
 	''' <summary>Copies the ids of the selected tasks to the clipboard, one per line.</summary>
-	Private Sub fr(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnCopyTaskGuidClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Dim ids As List(Of String) = Me.uiTaskPane.GetSelectedTasks().Select(Function(task As TaskItem2) task.Guid.ToString()).ToList()
 		If ids.Count = 0 Then Return
 		Try

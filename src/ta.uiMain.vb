@@ -49,7 +49,7 @@ Partial Friend Class MainForm
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.PrintTask).agri, AddressOf Me.OnPrintTaskClick
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StartOrStopTimeTrackingTask).agri, AddressOf Me.OnTimeTrackingClick
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StartTimeTrackingCountdown).agri, AddressOf Me.OnTimeTrackingCountdownClick
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.CopyTaskGUID).agri, AddressOf Me.fr
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.CopyTaskGUID).agri, AddressOf Me.OnCopyTaskGuidClick
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StickyNoteCreate).agri, AddressOf Me.OnStickyNoteCreateClick
         ' StickyNoteCreate and StickyNoteMenu share handler OnStickyNoteCreateClick, so the sticky note menu button and
         ' the create items end in the same handler.
