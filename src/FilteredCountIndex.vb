@@ -63,7 +63,7 @@ Partial Friend NotInheritable Class FilteredCountIndex(Of T0 As Structure, T1, T
 
     Private ReadOnly Property table As DataTable(Of T0, T1)
         Get
-            Return DirectCast(agcr, DataTable(Of T0, T1))
+            Return DirectCast(Source, DataTable(Of T0, T1))
         End Get
     End Property
 
@@ -72,7 +72,7 @@ Partial Friend NotInheritable Class FilteredCountIndex(Of T0 As Structure, T1, T
             ' Same field as table; DirectCast throws InvalidCastException when it is not a
             ' FilterTable, which RecursiveQuery turns into NotSupportedException. Check
             ' IsRecursiveQuerySupported first.
-            Return DirectCast(agcr, FilterTable(Of T0, T1))
+            Return DirectCast(Source, FilterTable(Of T0, T1))
         End Get
     End Property
 
@@ -85,12 +85,12 @@ Partial Friend NotInheritable Class FilteredCountIndex(Of T0 As Structure, T1, T
     End Sub
 
     Protected Overrides Sub ReplaceRow2(ByVal oldRow As T1, ByVal newRow As T1)
-        Dim oldKey As T2 = agcs(oldRow)
-        Dim newKey As T2 = agcs(newRow)
+        Dim oldKey As T2 = KeySelector(oldRow)
+        Dim newKey As T2 = KeySelector(newRow)
 
-        If affa.Equals(oldKey, newKey) Then
+        If KeyEqualityComparer.Equals(oldKey, newKey) Then
             Dim count As Integer = _nodeData(newKey)
-            Dim changes As New Dictionary(Of T2, Integer)(affa)
+            Dim changes As New Dictionary(Of T2, Integer)(KeyEqualityComparer)
 
             If _dependentCounts IsNot Nothing Then
                 ' A query result of Nothing counts as not matching.
@@ -122,11 +122,11 @@ Partial Friend NotInheritable Class FilteredCountIndex(Of T0 As Structure, T1, T
     End Sub
 
     Protected Overrides Sub AddRow2(ByVal row As T1)
-        Dim key As T2 = agcs(row)
+        Dim key As T2 = KeySelector(row)
         Dim dependencyKey As T2 = _dependencyKeySelector(row)
 
         Dim count As Integer = _nodeData(key)
-        Dim changes As New Dictionary(Of T2, Integer)(affa)
+        Dim changes As New Dictionary(Of T2, Integer)(KeyEqualityComparer)
 
         If _dependentCounts IsNot Nothing Then
             If _rowFilter(row).GetValueOrDefault() Then
@@ -141,7 +141,7 @@ Partial Friend NotInheritable Class FilteredCountIndex(Of T0 As Structure, T1, T
     End Sub
 
     Protected Overrides Sub RemoveRow2(ByVal row As T1)
-        Dim key As T2 = agcs(row)
+        Dim key As T2 = KeySelector(row)
         Dim counts As IDictionary(Of T2, Integer) = _dependentCounts
 
         ' Without dependent counts the row is treated as excluded, and the node entry is removed
@@ -305,14 +305,14 @@ Partial Friend NotInheritable Class FilteredCountIndex(Of T0 As Structure, T1, T
             Using Suspend()
                 ' rows that no longer match the query
                 For Each row As T1 In table.cz(removedQuery)
-                    Dim key As T2 = agcs(row)
+                    Dim key As T2 = KeySelector(row)
                     If _dependentCounts IsNot Nothing Then DictionaryCounter.g(_dependentCounts, key, 1)
                     _nodeCounts.pg(key, 0)
                 Next
 
                 ' rows that match the query now
                 For Each row As T1 In table.cz(addedQuery)
-                    Dim key As T2 = agcs(row)
+                    Dim key As T2 = KeySelector(row)
                     If _dependentCounts IsNot Nothing Then DictionaryCounter.e(_dependentCounts, key, 1)
                     _nodeCounts.pg(key, _nodeData(key))
                 Next

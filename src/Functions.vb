@@ -48,8 +48,8 @@ Friend Class GroupCountView(Of TPrimaryKey As Structure, TRow, TKey)
 
     Public Sub New(ByVal source As IObservableTable(Of TPrimaryKey, TRow), ByVal keySelector As Func(Of TRow, TKey), Optional ByVal keyComparer As IEqualityComparer(Of TKey) = Nothing, Optional ByVal initialize As Boolean = True)
         MyBase.New(source, keySelector, keyComparer)
-        If affa IsNot Nothing Then
-            _counts = CollectionUtilities.CreateDictionaryWithComparer(Of TKey, Integer)(affa)
+        If KeyEqualityComparer IsNot Nothing Then
+            _counts = CollectionUtilities.CreateDictionaryWithComparer(Of TKey, Integer)(KeyEqualityComparer)
         Else
             _counts = CollectionUtilities.CreateDictionary(Of TKey, Integer)(0, Nothing)
         End If

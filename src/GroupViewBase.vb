@@ -3,7 +3,7 @@ Partial Friend MustInherit Class GroupViewBase(Of TPrimaryKey As Structure, TRow
 	''' <summary>
 	''' The source whose rows are counted.
 	''' </summary>
-	Protected ReadOnly Property agcr As IObservableTable(Of TPrimaryKey, TRow)
+	Protected ReadOnly Property Source As IObservableTable(Of TPrimaryKey, TRow)
 		Get
 			Return Me._source
 		End Get
@@ -12,7 +12,7 @@ Partial Friend MustInherit Class GroupViewBase(Of TPrimaryKey As Structure, TRow
 	''' <summary>
 	''' Compares the keys.
 	''' </summary>
-	Protected ReadOnly Property affa As IEqualityComparer(Of TKey)
+	Protected ReadOnly Property KeyEqualityComparer As IEqualityComparer(Of TKey)
 		Get
 			Return Me._keyComparer
 		End Get
@@ -21,7 +21,7 @@ Partial Friend MustInherit Class GroupViewBase(Of TPrimaryKey As Structure, TRow
 	''' <summary>
 	''' Gives the key of a row.
 	''' </summary>
-	Protected ReadOnly Property agcs As Func(Of TRow, TKey)
+	Protected ReadOnly Property KeySelector As Func(Of TRow, TKey)
 		Get
 			Return Me._keySelector
 		End Get

@@ -45,7 +45,7 @@ Friend Class WeightedGroupCountView(Of TIndex As Structure, TRow, T2)
             _sourceKeySelector = sourceKeySelector
         End If
 
-        If affa Is Nothing Then
+        If KeyEqualityComparer Is Nothing Then
             _referenceCounts = CollectionUtilities.CreateDictionary(Of T2, Integer)(0, Nothing)
             _nodeKeys = CollectionUtilities.CreateDictionary(Of T2, T2)(0, Nothing)
 
@@ -56,13 +56,13 @@ Friend Class WeightedGroupCountView(Of TIndex As Structure, TRow, T2)
         Else
             ' All the maps share one comparer, so a source key matches the same entry in each of
             ' them.
-            _referenceCounts = CollectionUtilities.CreateDictionaryWithComparer(Of T2, Integer)(affa)
-            _nodeKeys = CollectionUtilities.CreateDictionaryWithComparer(Of T2, T2)(affa)
+            _referenceCounts = CollectionUtilities.CreateDictionaryWithComparer(Of T2, Integer)(KeyEqualityComparer)
+            _nodeKeys = CollectionUtilities.CreateDictionaryWithComparer(Of T2, T2)(KeyEqualityComparer)
 
-            _suspendedChanges = New Dictionary(Of T2, CountChangedEventArgs)(affa)
-            _pendingMoves = New Dictionary(Of T2, T2)(affa)
-            _pendingAddCounts = New Dictionary(Of T2, Integer)(affa)
-            _pendingReleaseCounts = New Dictionary(Of T2, Integer)(affa)
+            _suspendedChanges = New Dictionary(Of T2, CountChangedEventArgs)(KeyEqualityComparer)
+            _pendingMoves = New Dictionary(Of T2, T2)(KeyEqualityComparer)
+            _pendingAddCounts = New Dictionary(Of T2, Integer)(KeyEqualityComparer)
+            _pendingReleaseCounts = New Dictionary(Of T2, Integer)(KeyEqualityComparer)
         End If
 
         If activate Then Me.Initialize()
@@ -80,7 +80,7 @@ Friend Class WeightedGroupCountView(Of TIndex As Structure, TRow, T2)
 
     Protected Overrides Sub AddRow2(ByVal row As TRow)
         Dim sourceKey As T2 = _sourceKeySelector(row)
-        Dim nodeKey As T2 = agcs(row)
+        Dim nodeKey As T2 = KeySelector(row)
 
         If IsSuspended Then
             ' Rows with the same source key added while suspended share this entry; their number
@@ -98,14 +98,14 @@ Friend Class WeightedGroupCountView(Of TIndex As Structure, TRow, T2)
     End Sub
 
     Protected Overrides Sub RemoveRow2(ByVal row As TRow)
-        Dim nodeKey As T2 = agcs(row)
+        Dim nodeKey As T2 = KeySelector(row)
         Dim sourceKey As T2 = _sourceKeySelector(row)
 
         If IsSuspended Then
             ' Nothing means the weight is read when suspension ends; an entry that already holds a
             ' node data change is kept.
             Dim addCount As Integer
-            If _pendingAddCounts.TryGetValue(sourceKey, addCount) AndAlso affa.Equals(_pendingMoves(sourceKey), nodeKey) Then
+            If _pendingAddCounts.TryGetValue(sourceKey, addCount) AndAlso KeyEqualityComparer.Equals(_pendingMoves(sourceKey), nodeKey) Then
                 ' A row added to the same node while suspended is taken back instead of released.
                 If addCount > 1 Then
                     _pendingAddCounts(sourceKey) = addCount - 1
@@ -203,7 +203,7 @@ Friend Class WeightedGroupCountView(Of TIndex As Structure, TRow, T2)
             Dim existingNodeKey As T2
 
             ' a source key already referenced must belong to the same node
-            If Not _nodeKeys.TryGetValue(sourceKey, existingNodeKey) OrElse Not affa.Equals(nodeKey, existingNodeKey) Then
+            If Not _nodeKeys.TryGetValue(sourceKey, existingNodeKey) OrElse Not KeyEqualityComparer.Equals(nodeKey, existingNodeKey) Then
                 Throw New InvalidOperationException(StringTable.a(296682))
             End If
         End If
