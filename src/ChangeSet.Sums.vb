@@ -11,7 +11,7 @@ Partial Friend Class ChangeSet
 	''' <summary>
 	''' The sums over all descendants, per column.
 	''' </summary>
-	Private ReadOnly Property afle As List(Of Integer)
+	Private ReadOnly Property AllDescendantValues As List(Of Integer)
 		Get
 			Return Me._allDescendantValues
 		End Get
@@ -20,7 +20,7 @@ Partial Friend Class ChangeSet
 	''' <summary>
 	''' The sums over the direct children, per column.
 	''' </summary>
-	Private ReadOnly Property aflg As List(Of Integer)
+	Private ReadOnly Property DirectChildrenValues As List(Of Integer)
 		Get
 			Return Me._directChildrenValues
 		End Get

@@ -56,8 +56,8 @@ Partial Friend Class ChangeSet
         If other.Id <> Id Then
             Throw New ArgumentException(StringTable.a(322131))
         End If
-        AddElementwise(afle, other.AllDescendantsSum)
-        AddElementwise(aflg, other.DirectChildrenSum)
+        AddElementwise(AllDescendantValues, other.AllDescendantsSum)
+        AddElementwise(DirectChildrenValues, other.DirectChildrenSum)
         AddElementwise(_allAncestorValues, other.AllAncestorsSum)
         AddElementwise(_directParentValues, other.DirectParentSum)
         ' Counts move alongside the sums, so a count change is visible even when values are zero.
@@ -75,7 +75,7 @@ Partial Friend Class ChangeSet
     ''' </summary>
     Public Function GetNegativeChanges() As ChangePair(Of AggregateSums)
         Return New ChangePair(Of AggregateSums)(
-            New AggregateSums(Id, Indices().Select(Function(index) -afle(index) - _values(index)), Indices().Select(Function(index) -_values(index)), Nothing, Nothing, -_allDescendantsTotal - 1, -1, 0, 0),
+            New AggregateSums(Id, Indices().Select(Function(index) -AllDescendantValues(index) - _values(index)), Indices().Select(Function(index) -_values(index)), Nothing, Nothing, -_allDescendantsTotal - 1, -1, 0, 0),
             New AggregateSums(Id, Nothing, Nothing, Indices().Select(Function(index) -_allAncestorValues(index) - _values(index)), Indices().Select(Function(index) -_values(index)), 0, 0, -_allAncestorsTotal - 1, -1))
     End Function
 
@@ -84,7 +84,7 @@ Partial Friend Class ChangeSet
     ''' </summary>
     Public Function GetPositiveChanges() As ChangePair(Of AggregateSums)
         Return New ChangePair(Of AggregateSums)(
-            New AggregateSums(Id, Indices().Select(Function(index) afle(index) + _values(index)), Values, Nothing, Nothing, _allDescendantsTotal + 1, 1, 0, 0),
+            New AggregateSums(Id, Indices().Select(Function(index) AllDescendantValues(index) + _values(index)), Values, Nothing, Nothing, _allDescendantsTotal + 1, 1, 0, 0),
             New AggregateSums(Id, Nothing, Nothing, Indices().Select(Function(index) _allAncestorValues(index) + _values(index)), Values, 0, 0, _allAncestorsTotal + 1, 1))
     End Function
 
