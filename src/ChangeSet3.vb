@@ -46,7 +46,7 @@ Friend Class ChangeSet3
 	End Function
 
 	''' <summary>The row changes of a store's table as a change set with no flags.</summary>
-	Public Shared Function c(Of T0 As EntityBase)(ByVal model As ITaskTable, ByVal changes As ChangeSet2(Of Guid, T0)) As ChangeSet3
+	Public Shared Function FromRowChanges(Of T0 As EntityBase)(ByVal model As ITaskTable, ByVal changes As ChangeSet2(Of Guid, T0)) As ChangeSet3
 		ArgumentGuard.c(changes, StringTable.a(75006))
 		Dim result As New ChangeSet3()
 		For Each change As RowChange(Of Guid, T0) In changes.b.Values
@@ -59,7 +59,7 @@ Friend Class ChangeSet3
 	''' Takes in the other set's changes: a record changed in both keeps its version before from
 	''' this set and its version after from the other, with both sets' flags.
 	''' </summary>
-	Public Sub e(ByVal other As ChangeSet3)
+	Public Sub Merge(ByVal other As ChangeSet3)
 		ArgumentGuard.c(other, StringTable.a(75006))
 		For Each entry As KeyValuePair(Of Guid, ChangeItem) In other._items
 			Dim mine As ChangeItem = Nothing
@@ -129,7 +129,7 @@ Friend Class ChangeItem
 	End Property
 
 	''' <summary>True when the change carries any of the flags.</summary>
-	Public Function a(ParamArray flags As TaskStateFlags()) As Boolean
+	Public Function HasAnyFlag(ParamArray flags As TaskStateFlags()) As Boolean
 		For Each flag As TaskStateFlags In flags
 			If (Me._flags And flag) <> 0 Then Return True
 		Next
@@ -137,12 +137,12 @@ Friend Class ChangeItem
 	End Function
 
 	''' <summary>The value of the column (by ordinal) before the change; fallback when there is none.</summary>
-	Public Function j(Of T)(ByVal columnIndex As Integer, ByVal fallback As T) As T
+	Public Function ValueBefore(Of T)(ByVal columnIndex As Integer, ByVal fallback As T) As T
 		Return ValueOf(Of T)(Me._before, columnIndex, fallback)
 	End Function
 
 	''' <summary>The value of the column (by ordinal) after the change; fallback when there is none.</summary>
-	Public Function l(Of T)(ByVal columnIndex As Integer, ByVal fallback As T) As T
+	Public Function ValueAfter(Of T)(ByVal columnIndex As Integer, ByVal fallback As T) As T
 		Return ValueOf(Of T)(Me._after, columnIndex, fallback)
 	End Function
 

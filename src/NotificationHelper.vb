@@ -29,7 +29,7 @@ Friend Class NotificationHelper
 			If Me._pending Is Nothing Then
 				Me._pending = changes
 			Else
-				Me._pending.e(changes)
+				Me._pending.Merge(changes)
 			End If
 			Return
 		End If

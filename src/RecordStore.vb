@@ -648,7 +648,7 @@ Friend MustInherit Class RecordStore(Of T0 As EntityBase)
         For Each kvp As KeyValuePair(Of Guid, ChangeItem) In e.Items
 
             Dim vch = kvp.Value
-            If vch.a(TaskStateFlags.Checked, TaskStateFlags.Unchecked) Then Continue For
+            If vch.HasAnyFlag(TaskStateFlags.Checked, TaskStateFlags.Unchecked) Then Continue For
 
             If Me.MatchesTrashFilter(kvp.Value, testValue, includeTrashed) Then result.Add(kvp.Key)
 
@@ -690,17 +690,17 @@ Friend MustInherit Class RecordStore(Of T0 As EntityBase)
         ' to False.
         If includeTrashed Then
 
-            If vch.l(Of Boolean)(trashedColumnIndex, False) Then Return False
+            If vch.ValueAfter(Of Boolean)(trashedColumnIndex, False) Then Return False
 
             If vch.NewItem Then Return True
-            If vch.j(Of Boolean)(trashedColumnIndex, False) Then Return True
+            If vch.ValueBefore(Of Boolean)(trashedColumnIndex, False) Then Return True
 
         Else
 
-            If Not vch.l(Of Boolean)(trashedColumnIndex, False) Then
+            If Not vch.ValueAfter(Of Boolean)(trashedColumnIndex, False) Then
                 Return False
             Else
-                If vch.j(Of Boolean)(trashedColumnIndex, False) Then Return False
+                If vch.ValueBefore(Of Boolean)(trashedColumnIndex, False) Then Return False
                 Return True
             End If
 
@@ -810,7 +810,7 @@ Friend MustInherit Class RecordStore(Of T0 As EntityBase)
 
         ' The new items are merged into the same change set with the caller's flag and True, so a
         ' single notification covers both the existing and the new items.
-        evt.e(
+        evt.Merge(
           New ChangeSet3(
             Me,
             ListHelpers.Adapt(Of T0, EntityBase)(newItems),
@@ -827,7 +827,7 @@ Friend MustInherit Class RecordStore(Of T0 As EntityBase)
     ''' Row changes made outside BuildChangeSet are converted and queued like any other change set.
     ''' </summary>
     Private Sub OnRowsChanged(sender As Object, e As ChangeSet2(Of Guid, T0))
-        Me.AddTask(ChangeSet3.c(Of T0)(Me, e))
+        Me.AddTask(ChangeSet3.FromRowChanges(Of T0)(Me, e))
     End Sub
 
 #End Region
