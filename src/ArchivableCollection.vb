@@ -472,7 +472,7 @@ Friend MustInherit Class ArchivableCollection(Of K As FilterRecord)
 		End Sub
 
 		Protected Overrides Sub qm(ByVal rows As IEnumerable(Of K))
-			MyBase.qm(Me._owner.ArrangeRows(CollectionHelper.t(Of K)(rows)))
+			MyBase.qm(Me._owner.ArrangeRows(CollectionHelper.ToReadOnlyList(Of K)(rows)))
 			For Each check As AssertQuery In Me._owner.AssertQueries
 				check.Verify(Of Guid, K)(Me)
 			Next

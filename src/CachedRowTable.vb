@@ -20,16 +20,16 @@ Partial Friend Class CachedRowTable(Of I As Structure, J)
     Default Public Overrides ReadOnly Property [Get](ByVal pks As IEnumerable(Of I)) As IEnumerable(Of J)
         Get
             EnsureInitialized()
-            Return CollectionHelper.b(pks.Select(Function(pk) _decorated.RowManipulator.de(Data(pk), CopyOptions.b)))
+            Return CollectionHelper.AsReadOnlyView(pks.Select(Function(pk) _decorated.RowManipulator.de(Data(pk), CopyOptions.b)))
         End Get
     End Property
 
     Public Overrides Function cz(ByVal query As Expression2) As IConditionResult(Of J)
         EnsureInitialized()
         If query Is Nothing Then
-            Return LogicalOperators.m(CollectionHelper.ak(Data.Values.Select(Function(row) _decorated.RowManipulator.de(row, CopyOptions.b)), True, True, Comparer))
+            Return LogicalOperators.m(CollectionHelper.Ordered(Data.Values.Select(Function(row) _decorated.RowManipulator.de(row, CopyOptions.b)), True, True, Comparer))
         End If
-        Return LogicalOperators.m(CollectionHelper.ak(Me(co(query)), True, True, Comparer))
+        Return LogicalOperators.m(CollectionHelper.Ordered(Me(co(query)), True, True, Comparer))
     End Function
 
     ''' <summary>
@@ -64,7 +64,7 @@ Partial Friend Class CachedRowTable(Of I As Structure, J)
     Public Overrides Function co(Optional ByVal query As Expression2 = Nothing) As IConditionResult(Of I)
         EnsureInitialized()
         If query Is Nothing Then
-            Return LogicalOperators.m(CollectionHelper.ak(Data.Keys, True, True, Nothing))
+            Return LogicalOperators.m(CollectionHelper.Ordered(Data.Keys, True, True, Nothing))
         End If
         Return LogicalOperators.m(TriStateLogic.a(DirectCast(query, ExecutableExpression).qs(Of I, J)(_queryTarget, RowManipulator, True)))
     End Function

@@ -31,7 +31,7 @@ Friend Class ChangeManipulator(Of T)
         End If
 
         Dim checks = New List(Of Func(Of AggregateSums, Boolean))()
-        checks.AddRange(CollectionFilter.c(Of Func(Of AggregateSums, Boolean))(
+        checks.AddRange(CollectionFilter.Matching(Of Func(Of AggregateSums, Boolean))(
             New Func(Of AggregateSums, Boolean)() {ancestorCheck, parentCheck, childrenCheck, descendantCheck},
             Function(f) f IsNot Nothing))
 
@@ -58,14 +58,14 @@ Friend Class ChangeManipulator(Of T)
                     stepDescendantCheck = Function(change) change.AllDescendantsSum(index) = 0
                 End If
 
-                checks.AddRange(CollectionFilter.c(Of Func(Of AggregateSums, Boolean))(
+                checks.AddRange(CollectionFilter.Matching(Of Func(Of AggregateSums, Boolean))(
                     New Func(Of AggregateSums, Boolean)() {stepAncestorCheck, stepParentCheck, stepChildrenCheck, stepDescendantCheck},
                     Function(f) f IsNot Nothing))
             End If
         Next
 
         ' All collected checks are combined into the single predicate that Matches uses.
-        _predicate = CollectionHelper.m(Of AggregateSums)(checks, True, False)
+        _predicate = CollectionHelper.CombinePredicates(Of AggregateSums)(checks, True, False)
     End Sub
 
     Public Function ApplyChange(node As ChangeSet, change As AggregateSums, kind As ChangeKind) As Tuple(Of ChangeSet, AggregateSums, BeforeAfter(Of T)) Implements ITripleOps(Of ChangeSet, AggregateSums, BeforeAfter(Of T)).ApplyChange

@@ -9,7 +9,7 @@ Friend NotInheritable Class CollectionFilter
 	''' <summary>
 	''' The items of the source that match the predicate, read again on every walk.
 	''' </summary>
-	Public Shared Function c(Of T)(ByVal source As IEnumerable(Of T), ByVal predicate As Func(Of T, Boolean)) As ICollection(Of T)
+	Public Shared Function Matching(Of T)(ByVal source As IEnumerable(Of T), ByVal predicate As Func(Of T, Boolean)) As ICollection(Of T)
 		ArgumentGuard.c(source, StringTable.a(52021))
 		ArgumentGuard.c(predicate, StringTable.a(321695))
 		Return New ReadOnlyDelegateCollection(Of T)(source.Where(predicate), Function(item As T) predicate.Invoke(item) AndAlso source.Contains(item))

@@ -5,7 +5,7 @@ Partial Friend NotInheritable Class CollectionHelper
 	''' <summary>
 	''' A read-only view of the source that hides its type.
 	''' </summary>
-	Public Shared Function b(Of T)(ByVal source As IEnumerable(Of T)) As IEnumerable(Of T)
+	Public Shared Function AsReadOnlyView(Of T)(ByVal source As IEnumerable(Of T)) As IEnumerable(Of T)
 		Return New WrappedEnumerable(Of T)(source, False)
 	End Function
 
@@ -20,14 +20,14 @@ Partial Friend NotInheritable Class CollectionHelper
 	''' <summary>
 	''' The source, optionally sorted by the comparer and without duplicates.
 	''' </summary>
-	Public Shared Function ak(Of T)(ByVal source As IEnumerable(Of T), ByVal sorted As Boolean, ByVal distinct As Boolean, ByVal comparer As IComparer(Of T)) As IEnumerable(Of T)
+	Public Shared Function Ordered(Of T)(ByVal source As IEnumerable(Of T), ByVal sorted As Boolean, ByVal distinct As Boolean, ByVal comparer As IComparer(Of T)) As IEnumerable(Of T)
 		Return New OrderedEnumerable(Of T)(source, 0, Nothing, Nothing, sorted, comparer, distinct, Nothing)
 	End Function
 
 	''' <summary>
 	''' The items as a priority heap in the comparer's order.
 	''' </summary>
-	Public Shared Function al(Of T)(ByVal source As IEnumerable(Of T), ByVal descending As Boolean, ByVal comparer As IComparer(Of T)) As PriorityHeap(Of T)
+	Public Shared Function ToPriorityHeap(Of T)(ByVal source As IEnumerable(Of T), ByVal descending As Boolean, ByVal comparer As IComparer(Of T)) As PriorityHeap(Of T)
 		Return New PriorityHeap(Of T)(CreateList(Of T)(source), descending, comparer)
 	End Function
 

@@ -36,7 +36,7 @@ Partial Friend NotInheritable Class CollectionHelper
 	''' <summary>
 	''' A read-only list of the items of the source, read once.
 	''' </summary>
-	Public Shared Function t(Of TItem)(ByVal source As IEnumerable(Of TItem)) As IList(Of TItem)
+	Public Shared Function ToReadOnlyList(Of TItem)(ByVal source As IEnumerable(Of TItem)) As IList(Of TItem)
 		Return CreateList(Of TItem)(source).AsReadOnly()
 	End Function
 
@@ -48,7 +48,7 @@ Partial Friend NotInheritable Class CollectionHelper
 	''' The items read once, so later walks do not run the source again.
 	''' </summary>
 	Public Shared Function Materialize(Of T)(ByVal source As IEnumerable(Of T)) As IEnumerable(Of T)
-		Return t(Of T)(source)
+		Return ToReadOnlyList(Of T)(source)
 	End Function
 
 	Public Shared Function ToHashSet(Of T)(ByVal source As IEnumerable(Of T)) As HashSet(Of T)
@@ -60,7 +60,7 @@ Partial Friend NotInheritable Class CollectionHelper
 		Return ToHashSet(Of T)(source)
 	End Function
 
-	Public Shared Function x(Of T)(ByVal source As IEnumerable(Of T)) As ISet(Of T)
+	Public Shared Function ToSet(Of T)(ByVal source As IEnumerable(Of T)) As ISet(Of T)
 		Return ToHashSet(Of T)(source)
 	End Function
 
@@ -107,14 +107,14 @@ Partial Friend NotInheritable Class CollectionHelper
 	''' <summary>
 	''' The item followed by the source.
 	''' </summary>
-	Public Shared Function j(Of T)(ByVal source As IEnumerable(Of T), ByVal item As T) As IEnumerable(Of T)
+	Public Shared Function PrependItem(Of T)(ByVal source As IEnumerable(Of T), ByVal item As T) As IEnumerable(Of T)
 		Return New T() {item}.Concat(source)
 	End Function
 
 	''' <summary>
 	''' The keys of the pairs.
 	''' </summary>
-	Public Shared Function am(Of TKey, TValue)(ByVal pairs As IEnumerable(Of KeyValuePair(Of TKey, TValue))) As IEnumerable(Of TKey)
+	Public Shared Function SelectKeys(Of TKey, TValue)(ByVal pairs As IEnumerable(Of KeyValuePair(Of TKey, TValue))) As IEnumerable(Of TKey)
 		Return pairs.Select(Function(pair As KeyValuePair(Of TKey, TValue)) pair.Key)
 	End Function
 
@@ -142,7 +142,7 @@ Partial Friend NotInheritable Class CollectionHelper
 	''' <summary>
 	''' The index of the first item that matches, or -1.
 	''' </summary>
-	Public Shared Function aj(Of T)(ByVal list As IList(Of T), ByVal predicate As Func(Of T, Boolean)) As Integer
+	Public Shared Function FindIndex(Of T)(ByVal list As IList(Of T), ByVal predicate As Func(Of T, Boolean)) As Integer
 		For index As Integer = 0 To list.Count - 1
 			If predicate.Invoke(list(index)) Then Return index
 		Next
@@ -169,7 +169,7 @@ Partial Friend NotInheritable Class CollectionHelper
 	''' One predicate over all given ones: it returns stopValue as soon as one of them does, and
 	''' emptyValue when none does. With True and False this is the And of the predicates.
 	''' </summary>
-	Public Shared Function m(Of T)(ByVal predicates As IEnumerable(Of Func(Of T, Boolean)), ByVal emptyValue As Boolean, ByVal stopValue As Boolean) As Func(Of T, Boolean)
+	Public Shared Function CombinePredicates(Of T)(ByVal predicates As IEnumerable(Of Func(Of T, Boolean)), ByVal emptyValue As Boolean, ByVal stopValue As Boolean) As Func(Of T, Boolean)
 		Dim list As List(Of Func(Of T, Boolean)) = CreateList(Of Func(Of T, Boolean))(predicates)
 		Return Function(item As T)
 				   For Each predicate As Func(Of T, Boolean) In list

@@ -584,7 +584,7 @@ Friend Module ListHelpers
                                            Optional ByVal comparer As IEqualityComparer(Of f) = Nothing) As Boolean
         Dim i As Integer
         If (comparer Is Nothing) Then comparer = EqualityComparer(Of f).Default
-        i = CollectionHelper.aj(collection, Function(_item As f) comparer.Equals(_item, item))
+        i = CollectionHelper.FindIndex(collection, Function(_item As f) comparer.Equals(_item, item))
         ' A negative index from the search means no match. The list is then left as it is, and at
         ' most one item is ever removed.
         If (0 <= i) Then

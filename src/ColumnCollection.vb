@@ -34,7 +34,7 @@ Friend Class ColumnCollection
             If _indexedColumns Is Nothing Then
                 ' Built on first use and cached, as is the name lookup below. Neither is rebuilt
                 ' later.
-                _indexedColumns = CollectionHelper.al(Of IColumn)(Me.Where(Function(column As IColumn) column.SearchIndex), True, TableColumn.IndexComparer)
+                _indexedColumns = CollectionHelper.ToPriorityHeap(Of IColumn)(Me.Where(Function(column As IColumn) column.SearchIndex), True, TableColumn.IndexComparer)
             End If
             Return _indexedColumns
         End Get

@@ -105,7 +105,7 @@ Partial Friend NotInheritable Class DataMigrator
                 select_cols.Add(StringTable.a(995))
 
                 select_cols.AddRange(table_kvp.Value.Select(AddressOf SelectKey))
-                select_cols.AddRange(CollectionFilter.c(table_kvp.Value, AddressOf SelectIsRequired).Select(AddressOf SelectTargetColumn))
+                select_cols.AddRange(CollectionFilter.Matching(table_kvp.Value, AddressOf SelectIsRequired).Select(AddressOf SelectTargetColumn))
 
                 Dim rows As List(Of Dictionary(Of String, Object)) = uc.[as](table_name, Nothing, Nothing, select_cols)
 

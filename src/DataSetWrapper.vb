@@ -207,7 +207,7 @@ Friend Class DataSetWrapper(Of TKey As Structure, TRow) : Inherits DecoratorBase
     ''' <param name="rows"></param>
     ''' <remarks></remarks>
     Public Sub AddRows(ByVal rows As IEnumerable(Of TRow)) Implements IDataSet(Of TKey, TRow).bw
-        rows = CollectionHelper.t(Of TRow)(rows)
+        rows = CollectionHelper.ToReadOnlyList(Of TRow)(rows)
 
         If Me.SuspendDuringSave Then
             ' Using ends the suspension even if buffering throws.

@@ -143,9 +143,9 @@ Friend MustInherit Class DateHelper
         ' never sees them.
         Select Case vrw
             Case Tellenia.Stdlw.Recurrences.RecurrenceWeekday.Weekday
-                Return CollectionHelper.x(Of DayOfWeek)(New DayOfWeek() {DayOfWeek.Monday, DayOfWeek.Tuesday, DayOfWeek.Wednesday, DayOfWeek.Thursday, DayOfWeek.Friday})
+                Return CollectionHelper.ToSet(Of DayOfWeek)(New DayOfWeek() {DayOfWeek.Monday, DayOfWeek.Tuesday, DayOfWeek.Wednesday, DayOfWeek.Thursday, DayOfWeek.Friday})
             Case Tellenia.Stdlw.Recurrences.RecurrenceWeekday.WeekendDay
-                Return CollectionHelper.x(Of DayOfWeek)(New DayOfWeek() {DayOfWeek.Saturday, DayOfWeek.Sunday})
+                Return CollectionHelper.ToSet(Of DayOfWeek)(New DayOfWeek() {DayOfWeek.Saturday, DayOfWeek.Sunday})
         End Select
 
         ' Holds exactly one day for each single-weekday value.

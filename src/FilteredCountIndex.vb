@@ -244,7 +244,7 @@ Partial Friend NotInheritable Class FilteredCountIndex(Of T0 As Structure, T1, T
 
                 If _dependentCounts IsNot Nothing Then
                     Dim counts As IDictionary(Of T2, Integer) = _dependentCounts
-                    _keys = CollectionFilter.c(_keys, Function(key) DictionaryCounter.h(counts, key, 0))
+                    _keys = CollectionFilter.Matching(_keys, Function(key) DictionaryCounter.h(counts, key, 0))
                 End If
             End If
 

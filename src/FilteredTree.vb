@@ -32,7 +32,7 @@ Friend Class FilteredTree(Of TKey, TData, TValue)
 
     Public Overrides ReadOnly Property Keys As ICollection(Of TKey)
         Get
-            Return CollectionFilter.c(Of TKey)(MyBase.Keys, New Func(Of TKey, Boolean)(AddressOf IsVisible))
+            Return CollectionFilter.Matching(Of TKey)(MyBase.Keys, New Func(Of TKey, Boolean)(AddressOf IsVisible))
         End Get
     End Property
 
@@ -146,7 +146,7 @@ Friend Class FilteredTree(Of TKey, TData, TValue)
         If KeyComparer.Equals(key, _rootKey) Then
             Return True
         End If
-        Dim ancestors As IEnumerable(Of TKey) = CollectionHelper.am(Of TKey, TValue)(Relations.g(Of TKey, TValue)(InnerDataSet, key))
+        Dim ancestors As IEnumerable(Of TKey) = CollectionHelper.SelectKeys(Of TKey, TValue)(Relations.g(Of TKey, TValue)(InnerDataSet, key))
         If ancestors.Any() Then
             Dim topKey As TKey = ancestors.Last()
             Return KeyComparer.Equals(InnerDataSet.ParentKey(topKey), _rootKey)

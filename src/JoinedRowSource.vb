@@ -75,7 +75,7 @@ Friend Class LazyRowSource(Of T)
 	End Sub
 
 	Public Function GetEnumerator() As IEnumerator(Of T) Implements IEnumerable(Of T).GetEnumerator
-		If Me._rows Is Nothing Then Me._rows = CollectionHelper.t(Of T)(Me._factory.Invoke())
+		If Me._rows Is Nothing Then Me._rows = CollectionHelper.ToReadOnlyList(Of T)(Me._factory.Invoke())
 		Return Me._rows.GetEnumerator()
 	End Function
 

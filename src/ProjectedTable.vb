@@ -31,7 +31,7 @@ Friend Class ProjectedTable(Of TPrimaryKey As Structure, TRow, TSourceRow As TRo
         Get
             ' Every TSourceRow is a TRow by the type constraint, so the Cast cannot fail for rows
             ' the source returns.
-            Return CollectionHelper.b(Of TRow)(Table(PKs).Cast(Of TRow)())
+            Return CollectionHelper.AsReadOnlyView(Of TRow)(Table(PKs).Cast(Of TRow)())
         End Get
     End Property
 

@@ -119,7 +119,7 @@ Friend MustInherit Class RecordStore(Of T0 As EntityBase)
         ArgumentGuard.c(ids, StringTable.a(38549))
         ' Each ID is resolved through GetById, so the first missing or trashed ID throws. A
         ' duplicate ID yields its item once per occurrence.
-        Return CollectionHelper.t(ids.Select(Of T0)(AddressOf Me.GetById))
+        Return CollectionHelper.ToReadOnlyList(ids.Select(Of T0)(AddressOf Me.GetById))
     End Function
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 
@@ -146,7 +146,7 @@ Friend MustInherit Class RecordStore(Of T0 As EntityBase)
     Public Function FindByIds(ids As IEnumerable(Of Guid)) As IList(Of T0)
         ArgumentGuard.c(ids, StringTable.a(38549))
         ' A missing or trashed ID yields Nothing at its position instead of throwing.
-        Return CollectionHelper.t(ids.Select(Of T0)(AddressOf Me.FindById))
+        Return CollectionHelper.ToReadOnlyList(ids.Select(Of T0)(AddressOf Me.FindById))
     End Function
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 
@@ -171,7 +171,7 @@ Friend MustInherit Class RecordStore(Of T0 As EntityBase)
     ''' -----------------------------------------------------------------------------------------------------
     Public Function GetIncludingTrashedByIds(ids As IEnumerable(Of Guid)) As IList(Of T0)
         ArgumentGuard.c(ids, StringTable.a(38549))
-        Return CollectionHelper.t(ids.Select(Of T0)(AddressOf Me.GetIncludingTrashed))
+        Return CollectionHelper.ToReadOnlyList(ids.Select(Of T0)(AddressOf Me.GetIncludingTrashed))
     End Function
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 
@@ -197,7 +197,7 @@ Friend MustInherit Class RecordStore(Of T0 As EntityBase)
     ''' -----------------------------------------------------------------------------------------------------
     Public Function FindIncludingTrashedByIds(ids As IEnumerable(Of Guid)) As IList(Of T0)
         ArgumentGuard.c(ids, StringTable.a(38549))
-        Return CollectionHelper.t(ids.Select(Of T0)(AddressOf Me.FindIncludingTrashed))
+        Return CollectionHelper.ToReadOnlyList(ids.Select(Of T0)(AddressOf Me.FindIncludingTrashed))
     End Function
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 

@@ -621,7 +621,7 @@ Partial Friend Class StorageSetupWizard
 
     ' An extra row with value 0 and no organization is added next to the real owners.
     Dim sourceData As IEnumerable(Of OrganizationRow(Of Integer, String, Organization)) = _
-      CollectionHelper.j(diS, New OrganizationRow(Of Integer, String, Organization)(0, StringTable.a(259396), Nothing))
+      CollectionHelper.PrependItem(diS, New OrganizationRow(Of Integer, String, Organization)(0, StringTable.a(259396), Nothing))
 
     ' The flag mutes owner-selection handling during the rebind, and SelectedIndex -1 leaves no
     ' owner preselected.
