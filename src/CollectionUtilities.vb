@@ -112,7 +112,7 @@ Friend NotInheritable Class CollectionUtilities
 
     ''' <summary>
     ''' When the check on TKey holds, keys are stored wrapped in ReferenceBox, and the caller gets
-    ''' the result of DictionaryCounter.c rather than a plain Dictionary.
+    ''' the result of DictionaryCounter.UnboxKeys rather than a plain Dictionary.
     ''' </summary>
     Public Shared Function CreateDictionary(Of TKey, TValue)(Optional ByVal length As Integer = 0,
                                                              Optional ByVal keyComparer As IEqualityComparer(Of TKey) = Nothing) As IDictionary(Of TKey, TValue)
@@ -138,7 +138,7 @@ Friend NotInheritable Class CollectionUtilities
                 dic = New Dictionary(Of ReferenceBox(Of TKey), TValue)() ' Otherwise use an empty dictionary.
             End If
 
-            Return DictionaryCounter.c(Of TKey, TValue)(dic)
+            Return DictionaryCounter.UnboxKeys(Of TKey, TValue)(dic)
         Else
             ' Determine of the Comparer is not supplied.
             If keyComparer Is Nothing Then
@@ -164,7 +164,7 @@ Friend NotInheritable Class CollectionUtilities
                 dic = New Dictionary(Of ReferenceBox(Of TKey), TValue)(EqualityComparerAdapter.a(Of TKey)(keyComparer))
             Else : dic = New Dictionary(Of ReferenceBox(Of TKey), TValue)()
             End If
-            newDic = DictionaryCounter.c(Of TKey, TValue)(dic)
+            newDic = DictionaryCounter.UnboxKeys(Of TKey, TValue)(dic)
         Else
             newDic = If(keyComparer Is Nothing, New Dictionary(Of TKey, TValue)(), New Dictionary(Of TKey, TValue)(keyComparer))
         End If

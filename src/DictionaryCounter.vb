@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class DictionaryCounter
 	''' <summary>
 	''' A read-only view of the dictionary.
 	''' </summary>
-	Public Shared Function a(Of TKey, TValue)(ByVal dictionary As IDictionary(Of TKey, TValue)) As IDictionary(Of TKey, TValue)
+	Public Shared Function AsReadOnly(Of TKey, TValue)(ByVal dictionary As IDictionary(Of TKey, TValue)) As IDictionary(Of TKey, TValue)
 		Return New ReadOnlyDictionary(Of TKey, TValue)(dictionary)
 	End Function
 
@@ -18,17 +18,17 @@ Partial Friend NotInheritable Class DictionaryCounter
 	''' Adds every count of changes to the counts. With no changes the counts are not touched, so
 	''' they may then be Nothing.
 	''' </summary>
-	Public Shared Sub d(Of TKey)(ByVal counts As IDictionary(Of TKey, Integer), ByVal changes As IEnumerable(Of KeyValuePair(Of TKey, Integer)))
+	Public Shared Sub AddCounts(Of TKey)(ByVal counts As IDictionary(Of TKey, Integer), ByVal changes As IEnumerable(Of KeyValuePair(Of TKey, Integer)))
 		ArgumentGuard.c(changes, StringTable.a(75006))
 		For Each change As KeyValuePair(Of TKey, Integer) In changes
-			e(counts, change.Key, change.Value)
+			AddCount(counts, change.Key, change.Value)
 		Next
 	End Sub
 
 	''' <summary>
 	''' Adds amount to the count of key.
 	''' </summary>
-	Public Shared Sub e(Of TKey)(ByVal counts As IDictionary(Of TKey, Integer), ByVal key As TKey, ByVal amount As Integer)
+	Public Shared Sub AddCount(Of TKey)(ByVal counts As IDictionary(Of TKey, Integer), ByVal key As TKey, ByVal amount As Integer)
 		ArgumentGuard.c(counts, StringTable.a(296665))
 		Dim count As Integer = 0
 		counts.TryGetValue(key, count)
@@ -43,28 +43,28 @@ Partial Friend NotInheritable Class DictionaryCounter
 	''' <summary>
 	''' Takes amount from the count of key; the count may go below 0.
 	''' </summary>
-	Public Shared Sub g(Of TKey)(ByVal counts As IDictionary(Of TKey, Integer), ByVal key As TKey, ByVal amount As Integer)
-		e(counts, key, -amount)
+	Public Shared Sub SubtractCount(Of TKey)(ByVal counts As IDictionary(Of TKey, Integer), ByVal key As TKey, ByVal amount As Integer)
+		AddCount(counts, key, -amount)
 	End Sub
 
 	''' <summary>
 	''' True when the count of key is above value.
 	''' </summary>
-	Public Shared Function h(Of TKey)(ByVal counts As IDictionary(Of TKey, Integer), ByVal key As TKey, ByVal value As Integer) As Boolean
+	Public Shared Function CountAbove(Of TKey)(ByVal counts As IDictionary(Of TKey, Integer), ByVal key As TKey, ByVal value As Integer) As Boolean
 		Return GetCount(counts, key) > value
 	End Function
 
 	''' <summary>
 	''' True when the count of key is below value.
 	''' </summary>
-	Public Shared Function i(Of TKey)(ByVal counts As IDictionary(Of TKey, Integer), ByVal key As TKey, ByVal value As Integer) As Boolean
+	Public Shared Function CountBelow(Of TKey)(ByVal counts As IDictionary(Of TKey, Integer), ByVal key As TKey, ByVal value As Integer) As Boolean
 		Return GetCount(counts, key) < value
 	End Function
 
 	''' <summary>
 	''' True when the count of key equals value.
 	''' </summary>
-	Public Shared Function j(Of TKey)(ByVal counts As IDictionary(Of TKey, Integer), ByVal key As TKey, ByVal value As Integer) As Boolean
+	Public Shared Function CountEquals(Of TKey)(ByVal counts As IDictionary(Of TKey, Integer), ByVal key As TKey, ByVal value As Integer) As Boolean
 		Return GetCount(counts, key) = value
 	End Function
 

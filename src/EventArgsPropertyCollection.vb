@@ -37,9 +37,9 @@ Friend Class DictionaryEventArgs(Of TKey)
         ' Select All Values Where the change is not zero.
         _entries = CollectionUtilities.ToDictionary(Of TKey, CountChangedEventArgs)((From property_map In properties Where Not property_map.Value.Delta = 0), EqualityComparer)
 
-        ' The filtered dictionary is replaced by the result of DictionaryCounter.a; a ReadOnly
+        ' The filtered dictionary is replaced by the result of DictionaryCounter.AsReadOnly; a ReadOnly
         ' field may be assigned twice because this happens inside the constructor.
-        _entries = DictionaryCounter.a(Of TKey, CountChangedEventArgs)(_entries)
+        _entries = DictionaryCounter.AsReadOnly(Of TKey, CountChangedEventArgs)(_entries)
     End Sub
 End Class
 

@@ -95,14 +95,14 @@ Partial Friend NotInheritable Class FilteredCountIndex(Of T0 As Structure, T1, T
             If _dependentCounts IsNot Nothing Then
                 ' A query result of Nothing counts as not matching.
                 If _rowFilter(oldRow).GetValueOrDefault() Then
-                    DictionaryCounter.g(changes, oldKey, 1)
-                    If DictionaryCounter.i(_dependentCounts, oldKey, 1) Then
+                    DictionaryCounter.SubtractCount(changes, oldKey, 1)
+                    If DictionaryCounter.CountBelow(_dependentCounts, oldKey, 1) Then
                         Throw New InvalidOperationException
                     End If
                 End If
 
                 If _rowFilter(newRow).GetValueOrDefault() Then
-                    DictionaryCounter.e(changes, newKey, 1)
+                    DictionaryCounter.AddCount(changes, newKey, 1)
                 Else
                     ' A row outside the query contributes 0 to its node instead of the node's data
                     ' value.
@@ -111,7 +111,7 @@ Partial Friend NotInheritable Class FilteredCountIndex(Of T0 As Structure, T1, T
             End If
 
             _nodeCounts.pe(newKey, _dependencyKeySelector(newRow), count)
-            DictionaryCounter.d(_dependentCounts, changes)
+            DictionaryCounter.AddCounts(_dependentCounts, changes)
 
         Else
             ' the row moved to another node
@@ -130,14 +130,14 @@ Partial Friend NotInheritable Class FilteredCountIndex(Of T0 As Structure, T1, T
 
         If _dependentCounts IsNot Nothing Then
             If _rowFilter(row).GetValueOrDefault() Then
-                DictionaryCounter.e(changes, key, 1)
+                DictionaryCounter.AddCount(changes, key, 1)
             Else
                 count = 0
             End If
         End If
 
         _nodeCounts.pe(key, dependencyKey, count)
-        DictionaryCounter.d(_dependentCounts, changes)
+        DictionaryCounter.AddCounts(_dependentCounts, changes)
     End Sub
 
     Protected Overrides Sub RemoveRow2(ByVal row As T1)
@@ -149,13 +149,13 @@ Partial Friend NotInheritable Class FilteredCountIndex(Of T0 As Structure, T1, T
         Dim isIncluded As Boolean? = If(counts Is Nothing, False, _rowFilter(row))
 
         If isIncluded.GetValueOrDefault() Then
-            DictionaryCounter.g(_dependentCounts, key, 1)
-            If DictionaryCounter.i(_dependentCounts, key, 0) Then
+            DictionaryCounter.SubtractCount(_dependentCounts, key, 1)
+            If DictionaryCounter.CountBelow(_dependentCounts, key, 0) Then
                 Throw New InvalidOperationException
             End If
         End If
 
-        If _dependentCounts Is Nothing OrElse DictionaryCounter.j(_dependentCounts, key, 0) Then
+        If _dependentCounts Is Nothing OrElse DictionaryCounter.CountEquals(_dependentCounts, key, 0) Then
             _nodeCounts.Remove(key)
         End If
 
@@ -225,7 +225,7 @@ Partial Friend NotInheritable Class FilteredCountIndex(Of T0 As Structure, T1, T
             EnsureInitialized()
             ' The node's own data value is returned only for keys present in the totals that pass
             ' the dependent-count check; every other key reads 0.
-            If (_dependentCounts Is Nothing OrElse DictionaryCounter.h(_dependentCounts, key, 0)) AndAlso Me._totals.ContainsKey(key) Then
+            If (_dependentCounts Is Nothing OrElse DictionaryCounter.CountAbove(_dependentCounts, key, 0)) AndAlso Me._totals.ContainsKey(key) Then
                 Return _nodeData(key)
             End If
             Return 0
@@ -244,7 +244,7 @@ Partial Friend NotInheritable Class FilteredCountIndex(Of T0 As Structure, T1, T
 
                 If _dependentCounts IsNot Nothing Then
                     Dim counts As IDictionary(Of T2, Integer) = _dependentCounts
-                    _keys = CollectionFilter.Matching(_keys, Function(key) DictionaryCounter.h(counts, key, 0))
+                    _keys = CollectionFilter.Matching(_keys, Function(key) DictionaryCounter.CountAbove(counts, key, 0))
                 End If
             End If
 
@@ -306,14 +306,14 @@ Partial Friend NotInheritable Class FilteredCountIndex(Of T0 As Structure, T1, T
                 ' rows that no longer match the query
                 For Each row As T1 In table.cz(removedQuery)
                     Dim key As T2 = KeySelector(row)
-                    If _dependentCounts IsNot Nothing Then DictionaryCounter.g(_dependentCounts, key, 1)
+                    If _dependentCounts IsNot Nothing Then DictionaryCounter.SubtractCount(_dependentCounts, key, 1)
                     _nodeCounts.pg(key, 0)
                 Next
 
                 ' rows that match the query now
                 For Each row As T1 In table.cz(addedQuery)
                     Dim key As T2 = KeySelector(row)
-                    If _dependentCounts IsNot Nothing Then DictionaryCounter.e(_dependentCounts, key, 1)
+                    If _dependentCounts IsNot Nothing Then DictionaryCounter.AddCount(_dependentCounts, key, 1)
                     _nodeCounts.pg(key, _nodeData(key))
                 Next
             End Using
@@ -382,7 +382,7 @@ Partial Friend NotInheritable Class FilteredCountIndex(Of T0 As Structure, T1, T
     Private Sub UpdateNodeCount(ByVal key As T2, ByVal count As Integer)
         ' Node data changes only update nodes that already have a count entry and pass the
         ' dependent-count check; no entry is created here.
-        If _dependentCounts IsNot Nothing AndAlso Not DictionaryCounter.h(_dependentCounts, key, 0) Then Return
+        If _dependentCounts IsNot Nothing AndAlso Not DictionaryCounter.CountAbove(_dependentCounts, key, 0) Then Return
         If Not Me._nodeCounts.ContainsKey(key) Then Return
 
         _nodeCounts.pg(key, count)

@@ -184,13 +184,13 @@ Friend Class WeightedGroupCountView(Of TIndex As Structure, TRow, T2)
         ' Read before the mapping can be removed below, since the count adjustment still needs
         ' this node.
         Dim nodeKey As T2 = _nodeKeys(sourceKey)
-        DictionaryCounter.g(_referenceCounts, sourceKey, 1)
+        DictionaryCounter.SubtractCount(_referenceCounts, sourceKey, 1)
 
-        If Not DictionaryCounter.h(_referenceCounts, sourceKey, 0) Then
+        If Not DictionaryCounter.CountAbove(_referenceCounts, sourceKey, 0) Then
             _nodeKeys.Remove(sourceKey)
         End If
 
-        If DictionaryCounter.i(_referenceCounts, sourceKey, 0) Then
+        If DictionaryCounter.CountBelow(_referenceCounts, sourceKey, 0) Then
             Throw New InvalidOperationException(StringTable.a(296652))
         Else
             AdjustCount(nodeKey, -weight)
@@ -199,7 +199,7 @@ Friend Class WeightedGroupCountView(Of TIndex As Structure, TRow, T2)
 
     ' adds one reference of a source key to a node and adds its weight to the node
     Private Sub AddReference(ByVal nodeKey As T2, ByVal sourceKey As T2)
-        If DictionaryCounter.h(_referenceCounts, sourceKey, 0) Then
+        If DictionaryCounter.CountAbove(_referenceCounts, sourceKey, 0) Then
             Dim existingNodeKey As T2
 
             ' a source key already referenced must belong to the same node
@@ -208,7 +208,7 @@ Friend Class WeightedGroupCountView(Of TIndex As Structure, TRow, T2)
             End If
         End If
 
-        DictionaryCounter.e(_referenceCounts, sourceKey, 1)
+        DictionaryCounter.AddCount(_referenceCounts, sourceKey, 1)
 
         ' remember the node of the source key
         _nodeKeys(sourceKey) = nodeKey
@@ -228,7 +228,7 @@ Friend Class WeightedGroupCountView(Of TIndex As Structure, TRow, T2)
     Private Sub OnNodeDataChanged(ByVal sender As Object, ByVal e As DictionaryEventArgs(Of T2))
         Using Suspend()
             For Each change As KeyValuePair(Of T2, CountChangedEventArgs) In e._entries
-                If DictionaryCounter.h(_referenceCounts, change.Key, 0) Then
+                If DictionaryCounter.CountAbove(_referenceCounts, change.Key, 0) Then
                     ' A key removed while suspended keeps the change for the replay on resume
                     ' rather than shifting its node now.
                     If _suspendedChanges.ContainsKey(change.Key) Then
