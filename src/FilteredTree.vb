@@ -111,7 +111,7 @@ Friend Class FilteredTree(Of TKey, TData, TValue)
         If addSubtree Then
             ' Keys entering the view are reported one by one as additions with their current
             ' parent, so listeners see the whole subtree appear.
-            For Each pair As KeyValuePair(Of TKey, TValue) In Relations.d(Of TKey, TValue)(InnerDataSet, entry.a, ExpressionFlags.h, TraversalOrder.a)
+            For Each pair As KeyValuePair(Of TKey, TValue) In Relations.Walk(Of TKey, TValue)(InnerDataSet, entry.a, ExpressionFlags.h, TraversalOrder.a)
                 MyBase.Propagate(sender, New MappingEntry(Of TKey, TValue)(pair.Key, Nothing, InnerDataSet.ParentKey(pair.Key), Nothing, pair.Value, ChangeState.Ancestor))
             Next
         ElseIf removeSubtree Then
@@ -120,7 +120,7 @@ Friend Class FilteredTree(Of TKey, TData, TValue)
             ' first, and then the subtrees of its former children are removed. Those children are
             ' found among the inner roots whose ParentKey still equals the removed key.
             If InnerDataSet.ContainsKey(entry.a) Then
-                pairs = Relations.d(Of TKey, TValue)(InnerDataSet, entry.a, ExpressionFlags.h, TraversalOrder.a)
+                pairs = Relations.Walk(Of TKey, TValue)(InnerDataSet, entry.a, ExpressionFlags.h, TraversalOrder.a)
             Else
                 ' Only a plain removal may reach here without the key.
                 If entry.f <> ChangeState.Descendant Then
@@ -128,7 +128,7 @@ Friend Class FilteredTree(Of TKey, TData, TValue)
                 End If
                 MyBase.Propagate(sender, entry)
                 Dim formerChildren As IEnumerable(Of TKey) = InnerDataSet.RootKeys.Where(Function(rootKey As TKey) KeyComparer.Equals(entry.a, InnerDataSet.ParentKey(rootKey)))
-                pairs = formerChildren.SelectMany(Function(key As TKey) Relations.d(Of TKey, TValue)(InnerDataSet, key, ExpressionFlags.h, TraversalOrder.a))
+                pairs = formerChildren.SelectMany(Function(key As TKey) Relations.Walk(Of TKey, TValue)(InnerDataSet, key, ExpressionFlags.h, TraversalOrder.a))
             End If
             For Each pair As KeyValuePair(Of TKey, TValue) In pairs
                 MyBase.Propagate(sender, New MappingEntry(Of TKey, TValue)(pair.Key, If(KeyComparer.Equals(pair.Key, entry.a), entry.b, InnerDataSet.ParentKey(pair.Key)), Nothing, pair.Value, Nothing, ChangeState.Descendant))
@@ -146,7 +146,7 @@ Friend Class FilteredTree(Of TKey, TData, TValue)
         If KeyComparer.Equals(key, _rootKey) Then
             Return True
         End If
-        Dim ancestors As IEnumerable(Of TKey) = CollectionHelper.SelectKeys(Of TKey, TValue)(Relations.g(Of TKey, TValue)(InnerDataSet, key))
+        Dim ancestors As IEnumerable(Of TKey) = CollectionHelper.SelectKeys(Of TKey, TValue)(Relations.PathToRoot(Of TKey, TValue)(InnerDataSet, key))
         If ancestors.Any() Then
             Dim topKey As TKey = ancestors.Last()
             Return KeyComparer.Equals(InnerDataSet.ParentKey(topKey), _rootKey)

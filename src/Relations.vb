@@ -9,7 +9,7 @@ Friend NotInheritable Class Relations
 	''' <summary>
 	''' The keys the flags select around key, as TreeTraversal.Walk gives them, each with its value.
 	''' </summary>
-	Public Shared Function d(Of TKey, TValue)(ByVal mapping As Object, ByVal key As TKey, ByVal flags As ExpressionFlags, ByVal order As TraversalOrder) As IEnumerable(Of KeyValuePair(Of TKey, TValue))
+	Public Shared Function Walk(Of TKey, TValue)(ByVal mapping As Object, ByVal key As TKey, ByVal flags As ExpressionFlags, ByVal order As TraversalOrder) As IEnumerable(Of KeyValuePair(Of TKey, TValue))
 		ArgumentGuard.c(mapping, StringTable.Get(583))
 		Return TreeTraversal.Walk(New MappingChildren(Of TKey)(mapping), key, flags, order).Select(Function(node As TKey) New KeyValuePair(Of TKey, TValue)(node, CType(mapping(node), TValue)))
 	End Function
@@ -18,7 +18,7 @@ Friend NotInheritable Class Relations
 	''' The key, its parent, grandparent and so on while they are in the mapping, each with its
 	''' value. A key that is not in the mapping gives nothing.
 	''' </summary>
-	Public Shared Function g(Of TKey, TValue)(ByVal mapping As Object, ByVal key As TKey) As IEnumerable(Of KeyValuePair(Of TKey, TValue))
+	Public Shared Function PathToRoot(Of TKey, TValue)(ByVal mapping As Object, ByVal key As TKey) As IEnumerable(Of KeyValuePair(Of TKey, TValue))
 		ArgumentGuard.c(mapping, StringTable.Get(583))
 		Dim result As New List(Of KeyValuePair(Of TKey, TValue))()
 		Dim current As TKey = key
