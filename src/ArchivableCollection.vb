@@ -206,12 +206,12 @@ Friend MustInherit Class ArchivableCollection(Of K As FilterRecord)
 	End Function
 
 	''' <summary>A query of the records the filter selects (all for Nothing); see TableQuery.</summary>
-	Public Function i(ByVal where As IFilter(Of K)) As TableQuery(Of K)
+	Public Function QueryByFilter(ByVal where As IFilter(Of K)) As TableQuery(Of K)
 		Return New TableQuery(Of K)(Me, If(where Is Nothing, Nothing, where.Expression))
 	End Function
 
 	''' <summary>A query of the records the expression selects (all for Nothing); see TableQuery.</summary>
-	Public Function j(Optional ByVal where As Expression2 = Nothing) As TableQuery(Of K)
+	Public Function Query(Optional ByVal where As Expression2 = Nothing) As TableQuery(Of K)
 		Return New TableQuery(Of K)(Me, where)
 	End Function
 

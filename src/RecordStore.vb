@@ -305,7 +305,7 @@ Friend MustInherit Class RecordStore(Of T0 As EntityBase)
                 maximum As Integer
             ) As QueryResult(Of T0)
         Return Me.DbTable _
-          .i(where) _
+          .QueryByFilter(where) _
           .c(orderBy) _
           .d(maximum) _
           .j()
@@ -323,7 +323,7 @@ Friend MustInherit Class RecordStore(Of T0 As EntityBase)
     Private Function GetTaskIds(Optional where As Expression2 = Nothing) As IEnumerable(Of Guid) _
       Implements ITaskTable.GetTaskIds
 
-        Return Me.DbTable.j(where).j().Ids
+        Return Me.DbTable.Query(where).j().Ids
 
     End Function
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
