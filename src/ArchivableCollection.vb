@@ -471,8 +471,8 @@ Friend MustInherit Class ArchivableCollection(Of K As FilterRecord)
 			Me._owner = owner
 		End Sub
 
-		Protected Overrides Sub qm(ByVal rows As IEnumerable(Of K))
-			MyBase.qm(Me._owner.ArrangeRows(CollectionHelper.ToReadOnlyList(Of K)(rows)))
+		Protected Overrides Sub AddRangeCore(ByVal rows As IEnumerable(Of K))
+			MyBase.AddRangeCore(Me._owner.ArrangeRows(CollectionHelper.ToReadOnlyList(Of K)(rows)))
 			For Each check As AssertQuery In Me._owner.AssertQueries
 				check.Verify(Of Guid, K)(Me)
 			Next

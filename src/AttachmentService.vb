@@ -80,7 +80,7 @@ Friend Class AttachmentService
 	''' </summary>
 	Public Function u(ByVal owner As AttachmentSet) As IList(Of Attachment3)
 		ArgumentGuard.c(owner, NameOf(owner))
-		Return Me.InternalTable.cz(Nothing).
+		Return Me.InternalTable.QueryRows(Nothing).
 			Where(Function(item) Not item.IsTrashed AndAlso owner.Contains(item)).
 			OrderBy(Function(item) item.CreationDate).
 			ThenBy(Function(item) item.DisplayName, StringComparer.CurrentCultureIgnoreCase).
@@ -94,7 +94,7 @@ Friend Class AttachmentService
 
 	''' <summary>The attachment with the key, as stored; Nothing when there is none.</summary>
 	Public Function GetById(ByVal attachmentGuid As Guid) As Attachment3
-		If Not Me.InternalTable.cx(attachmentGuid) Then Return Nothing
+		If Not Me.InternalTable.ContainsKey(attachmentGuid) Then Return Nothing
 		Return Me.InternalTable(attachmentGuid)
 	End Function
 
@@ -120,7 +120,7 @@ Friend Class AttachmentService
 		Dim dataGuid As Guid? = attachment.AttachmentDataGuid
 		attachment.IsDeleted = True
 		Me.InternalTable.AddRange(New Attachment3() {attachment})
-		If dataGuid.HasValue AndAlso Not Me.InternalTable.cz(Nothing).Any(Function(other) other.AttachmentDataGuid.HasValue AndAlso other.AttachmentDataGuid.Value = dataGuid.Value) Then
+		If dataGuid.HasValue AndAlso Not Me.InternalTable.QueryRows(Nothing).Any(Function(other) other.AttachmentDataGuid.HasValue AndAlso other.AttachmentDataGuid.Value = dataGuid.Value) Then
 			Me.Data.Delete(dataGuid.Value)
 		End If
 	End Sub
@@ -253,7 +253,7 @@ Friend Class AttachmentService
 
 		''' <summary>The kept file with the key; Nothing when there is none.</summary>
 		Public Function Find(ByVal key As System.Guid) As EmbeddedFile
-			If Not Me.InternalTable.cx(key) Then Return Nothing
+			If Not Me.InternalTable.ContainsKey(key) Then Return Nothing
 			Return Me.InternalTable(key)
 		End Function
 

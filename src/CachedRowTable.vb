@@ -24,12 +24,12 @@ Partial Friend Class CachedRowTable(Of I As Structure, J)
         End Get
     End Property
 
-    Public Overrides Function cz(ByVal query As Expression2) As IConditionResult(Of J)
+    Public Overrides Function QueryRows(ByVal query As Expression2) As IConditionResult(Of J)
         EnsureInitialized()
         If query Is Nothing Then
             Return LogicalOperators.m(CollectionHelper.Ordered(Data.Values.Select(Function(row) _decorated.RowManipulator.de(row, CopyOptions.b)), True, True, Comparer))
         End If
-        Return LogicalOperators.m(CollectionHelper.Ordered(Me(co(query)), True, True, Comparer))
+        Return LogicalOperators.m(CollectionHelper.Ordered(Me(SelectKeys(query)), True, True, Comparer))
     End Function
 
     ''' <summary>
@@ -53,15 +53,15 @@ Partial Friend Class CachedRowTable(Of I As Structure, J)
         _isPopulated = False
     End Sub
 
-    Public Overrides Function cn(Optional ByVal query As Expression2 = Nothing) As Integer
+    Public Overrides Function CountRows(Optional ByVal query As Expression2 = Nothing) As Integer
         EnsureInitialized()
         If query Is Nothing Then
             Return Data.Count
         End If
-        Return Enumerable.Count(co(query))
+        Return Enumerable.Count(SelectKeys(query))
     End Function
 
-    Public Overrides Function co(Optional ByVal query As Expression2 = Nothing) As IConditionResult(Of I)
+    Public Overrides Function SelectKeys(Optional ByVal query As Expression2 = Nothing) As IConditionResult(Of I)
         EnsureInitialized()
         If query Is Nothing Then
             Return LogicalOperators.m(CollectionHelper.Ordered(Data.Keys, True, True, Nothing))
@@ -69,7 +69,7 @@ Partial Friend Class CachedRowTable(Of I As Structure, J)
         Return LogicalOperators.m(TriStateLogic.a(DirectCast(query, ExecutableExpression).qs(Of I, J)(_queryTarget, RowManipulator, True)))
     End Function
 
-    Public Overrides Function cx(ByVal pk As I) As Boolean
+    Public Overrides Function ContainsKey(ByVal pk As I) As Boolean
         EnsureInitialized()
         Return Data.ContainsKey(pk)
     End Function
@@ -79,7 +79,7 @@ Partial Friend Class CachedRowTable(Of I As Structure, J)
     ''' raised once afterwards. Otherwise the rows go straight to the decorated table and the cache
     ''' is left alone.
     ''' </summary>
-    Protected Overrides Sub qm(ByVal rows As IEnumerable(Of J))
+    Protected Overrides Sub AddRangeCore(ByVal rows As IEnumerable(Of J))
         If EventsEnabled Then
             EnsureInitialized()
             ' A change set is built only when a RowsChanged handler exists, and before the write,

@@ -41,7 +41,7 @@ Friend Class ChangeSet3
 	''' <summary>The record as its table holds it now, or Nothing for a record not stored yet.</summary>
 	Private Shared Function StoredVersion(ByVal model As ITaskTable, ByVal item As EntityBase) As EntityBase
 		Dim table As TableBase2(Of FilterRecord) = If(model IsNot Nothing, model.Table, Nothing)
-		If table Is Nothing OrElse Not table.cx(item.Guid) Then Return Nothing
+		If table Is Nothing OrElse Not table.ContainsKey(item.Guid) Then Return Nothing
 		Return TryCast(table(item.Guid), EntityBase)
 	End Function
 

@@ -60,12 +60,12 @@ Friend NotInheritable Class ColumnRenderer
 				If task.TimeEstimate <= task.TimeSpent Then Return AmountText(TimeSpan.Zero)
 				Return AmountText(task.TimeEstimate - task.TimeSpent)
 			Case TaskColumns.eColumns.Reminder
-				Dim nextReminder As Date? = repository.Reminders.InternalTable.cz(Nothing).
+				Dim nextReminder As Date? = repository.Reminders.InternalTable.QueryRows(Nothing).
 					Where(Function(reminder) reminder.TaskGuid = task.Guid AndAlso Not reminder.IsTrashed AndAlso reminder.DateTime.HasValue).
 					Select(Function(reminder) reminder.DateTime).Min()
 				Return DateText(nextReminder, culture)
 			Case TaskColumns.eColumns.Recurrence
-				Dim recurrence As RecurrenceEntity = repository.Recurrences.InternalTable.cz(Nothing).
+				Dim recurrence As RecurrenceEntity = repository.Recurrences.InternalTable.QueryRows(Nothing).
 					FirstOrDefault(Function(item) Not item.IsTrashed AndAlso Object.Equals(item.GetField(RecurrenceTable.RecurrenceColumns.TaskGuid), task.Guid))
 				If recurrence Is Nothing Then Return String.Empty
 				Dim frequency As Object = recurrence.GetField(RecurrenceTable.RecurrenceColumns.Frequency)
@@ -84,7 +84,7 @@ Friend NotInheritable Class ColumnRenderer
 			Case TaskColumns.eColumns.ToDoListFullPath
 				Dim names As New List(Of String)()
 				Dim key As Guid? = task.TreeGuid
-				While key.HasValue AndAlso repository.Tree.InternalTable.cx(key.Value) AndAlso names.Count < 100
+				While key.HasValue AndAlso repository.Tree.InternalTable.ContainsKey(key.Value) AndAlso names.Count < 100
 					Dim item As TreeItem = repository.Tree.InternalTable(key.Value)
 					names.Insert(0, item.Name)
 					key = item.ParentGuid
@@ -98,7 +98,7 @@ Friend NotInheritable Class ColumnRenderer
 
 	''' <summary>The name of the record with the key in the table; empty for no key or no such record.</summary>
 	Private Shared Function NameIn(Of T As FilterRecord)(ByVal table As CachedRowTable(Of Guid, T), ByVal key As Guid?, ByVal name As Func(Of T, String)) As String
-		If Not key.HasValue OrElse Not table.cx(key.Value) Then Return String.Empty
+		If Not key.HasValue OrElse Not table.ContainsKey(key.Value) Then Return String.Empty
 		Return If(name(table(key.Value)), String.Empty)
 	End Function
 

@@ -17,7 +17,7 @@ Friend Module DataTableExtensions
 	<Extension()>
 	Public Function Exists(Of K As FilterRecord)(ByVal table As ArchivableCollection(Of K), ByVal key As Guid) As Boolean
 		ArgumentGuard.c(table, StringTable.a(7220))
-		Return table.InternalTable.cx(key)
+		Return table.InternalTable.ContainsKey(key)
 	End Function
 
 	''' <summary>

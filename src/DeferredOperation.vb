@@ -60,7 +60,7 @@ Friend NotInheritable Class DeferredOperation(Of T0 As EntityBase)
 				Dim changed As New List(Of FilterRecord)()
 				For Each id As Guid In Me._ids
 					Dim condition As Expression2 = ExpressionBuilder.CreateEqual(New ColumnValueExpression(factory, column), factory.CreateConstant(id), False)
-					For Each record As FilterRecord In records.cz(condition)
+					For Each record As FilterRecord In records.QueryRows(condition)
 						record.SetPropertyValue(column)
 						record.SetField(column, replacement)
 						changed.Add(record)

@@ -136,7 +136,7 @@ Partial Friend Class FilterState
 	Private Shared Function LiveRows(Of R As FilterRecord)(ByVal table As ArchivableCollection(Of R), ByVal logicColumn As IColumn, ByVal logicGuid As System.Guid) As List(Of R)
 		Dim factory As TypedFactory(Of Expression2) = TypedFactory(Of Expression2).Default
 		Dim ofLogic As Expression2 = factory.CreateBinary(New ColumnValueExpression(factory, logicColumn), OperatorKind.IfEqual, factory.CreateConstant(logicGuid))
-		Return table.InternalTable.cz(ofLogic).Where(Function(row As R) Not row.IsTrashed).ToList()
+		Return table.InternalTable.QueryRows(ofLogic).Where(Function(row As R) Not row.IsTrashed).ToList()
 	End Function
 
 #End Region

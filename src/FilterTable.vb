@@ -21,9 +21,9 @@ Friend Class FilterTable(Of I As Structure, J)
 		End Get
 		Set(ByVal value As Expression2)
 			If value Is Me._query Then Return
-			Dim before As Dictionary(Of I, J) = Me.cz(Nothing).ToDictionary(Function(row As J) Me.RowManipulator.dc(row))
+			Dim before As Dictionary(Of I, J) = Me.QueryRows(Nothing).ToDictionary(Function(row As J) Me.RowManipulator.dc(row))
 			Me.SetQuery(value)
-			Dim after As Dictionary(Of I, J) = Me.cz(Nothing).ToDictionary(Function(row As J) Me.RowManipulator.dc(row))
+			Dim after As Dictionary(Of I, J) = Me.QueryRows(Nothing).ToDictionary(Function(row As J) Me.RowManipulator.dc(row))
 			Dim changes As New List(Of RowChange(Of I, J))()
 			For Each entry As KeyValuePair(Of I, J) In before
 				If Not after.ContainsKey(entry.Key) Then changes.Add(New RowChange(Of I, J)(entry.Value, Nothing, Me, entry.Key))
@@ -67,20 +67,20 @@ Friend Class FilterTable(Of I As Structure, J)
 		End Get
 	End Property
 
-	Public Overrides Function cz(ByVal query As Expression2) As IConditionResult(Of J)
-		Return MyBase.cz(Me.Combined(query))
+	Public Overrides Function QueryRows(ByVal query As Expression2) As IConditionResult(Of J)
+		Return MyBase.QueryRows(Me.Combined(query))
 	End Function
 
-	Public Overrides Function cn(Optional ByVal query As Expression2 = Nothing) As Integer
-		Return MyBase.cn(Me.Combined(query))
+	Public Overrides Function CountRows(Optional ByVal query As Expression2 = Nothing) As Integer
+		Return MyBase.CountRows(Me.Combined(query))
 	End Function
 
-	Public Overrides Function co(Optional ByVal query As Expression2 = Nothing) As IConditionResult(Of I)
-		Return MyBase.co(Me.Combined(query))
+	Public Overrides Function SelectKeys(Optional ByVal query As Expression2 = Nothing) As IConditionResult(Of I)
+		Return MyBase.SelectKeys(Me.Combined(query))
 	End Function
 
-	Public Overrides Function cx(ByVal pk As I) As Boolean
-		Return MyBase.cx(pk) AndAlso Me.Meets(MyBase.Get(pk))
+	Public Overrides Function ContainsKey(ByVal pk As I) As Boolean
+		Return MyBase.ContainsKey(pk) AndAlso Me.Meets(MyBase.Get(pk))
 	End Function
 
 	''' <summary>Passes on the changes as seen through the query: a row outside it counts as absent.</summary>

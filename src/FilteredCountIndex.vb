@@ -304,14 +304,14 @@ Partial Friend NotInheritable Class FilteredCountIndex(Of T0 As Structure, T1, T
             ' tested against the new query.
             Using Suspend()
                 ' rows that no longer match the query
-                For Each row As T1 In table.cz(removedQuery)
+                For Each row As T1 In table.QueryRows(removedQuery)
                     Dim key As T2 = KeySelector(row)
                     If _dependentCounts IsNot Nothing Then DictionaryCounter.SubtractCount(_dependentCounts, key, 1)
                     _nodeCounts.pg(key, 0)
                 Next
 
                 ' rows that match the query now
-                For Each row As T1 In table.cz(addedQuery)
+                For Each row As T1 In table.QueryRows(addedQuery)
                     Dim key As T2 = KeySelector(row)
                     If _dependentCounts IsNot Nothing Then DictionaryCounter.AddCount(_dependentCounts, key, 1)
                     _nodeCounts.pg(key, _nodeData(key))

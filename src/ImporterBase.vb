@@ -49,7 +49,7 @@ Friend MustInherit Class ImporterBase
 	''' <summary>Removes for good the tasks in the trash, before tasks are imported.</summary>
 	Protected Sub CleanDatabaseData(ByVal tasks As ColumnCatalog)
 		ArgumentGuard.c(tasks, StringTable.a(7220))
-		Dim trashed As List(Of TaskItem2) = tasks.InternalTable.cz(Nothing).Where(Function(task As TaskItem2) task.IsTrashed).ToList()
+		Dim trashed As List(Of TaskItem2) = tasks.InternalTable.QueryRows(Nothing).Where(Function(task As TaskItem2) task.IsTrashed).ToList()
 		If trashed.Count = 0 Then Return
 		For Each task As TaskItem2 In trashed
 			task.IsDeleted = True

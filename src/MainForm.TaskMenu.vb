@@ -889,7 +889,7 @@ Partial Friend Class MainForm
 		Dim ids As New HashSet(Of Guid)(Me.uiTaskPane.GetSelectedTasks().Select(Function(task As TaskItem2) task.Guid))
 		If ids.Count = 0 OrElse Not DataAccess.DbManager.IsRepositoryOpen Then Return
 		Dim reminders As ReminderStore = DataAccess.DbManager.Handle.Reminders
-		Dim off As List(Of Assignee) = reminders.InternalTable.cz(Nothing).Where(Function(reminder As Assignee) Not reminder.IsTrashed AndAlso ids.Contains(reminder.TaskGuid)).ToList()
+		Dim off As List(Of Assignee) = reminders.InternalTable.QueryRows(Nothing).Where(Function(reminder As Assignee) Not reminder.IsTrashed AndAlso ids.Contains(reminder.TaskGuid)).ToList()
 		If off.Count = 0 Then Return
 		For Each reminder As Assignee In off
 			reminder.IsTrashed = True

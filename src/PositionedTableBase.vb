@@ -26,10 +26,10 @@ Friend MustInherit Class PositionedTableBase(Of K As FilterRecord)
 			' The rows of the batch still to be put in place (new or moved ones) are not counted
 			' among the siblings of the rows before them, so a batch of new rows keeps its order.
 			Dim movedRows As New HashSet(Of Guid)(rows.Where(Function(r As K) r.DirtyColumns.Contains(column)).Select(Function(r As K) r.Guid))
-			Dim waiting As New HashSet(Of Guid)(rows.Where(Function(r As K) (movedRows.Contains(r.Guid) OrElse Not Me.InternalTable.cx(r.Guid)) AndAlso Not (r.IsDeleted OrElse r.IsTrashed)).Select(Function(r As K) r.Guid))
+			Dim waiting As New HashSet(Of Guid)(rows.Where(Function(r As K) (movedRows.Contains(r.Guid) OrElse Not Me.InternalTable.ContainsKey(r.Guid)) AndAlso Not (r.IsDeleted OrElse r.IsTrashed)).Select(Function(r As K) r.Guid))
 			For Each row As K In rows
 				waiting.Remove(row.Guid)
-				Dim isNew As Boolean = Not Me.InternalTable.cx(row.Guid)
+				Dim isNew As Boolean = Not Me.InternalTable.ContainsKey(row.Guid)
 				Dim moved As Boolean = movedRows.Contains(row.Guid)
 				Dim leaves As Boolean = row.IsDeleted OrElse row.IsTrashed
 				Dim trashChanged As Boolean = Me.TrashedColumn IsNot Nothing AndAlso row.DirtyColumns.Contains(Me.TrashedColumn)
@@ -67,7 +67,7 @@ Friend MustInherit Class PositionedTableBase(Of K As FilterRecord)
 		Dim scopeColumns As ColumnSetBase2(Of K) = TryCast(Me.CND, ColumnSetBase2(Of K))
 		If scopeColumns IsNot Nothing Then test = DirectCast(scopeColumns(column.Index, row).Expression, ExecutableExpression).Compile(Of K)(Me)
 		Dim candidates As New Dictionary(Of Guid, K)()
-		For Each stored As K In Me.InternalTable.cz(Nothing)
+		For Each stored As K In Me.InternalTable.QueryRows(Nothing)
 			candidates(stored.Guid) = stored
 		Next
 		For Each entry As KeyValuePair(Of Guid, K) In pending

@@ -58,7 +58,7 @@ Friend Class ReadOnlyTable(Of I As Structure, J)
 		End Get
 	End Property
 
-	Protected Overrides Sub qm(ByVal rows As IEnumerable(Of J))
+	Protected Overrides Sub AddRangeCore(ByVal rows As IEnumerable(Of J))
 		Throw New NotSupportedException(StringTable.a(325354))
 	End Sub
 

@@ -18,7 +18,7 @@ Friend NotInheritable Class ReadOnlyTableFactory
 		For Each row As J In rows
 			Dim key As I = manipulator.dc(row)
 			Dim before As J = Nothing
-			If table.cx(key) Then before = table(key)
+			If table.ContainsKey(key) Then before = table(key)
 			Dim after As J = If(manipulator.dj(row), Nothing, manipulator.de(row, CopyOptions.b))
 			If before IsNot Nothing OrElse after IsNot Nothing Then changes.Add(New RowChange(Of I, J)(before, after, table, key))
 		Next

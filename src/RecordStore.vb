@@ -218,7 +218,7 @@ Friend MustInherit Class RecordStore(Of T0 As EntityBase)
         ' With it True, the indexer's KeyNotFoundException is rethrown with the table name and ID,
         ' keeping the original as inner exception. Other exception types pass through unchanged.
         If Not requireExisting Then
-            If Not Me.DbTable.InternalTable.cx(id) Then
+            If Not Me.DbTable.InternalTable.ContainsKey(id) Then
                 Return Nothing
             End If
         End If
@@ -713,7 +713,7 @@ Friend MustInherit Class RecordStore(Of T0 As EntityBase)
 
     Public Overridable Sub Refresh() _
       Implements ITaskTable.Refresh
-        ReadOnlyTableFactory.o(Of Guid, T0)(Me.DbTable.InternalTable, Me.DbTable.InternalTable.co(Me.DbTable.CND.Trashed))
+        ReadOnlyTableFactory.o(Of Guid, T0)(Me.DbTable.InternalTable, Me.DbTable.InternalTable.SelectKeys(Me.DbTable.CND.Trashed))
     End Sub
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 
@@ -768,7 +768,7 @@ Friend MustInherit Class RecordStore(Of T0 As EntityBase)
         ' trashedItems only when IsDirty; clean ones are still written by bw but are left out of
         ' the change set. Items not yet in their table go to newItems.
         For Each item In items
-            If item.Table.cx(item.Guid) Then
+            If item.Table.ContainsKey(item.Guid) Then
                 If item.IsDirty Then trashedItems.Add(item)
             Else
                 newItems.Add(item)

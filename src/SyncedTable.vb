@@ -76,7 +76,7 @@ Friend MustInherit Class SyncedTable
 		End Function
 
 		Public Overrides Function Find(ByVal key As Guid) As FilterRecord
-			If Not Me._table.InternalTable.cx(key) Then Return Nothing
+			If Not Me._table.InternalTable.ContainsKey(key) Then Return Nothing
 			Return Me._table.InternalTable(key)
 		End Function
 

@@ -1,8 +1,8 @@
 ''' <summary>
 ''' The base of tables that wrap another table (the decorated one): every call goes on to it unless
 ''' a subclass overrides the member. Row changes of the decorated table are passed on, and can be
-''' held back while suspended. The short names are the ones subclasses override: cx is
-''' ContainsKey, cz Query, cn CountRows, co SelectKeys and qm AddRange.
+''' held back while suspended. Subclasses override ContainsKey, QueryRows (the interface's Query),
+''' CountRows, SelectKeys and AddRangeCore (behind AddRange).
 ''' </summary>
 Friend Class TableBase(Of I As Structure, J)
 	Inherits NotifyingRowTable(Of I, J)
@@ -70,25 +70,25 @@ Friend Class TableBase(Of I As Structure, J)
 	End Property
 
 	''' <summary>Query: the rows the expression selects, in the table's order.</summary>
-	Public Overridable Function cz(ByVal query As Expression2) As IConditionResult(Of J) Implements DataTable(Of I, J).Query
+	Public Overridable Function QueryRows(ByVal query As Expression2) As IConditionResult(Of J) Implements DataTable(Of I, J).Query
 		Me.EnsureInitialized()
 		Return Me._decorated.Query(query)
 	End Function
 
 	''' <summary>CountRows: the number of rows the expression selects.</summary>
-	Public Overridable Function cn(Optional ByVal query As Expression2 = Nothing) As Integer Implements DataTable(Of I, J).CountRows
+	Public Overridable Function CountRows(Optional ByVal query As Expression2 = Nothing) As Integer Implements DataTable(Of I, J).CountRows
 		Me.EnsureInitialized()
 		Return Me._decorated.CountRows(query)
 	End Function
 
 	''' <summary>SelectKeys: the keys of the rows the expression selects.</summary>
-	Public Overridable Function co(Optional ByVal query As Expression2 = Nothing) As IConditionResult(Of I) Implements DataTable(Of I, J).SelectKeys
+	Public Overridable Function SelectKeys(Optional ByVal query As Expression2 = Nothing) As IConditionResult(Of I) Implements DataTable(Of I, J).SelectKeys
 		Me.EnsureInitialized()
 		Return Me._decorated.SelectKeys(query)
 	End Function
 
 	''' <summary>ContainsKey.</summary>
-	Public Overridable Function cx(ByVal pk As I) As Boolean Implements DataTable(Of I, J).ContainsKey
+	Public Overridable Function ContainsKey(ByVal pk As I) As Boolean Implements DataTable(Of I, J).ContainsKey
 		Me.EnsureInitialized()
 		Return Me._decorated.ContainsKey(pk)
 	End Function
@@ -97,7 +97,7 @@ Friend Class TableBase(Of I As Structure, J)
 	Public Sub AddRange(ByVal rows As IEnumerable(Of J)) Implements DataTable(Of I, J).AddRange
 		ArgumentGuard.c(rows, StringTable.a(52021))
 		Me.EnsureInitialized()
-		Me.qm(rows)
+		Me.AddRangeCore(rows)
 	End Sub
 
 	''' <summary>The same as AddRange.</summary>
@@ -106,13 +106,13 @@ Friend Class TableBase(Of I As Structure, J)
 	End Sub
 
 	''' <summary>AddRange: hands the rows to the wrapped table.</summary>
-	Protected Overridable Sub qm(ByVal rows As IEnumerable(Of J))
+	Protected Overridable Sub AddRangeCore(ByVal rows As IEnumerable(Of J))
 		Me._decorated.AddRange(rows)
 	End Sub
 
 	''' <summary>All rows, in the table's order.</summary>
 	Public Overrides Function GetEnumerator() As IEnumerator(Of J)
-		Return Me.cz(Nothing).GetEnumerator()
+		Return Me.QueryRows(Nothing).GetEnumerator()
 	End Function
 
 	Public Function FindRow(Optional ByVal dataSet As IDataSet(Of I, J) = Nothing, Optional ByRef found As Boolean = False) As J Implements DataTable(Of I, J).FindRow

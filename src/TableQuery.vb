@@ -29,7 +29,7 @@ Friend NotInheritable Class TableQuery(Of T As FilterRecord)
 
 	''' <summary>Runs the query on the table's records.</summary>
 	Public Function j() As QueryResult(Of T)
-		Dim rows As IEnumerable(Of T) = Me._table.InternalTable.cz(Me._where)
+		Dim rows As IEnumerable(Of T) = Me._table.InternalTable.QueryRows(Me._where)
 		If Me._order = SortOrder.Descending Then rows = rows.Reverse()
 		If 0 <= Me._maximum Then rows = rows.Take(Me._maximum)
 		Return New QueryResult(Of T)(rows.ToList())

@@ -118,7 +118,7 @@ Partial Friend Class TaskEditorForm
 	''' <summary>Shows the task's reminders: one check box per kind, with its moment or its advance in days.</summary>
 	Private Sub LoadReminders(ByVal task As TaskItem2)
 		Me._reminderHandlers.Clear()
-		For Each reminder As Assignee In DataAccess.DbManager.Handle.Reminders.InternalTable.cz(Nothing)
+		For Each reminder As Assignee In DataAccess.DbManager.Handle.Reminders.InternalTable.QueryRows(Nothing)
 			If reminder.TaskGuid = task.Guid AndAlso Not reminder.IsTrashed Then Me._reminderHandlers(reminder.Type) = reminder
 		Next
 		Dim found As Assignee = Nothing

@@ -22,7 +22,7 @@ Public Class FilterExpressionTests
 	End Function
 
 	Private Function Selected(table As FilterDataColumnValueTable, condition As Expression2) As String
-		Return String.Join(",", table.InternalTable.cz(condition).Select(Function(row) row.Column1).OrderBy(Function(name) name))
+		Return String.Join(",", table.InternalTable.QueryRows(condition).Select(Function(row) row.Column1).OrderBy(Function(name) name))
 	End Function
 
 	<Fact>
@@ -31,7 +31,7 @@ Public Class FilterExpressionTests
 		Dim both = (table.Columns.Column1 = "a").Expression
 		both = Me._factory.CreateBinary(both, OperatorKind.And, (table.Columns.Column2 = "x").Expression)
 		Xunit.Assert.Equal("a", Selected(table, both))
-		Xunit.Assert.Equal(1, table.InternalTable.cz(both).Count())
+		Xunit.Assert.Equal(1, table.InternalTable.QueryRows(both).Count())
 	End Sub
 
 	<Fact>
@@ -74,9 +74,9 @@ Public Class FilterExpressionTests
 		Next
 		table.InternalTable.AddRange(rows)
 		Dim before = Me._factory.CreateBinary(table.Columns.DateValue, OperatorKind.If_LT, Me._factory.CreateConstant(New Date(2024, 2, 1)))
-		Xunit.Assert.Equal({"0105"}, table.InternalTable.cz(before).Select(Function(row) row.Column).ToArray())
+		Xunit.Assert.Equal({"0105"}, table.InternalTable.QueryRows(before).Select(Function(row) row.Column).ToArray())
 		Dim notBefore As New UnaryPredicate(Me._factory, UnaryOperator.Not, before)
-		Xunit.Assert.Equal({"0301"}, table.InternalTable.cz(notBefore).Select(Function(row) row.Column).ToArray())
+		Xunit.Assert.Equal({"0301"}, table.InternalTable.QueryRows(notBefore).Select(Function(row) row.Column).ToArray())
 	End Sub
 
 	<Fact>

@@ -30,7 +30,7 @@ Public Class PositionedTableTests
 	End Function
 
 	Private Function Listed() As String
-		Return String.Join(",", Me._table.InternalTable.cz(Nothing).Select(Function(row) row.Column1 & CInt(row.ColumnOperation)))
+		Return String.Join(",", Me._table.InternalTable.QueryRows(Nothing).Select(Function(row) row.Column1 & CInt(row.ColumnOperation)))
 	End Function
 
 	<Fact>
@@ -54,7 +54,7 @@ Public Class PositionedTableTests
 		Dim trashed = Me._table.InternalTable(a)
 		trashed.IsTrashed = True
 		Me._table.InternalTable.AddRange({trashed})
-		Xunit.Assert.Equal("b0,c1", String.Join(",", Me._table.InternalTable.cz(Nothing).Where(Function(row) Not row.IsTrashed).Select(Function(row) row.Column1 & CInt(row.ColumnOperation))))
+		Xunit.Assert.Equal("b0,c1", String.Join(",", Me._table.InternalTable.QueryRows(Nothing).Where(Function(row) Not row.IsTrashed).Select(Function(row) row.Column1 & CInt(row.ColumnOperation))))
 	End Sub
 
 End Class

@@ -42,7 +42,7 @@ Public Class RecordTests
 				Xunit.Assert.Equal("due", row.Column1)
 				Xunit.Assert.Equal(FilterConditions.eFilterCondition.LowerOrEqual, row.Condition)
 				Xunit.Assert.Null(row.Value)
-				Xunit.Assert.Equal(1, table.InternalTable.cn())
+				Xunit.Assert.Equal(1, table.InternalTable.CountRows())
 			End Using
 		Finally
 			IO.File.Delete(path)
