@@ -64,9 +64,9 @@ Friend Class FilteredTree(Of TKey, TData, TValue)
         Return MyBase.ContainsKey(key) AndAlso IsVisible(key)
     End Function
 
-    Public Overrides Function ph(key As TKey) As TData
+    Public Overrides Function GetNodeData(key As TKey) As TData
         EnsureVisible(key)
-        Return MyBase.ph(key)
+        Return MyBase.GetNodeData(key)
     End Function
 
     Protected Overrides Sub Propagate(sender As Object, entry As MappingEntry(Of TKey, TValue))

@@ -91,7 +91,7 @@ Friend MustInherit Class MappingBase(Of TKey, TData, TValue)
 	''' <summary>
 	''' The data stored for the key.
 	''' </summary>
-	Public Overridable Function ph(ByVal key As TKey) As TData Implements IMapping(Of TKey, TData, TValue).GetNodeData
+	Public Overridable Function GetNodeData(ByVal key As TKey) As TData Implements IMapping(Of TKey, TData, TValue).GetNodeData
 		Return Me._inner.GetNodeData(key)
 	End Function
 
