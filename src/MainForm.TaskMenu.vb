@@ -214,7 +214,7 @@ Partial Friend Class MainForm
 	End Sub
 
 	''' <summary>Opens the options, where the columns and the look of the task list are set.</summary>
-	Private Sub jo(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnCustomizeTaskViewClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Me.fileMenuOptionsDialogClick(sender, e)
 	End Sub
 
@@ -305,22 +305,22 @@ Partial Friend Class MainForm
 #Region " Moving "
 
 	''' <summary>Moves the selected tasks one place up among their siblings.</summary>
-	Private Sub iw(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnMoveTaskUpClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Me.MoveSelectedTasks(Sub(ids As List(Of Guid)) DataModels.ModelTasks.MoveTasks(ids, False))
 	End Sub
 
 	''' <summary>Moves the selected tasks one place down among their siblings.</summary>
-	Private Sub ix(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnMoveTaskDownClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Me.MoveSelectedTasks(Sub(ids As List(Of Guid)) DataModels.ModelTasks.MoveTasks(ids, True))
 	End Sub
 
 	''' <summary>Makes the selected subtasks siblings of their parents (outdent).</summary>
-	Private Sub iy(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnMoveTaskLeftClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Me.MoveSelectedTasks(Sub(ids As List(Of Guid)) DataModels.ModelTasks.OutdentTasks(ids))
 	End Sub
 
 	''' <summary>Makes the selected tasks subtasks of the task above them (indent).</summary>
-	Private Sub iz(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnMoveTaskRightClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Me.MoveSelectedTasks(Sub(ids As List(Of Guid)) DataModels.ModelTasks.IndentTasks(ids))
 	End Sub
 
@@ -562,24 +562,24 @@ Partial Friend Class MainForm
 	End Sub
 
 	''' <summary>The priority sub-menu opens: the priorities, lowest first.</summary>
-	Private Sub jr(ByVal sender As Object, ByVal e As EventArgs)
+	Private Sub OnPriorityMenuOpening(ByVal sender As Object, ByVal e As EventArgs)
 		Me.FillQuickEditMenu(Of PriorityInfo)(sender, DataModels.ModelPriorities.a(), Function(item As PriorityInfo) item.Name, eTasksMenuAction.QEPriorityItem, Nothing)
 	End Sub
 
 	''' <summary>Gives the selected tasks the clicked priority.</summary>
-	Private Sub js(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnPriorityItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Dim id As Guid? = ClickedItemId(sender)
 		If Not id.HasValue Then Return
 		Me.ChangeSelectedTasks("Set priority", Sub(task As TaskItem2) task.PriorityGuid = id.Value)
 	End Sub
 
 	''' <summary>Raises the selected tasks' priority one step.</summary>
-	Private Sub jt(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnPriorityIncreaseClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Me.StepPriority(1)
 	End Sub
 
 	''' <summary>Lowers the selected tasks' priority one step.</summary>
-	Private Sub ju(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnPriorityDecreaseClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Me.StepPriority(-1)
 	End Sub
 
@@ -596,60 +596,60 @@ Partial Friend Class MainForm
 	End Sub
 
 	''' <summary>Adds a priority and gives it to the selected tasks.</summary>
-	Private Sub jv(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnPriorityNewClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Me.AddQuickEditValue(Of PriorityInfo)("New priority", DataModels.ModelPriorities, Sub(task As TaskItem2, id As Guid) task.PriorityGuid = id)
 	End Sub
 
 	''' <summary>The type sub-menu opens: the types, and the item for no type.</summary>
-	Private Sub kb(ByVal sender As Object, ByVal e As EventArgs)
+	Private Sub OnTypeMenuOpening(ByVal sender As Object, ByVal e As EventArgs)
 		Me.ActionsTaskMenu(eTasksMenuAction.QETypeItem).RegisterControl(Me.barBtnMultiTypeEmpty)
 		Me.ActionsTaskMenu(eTasksMenuAction.QETypeItem).RegisterControl(Me.uiTaskPane.barBtnMultiTypeEmpty)
 		Me.FillQuickEditMenu(Of TypeInfo)(sender, DataModels.ModelTypes.a(), Function(item As TypeInfo) item.Name, eTasksMenuAction.QETypeItem, Nothing)
 	End Sub
 
 	''' <summary>Gives the selected tasks the clicked type (none for the empty item).</summary>
-	Private Sub kc(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnTypeItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Dim id As Guid? = ClickedItemId(sender)
 		Me.ChangeSelectedTasks("Set type", Sub(task As TaskItem2) task.TypeGuid = id)
 	End Sub
 
 	''' <summary>Adds a type and gives it to the selected tasks.</summary>
-	Private Sub kd(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnTypeNewClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Me.AddQuickEditValue(Of TypeInfo)("New type", DataModels.ModelTypes, Sub(task As TaskItem2, id As Guid) task.TypeGuid = id)
 	End Sub
 
 	''' <summary>The context sub-menu opens: the contexts, and the item for no context.</summary>
-	Private Sub ki(ByVal sender As Object, ByVal e As EventArgs)
+	Private Sub OnContextSubmenuOpening(ByVal sender As Object, ByVal e As EventArgs)
 		Me.ActionsTaskMenu(eTasksMenuAction.QEContextItem).RegisterControl(Me.barBtnMultiContextEmpty)
 		Me.ActionsTaskMenu(eTasksMenuAction.QEContextItem).RegisterControl(Me.uiTaskPane.barBtnMultiContextEmpty)
 		Me.FillQuickEditMenu(Of ContextInfo)(sender, DataModels.ModelContexts.a(), Function(item As ContextInfo) item.Name, eTasksMenuAction.QEContextItem, Nothing)
 	End Sub
 
 	''' <summary>Gives the selected tasks the clicked context (none for the empty item).</summary>
-	Private Sub kj(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnContextItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Dim id As Guid? = ClickedItemId(sender)
 		Me.ChangeSelectedTasks("Set context", Sub(task As TaskItem2) task.ContextGuid = id)
 	End Sub
 
 	''' <summary>Adds a context and gives it to the selected tasks.</summary>
-	Private Sub kk(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnContextNewClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Me.AddQuickEditValue(Of ContextInfo)("New context", DataModels.ModelContexts, Sub(task As TaskItem2, id As Guid) task.ContextGuid = id)
 	End Sub
 
 	''' <summary>The status sub-menu opens: the statuses.</summary>
-	Private Sub ks(ByVal sender As Object, ByVal e As EventArgs)
+	Private Sub OnStatusMenuOpening(ByVal sender As Object, ByVal e As EventArgs)
 		Me.FillQuickEditMenu(Of StatusInfo)(sender, DataModels.ModelStatuses.a(), Function(item As StatusInfo) item.Name, eTasksMenuAction.QEStatusItem, Nothing)
 	End Sub
 
 	''' <summary>Gives the selected tasks the clicked status.</summary>
-	Private Sub kt(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnStatusItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Dim id As Guid? = ClickedItemId(sender)
 		If Not id.HasValue Then Return
 		Me.ChangeSelectedTasks("Set status", Sub(task As TaskItem2) task.StatusGuid = id.Value)
 	End Sub
 
 	''' <summary>Adds a status and gives it to the selected tasks.</summary>
-	Private Sub ku(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnStatusNewClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Me.AddQuickEditValue(Of StatusInfo)("New status", DataModels.ModelStatuses, Sub(task As TaskItem2, id As Guid) task.StatusGuid = id)
 	End Sub
 
@@ -658,7 +658,7 @@ Partial Friend Class MainForm
 #Region " Quick edit: assignees "
 
 	''' <summary>The assignee sub-menu opens: the contacts, checked when every selected task is assigned to them.</summary>
-	Private Sub ke(ByVal sender As Object, ByVal e As EventArgs)
+	Private Sub OnAssignedToMenuOpening(ByVal sender As Object, ByVal e As EventArgs)
 		Dim tasks As List(Of TaskItem2) = Me.uiTaskPane.GetSelectedTasks()
 		Dim assigned As New List(Of HashSet(Of Guid))()
 		For Each task As TaskItem2 In tasks
@@ -669,7 +669,7 @@ Partial Friend Class MainForm
 	End Sub
 
 	''' <summary>Assigns the selected tasks to the clicked contact, or takes them from it when they all were.</summary>
-	Private Sub kf(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnAssignedToItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Dim id As Guid? = ClickedItemId(sender)
 		If Not id.HasValue Then Return
 		Dim tasks As List(Of TaskItem2) = Me.SelectedTaskRecords()
@@ -682,12 +682,12 @@ Partial Friend Class MainForm
 	End Sub
 
 	''' <summary>Sets who the selected tasks are assigned to: the contacts the user checks in a list.</summary>
-	Private Sub kg(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnAssignedToSetClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Dim tasks As List(Of TaskItem2) = Me.SelectedTaskRecords()
 		If tasks.Count = 0 Then Return
 		Dim contacts As List(Of ContactInfo) = DataModels.ModelContacts.a().ToList()
 		If contacts.Count = 0 Then
-			Me.kh(sender, e)
+			Me.OnAssignedToNewClick(sender, e)
 			Return
 		End If
 		Dim current As New HashSet(Of Guid)(DataModels.ModelTasksContacts.a(tasks(0).Guid).Select(Function(contact As ContactInfo) contact.Guid))
@@ -717,7 +717,7 @@ Partial Friend Class MainForm
 	End Sub
 
 	''' <summary>Adds a contact and assigns the selected tasks to it.</summary>
-	Private Sub kh(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnAssignedToNewClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Dim tasks As List(Of TaskItem2) = Me.SelectedTaskRecords()
 		If tasks.Count = 0 Then Return
 		Dim name As String = AskName("Name:", "New contact")
@@ -772,7 +772,7 @@ Partial Friend Class MainForm
 	End Function
 
 	''' <summary>Sets the due date of the selected tasks.</summary>
-	Private Sub jx(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnDueDateClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		If Me.SelectedTaskRecords().Count = 0 Then Return
 		Dim value As Date? = Me.AskDate()
 		If Not value.HasValue Then Return
@@ -780,7 +780,7 @@ Partial Friend Class MainForm
 	End Sub
 
 	''' <summary>Sets the start date of the selected tasks.</summary>
-	Private Sub jy(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnStartDateClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		If Me.SelectedTaskRecords().Count = 0 Then Return
 		Dim value As Date? = Me.AskDate()
 		If Not value.HasValue Then Return
@@ -788,7 +788,7 @@ Partial Friend Class MainForm
 	End Sub
 
 	''' <summary>Sets the completion date of the selected tasks.</summary>
-	Private Sub jz(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnCompletionDateClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		If Me.SelectedTaskRecords().Count = 0 Then Return
 		Dim value As Date? = Me.AskDate()
 		If Not value.HasValue Then Return
@@ -796,7 +796,7 @@ Partial Friend Class MainForm
 	End Sub
 
 	''' <summary>Hides the selected tasks until a date (the task model's hide-until column).</summary>
-	Private Sub ka(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnHideUntilClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		If Me.SelectedTaskRecords().Count = 0 Then Return
 		Dim value As Date? = Me.AskDate()
 		If Not value.HasValue Then Return
@@ -809,14 +809,14 @@ Partial Friend Class MainForm
 	End Sub
 
 	''' <summary>Sets the time estimate of the selected tasks (TimeSpanDialog).</summary>
-	Private Sub km(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnTimeEstimateClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Dim value As TimeSpan? = Me.AskTime(Tellenia.eEditors_SelectTimeAmount_Types.Estimated)
 		If Not value.HasValue Then Return
 		Me.ChangeSelectedTasks("Set time estimate", Sub(task As TaskItem2) task.TimeEstimate = value.Value)
 	End Sub
 
 	''' <summary>Sets the time spent on the selected tasks (TimeSpanDialog).</summary>
-	Private Sub kn(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnTimeSpentClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Dim value As TimeSpan? = Me.AskTime(Tellenia.eEditors_SelectTimeAmount_Types.Spent)
 		If Not value.HasValue Then Return
 		Me.ChangeSelectedTasks("Set time spent", Sub(task As TaskItem2) task.TimeSpent = value.Value)
@@ -842,17 +842,17 @@ Partial Friend Class MainForm
 	End Sub
 
 	''' <summary>Raises the selected tasks' percent done by 10.</summary>
-	Private Sub kp(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnPercentDoneIncreaseClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Me.ChangeSelectedTasks("Raise percent done", Sub(task As TaskItem2) task.PercentDone = Math.Min(100, task.PercentDone + 10))
 	End Sub
 
 	''' <summary>Lowers the selected tasks' percent done by 10.</summary>
-	Private Sub kq(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnPercentDoneDecreaseClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Me.ChangeSelectedTasks("Lower percent done", Sub(task As TaskItem2) task.PercentDone = Math.Max(0, task.PercentDone - 10))
 	End Sub
 
 	''' <summary>Sets the selected tasks' percent done to a number the user types (0 to 100).</summary>
-	Private Sub kr(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub OnPercentDoneCustomNumberClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Dim tasks As List(Of TaskItem2) = Me.SelectedTaskRecords()
 		If tasks.Count = 0 Then Return
 		Dim text As String = Microsoft.VisualBasic.Interaction.InputBox("Percent done (0 to 100):", "Percent done", tasks(0).PercentDone.ToString(Globalization.CultureInfo.CurrentCulture))

@@ -42,10 +42,10 @@ Partial Friend Class MainForm
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.SetTaskDone).agri, AddressOf Me.OnSetTaskDoneClick
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.SetTaskUndone).agri, AddressOf Me.OnSetTaskUndoneClick
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.SetTaskDoneUndone).agri, AddressOf Me.OnToggleTaskDoneClick
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.MoveTaskDown).agri, AddressOf Me.ix
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.MoveTaskUp).agri, AddressOf Me.iw
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.MoveTaskLeft).agri, AddressOf Me.iy
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.MoveTaskRight).agri, AddressOf Me.iz
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.MoveTaskDown).agri, AddressOf Me.OnMoveTaskDownClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.MoveTaskUp).agri, AddressOf Me.OnMoveTaskUpClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.MoveTaskLeft).agri, AddressOf Me.OnMoveTaskLeftClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.MoveTaskRight).agri, AddressOf Me.OnMoveTaskRightClick
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.PrintTask).agri, AddressOf Me.OnPrintTaskClick
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StartOrStopTimeTrackingTask).agri, AddressOf Me.OnTimeTrackingClick
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StartTimeTrackingCountdown).agri, AddressOf Me.OnTimeTrackingCountdownClick
@@ -61,44 +61,44 @@ Partial Friend Class MainForm
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StickyNoteMakeAllAlwaysOnTop).agri, AddressOf Me.OnStickyNoteAlwaysOnTopClick
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.StickyNoteMakeAllNotAlwaysOnTop).agri, AddressOf Me.OnStickyNoteNotAlwaysOnTopClick
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.MailTask).agri, AddressOf Me.OnMailTaskClick
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.CustomizeTaskView).agri, AddressOf Me.jo
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.CustomizeTaskView).agri, AddressOf Me.OnCustomizeTaskViewClick
         ' The Item entries for priority, type, assignee, context and status get handlers here, but
         ' no controls are attached to them in this method. QEPercentDoneItem is the only Item
         ' entry that gets controls below.
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEPriorityItem).agri, AddressOf Me.js
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEPriorityIncrease).agri, AddressOf Me.jt
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEPriorityDecrease).agri, AddressOf Me.ju
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEPriorityNew).agri, AddressOf Me.jv
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEDueDate).agri, AddressOf Me.jx
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEStartDate).agri, AddressOf Me.jy
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QECompletionDate).agri, AddressOf Me.jz
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEHideUntil).agri, AddressOf Me.ka
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QETypeItem).agri, AddressOf Me.kc
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QETypeNew).agri, AddressOf Me.kd
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEPriorityItem).agri, AddressOf Me.OnPriorityItemClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEPriorityIncrease).agri, AddressOf Me.OnPriorityIncreaseClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEPriorityDecrease).agri, AddressOf Me.OnPriorityDecreaseClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEPriorityNew).agri, AddressOf Me.OnPriorityNewClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEDueDate).agri, AddressOf Me.OnDueDateClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEStartDate).agri, AddressOf Me.OnStartDateClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QECompletionDate).agri, AddressOf Me.OnCompletionDateClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEHideUntil).agri, AddressOf Me.OnHideUntilClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QETypeItem).agri, AddressOf Me.OnTypeItemClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QETypeNew).agri, AddressOf Me.OnTypeNewClick
         ' This is the entry marked IgnoreChecked at the top of the method.
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEAssignedToItem).agri, AddressOf Me.kf
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEAssignedToSet).agri, AddressOf Me.kg
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEAssignedToNew).agri, AddressOf Me.kh
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEContextItem).agri, AddressOf Me.kj
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEContextNew).agri, AddressOf Me.kk
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QETimeEstimate).agri, AddressOf Me.km
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QETimeSpent).agri, AddressOf Me.kn
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEAssignedToItem).agri, AddressOf Me.OnAssignedToItemClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEAssignedToSet).agri, AddressOf Me.OnAssignedToSetClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEAssignedToNew).agri, AddressOf Me.OnAssignedToNewClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEContextItem).agri, AddressOf Me.OnContextItemClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEContextNew).agri, AddressOf Me.OnContextNewClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QETimeEstimate).agri, AddressOf Me.OnTimeEstimateClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QETimeSpent).agri, AddressOf Me.OnTimeSpentClick
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEPercentDoneItem).agri, AddressOf Me.OnPercentDoneItemClick
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEPercentDoneIncrease).agri, AddressOf Me.kp
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEPercentDoneDecrease).agri, AddressOf Me.kq
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEPercentDoneCustomNumber).agri, AddressOf Me.kr
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEStatusItem).agri, AddressOf Me.kt
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEStatusNew).agri, AddressOf Me.ku
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEPercentDoneIncrease).agri, AddressOf Me.OnPercentDoneIncreaseClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEPercentDoneDecrease).agri, AddressOf Me.OnPercentDoneDecreaseClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEPercentDoneCustomNumber).agri, AddressOf Me.OnPercentDoneCustomNumberClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEStatusItem).agri, AddressOf Me.OnStatusItemClick
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEStatusNew).agri, AddressOf Me.OnStatusNewClick
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEDisableRecurrence).agri, AddressOf Me.OnDisableRecurrenceClick
         AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEDisableReminder).agri, AddressOf Me.OnDisableReminderClick
 
         ' These five submenu entries are hooked through their d event, not agri, so none of them
         ' gets an agri handler in this method.
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEPriorityMenu).d, AddressOf Me.jr
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QETypeMenu).d, AddressOf Me.kb
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEAssignedToMenu).d, AddressOf Me.ke
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEContextMenu).d, AddressOf Me.ki
-        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEStatusMenu).d, AddressOf Me.ks
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEPriorityMenu).d, AddressOf Me.OnPriorityMenuOpening
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QETypeMenu).d, AddressOf Me.OnTypeMenuOpening
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEAssignedToMenu).d, AddressOf Me.OnAssignedToMenuOpening
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEContextMenu).d, AddressOf Me.OnContextSubmenuOpening
+        AddHandler ActionsTaskMenu(MainForm.eTasksMenuAction.QEStatusMenu).d, AddressOf Me.OnStatusMenuOpening
 
         'Add Task
         ActionsTaskMenu(MainForm.eTasksMenuAction.AddTask).ynx(Me.btnAddTask)
