@@ -584,7 +584,7 @@ Partial Friend Class MainForm
             Return
         End If
 
-        DataModels.ModelTasks.ip(task, OpenWindows.aewh)
+        DataModels.ModelTasks.LoadIntoEditor(task, OpenWindows.aewh)
 
         ' ShowDialog throws on a form that is already visible, so the editor is hidden first. The
         ' main form is shown so the modal dialog has a visible owner even after the window was
@@ -596,7 +596,7 @@ Partial Friend Class MainForm
         If Not OpenWindows.aewh.DialogResultIsSuccess Then Return
 
         ListRefresher.a(False)
-        DataModels.ModelTasks.ff(OpenWindows.aewh, OpenWindows.aewh.TreeId)
+        DataModels.ModelTasks.SaveFromEditor(OpenWindows.aewh, OpenWindows.aewh.TreeId)
         ListRefresher.c()
 
         ' Retry still saves the task above before the quick-add dialog opens.

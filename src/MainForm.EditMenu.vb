@@ -426,7 +426,7 @@ Partial Friend Class MainForm
 		Dim lists As IList(Of Guid) = DataModels.ModelTree.ToDoListIds()
 		Dim found As New List(Of TaskItem2)()
 		For Each listGuid As Guid In lists
-			found.AddRange(DataModels.ModelTasks.ch(listGuid, Nothing, Nothing, Nothing, True, True).Where(Function(task As TaskItem2) task.Name IsNot Nothing AndAlso task.Name.IndexOf(Me._findText, StringComparison.CurrentCultureIgnoreCase) >= 0))
+			found.AddRange(DataModels.ModelTasks.TasksInTreeOrder(listGuid, Nothing, Nothing, Nothing, True, True).Where(Function(task As TaskItem2) task.Name IsNot Nothing AndAlso task.Name.IndexOf(Me._findText, StringComparison.CurrentCultureIgnoreCase) >= 0))
 		Next
 		If found.Count = 0 Then
 			MessageService.a(Me).a("No task's name holds """ & Me._findText & """.", Nothing)

@@ -104,7 +104,7 @@ Partial Class MainForm
             If (onlyOneTaskSelected) Then
                 ' First() has exactly one row to read here, because onlyOneTaskSelected guarantees
                 ' Count = 1.
-                ActionsTaskMenu(eTasksMenuAction.StickyNoteClose).Enabled = DataModels.ModelTasks.u(TaskGuidSelector.a(Me.uiTaskPane.m()).First())
+                ActionsTaskMenu(eTasksMenuAction.StickyNoteClose).Enabled = DataModels.ModelTasks.HasStickyNote(TaskGuidSelector.a(Me.uiTaskPane.m()).First())
 
                 Me.mnuStickyNoteClose.Caption = StringTable.a(165937)
             ElseIf (canEditOrViewTask) Then
@@ -112,7 +112,7 @@ Partial Class MainForm
                 ' Closing is enabled if u returns True for any selected task. The search stops at
                 ' the first match.
                 For Each taskGuid As Guid In TaskGuidSelector.a(Me.uiTaskPane.m())
-                    If (DataModels.ModelTasks.u(taskGuid)) Then
+                    If (DataModels.ModelTasks.HasStickyNote(taskGuid)) Then
                         canCloseStickyNotes = True
                         Exit For
                     End If
@@ -233,7 +233,7 @@ Partial Class MainForm
             Dim selectedTaskGuid As Guid = Me.uiTaskPane.m().First().Guid
             ' Notes are reloaded only while _isNotesLoaded is False. Attachments are replaced on
             ' every call.
-            If (Not Me._isNotesLoaded) Then DataModels.ModelTasks.ee(selectedTaskGuid, Me.notesHelper, True)
+            If (Not Me._isNotesLoaded) Then DataModels.ModelTasks.ShowNoteInEditor(selectedTaskGuid, Me.notesHelper, True)
             Me.attachmentsHelper.Parent = New AttachmentSet(selectedTaskGuid, AttachmentKind.a)
             Me.uxTaskInfoPanel.ShowTask(Me.uiTaskPane.m().First())
         Else

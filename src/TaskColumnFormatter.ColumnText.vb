@@ -56,7 +56,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
                     ' The permalink is used only when the feature check passes and the task passes
                     ' the ModelTasks check. Otherwise it falls back to the plain rendered name,
                     ' the same as when no permalink is requested.
-                    If Not AppServices.FeatureManager.bo() OrElse Not DataModels.ModelTasks.hp(task.Guid) Then
+                    If Not AppServices.FeatureManager.bo() OrElse Not DataModels.ModelTasks.CanLinkTo(task.Guid) Then
                         Return ColumnRenderer.au(TaskColumns.eColumns.Name, task, Nothing).a
                     Else : Return StringTable.a(17743) & GuidFormatter.a(task.Guid)
                     End If
@@ -116,7 +116,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
                             Result = Result & StringTable.a(40878)
                             Result = Result _
                                 & StringTable.a(39131) _
-                                & If(usePermalink AndAlso AppServices.FeatureManager.bo() AndAlso DataModels.ModelTasks.hp(task.Guid), StringTable.a(17743) & GuidFormatter.a(task.Guid), field.a) _
+                                & If(usePermalink AndAlso AppServices.FeatureManager.bo() AndAlso DataModels.ModelTasks.CanLinkTo(task.Guid), StringTable.a(17743) & GuidFormatter.a(task.Guid), field.a) _
                                 & StringTable.a(17743)
                         Else
                             Result = Result & StringTable.a(40865) & DataModels.ModelColumns.d(col.Type).DisplayName

@@ -43,19 +43,19 @@ Partial Friend NotInheritable Class TaskColumnFormatter
         End If
 
         Using query As TaskQueryResult(Of Guid, TaskItem2, Guid, TaskFilter, TaskSorter, PairEventArgs(Of TaskFilter), IComputedTask) =
-                ReadOnlyTableFactory.d(Of Guid, TaskItem2, Guid, TaskFilter, TaskSorter, PairEventArgs(Of TaskFilter), IComputedTask)(source, AddressOf abkx, DbHelper.c(), False, False)
+                ReadOnlyTableFactory.d(Of Guid, TaskItem2, Guid, TaskFilter, TaskSorter, PairEventArgs(Of TaskFilter), IComputedTask)(source, AddressOf ParentNodeKey, DbHelper.c(), False, False)
 
-            Using batch As IDisposable = eb(query)
+            Using batch As IDisposable = BeginQueryBatch(query)
                 ' An explicit selection in options.d wins over gathering whole to-do lists. If
                 ' neither applies, tasks stays empty.
                 If options.d = True Then
                     Dim selectedTasks As IEnumerable(Of TaskItem2) = query(options.c)
 
-                    If options.aa = True Then selectedTasks = hx(selectedTasks, False, query)
+                    If options.aa = True Then selectedTasks = WithSubtasks(selectedTasks, False, query)
 
                     ' Enumerable.First throws on an empty sequence, so options.a must hold at
                     ' least one Guid on this path.
-                    tasks = query(ek(options.a.First(), selectedTasks, options.b, options.ab))
+                    tasks = query(InTaskListOrder(options.a.First(), selectedTasks, options.b, options.ab))
                 ElseIf toDoListGuids.Count > 0 Then
                     tasks = GatherTasks(options, toDoListGuids)
                 End If
@@ -79,13 +79,13 @@ Partial Friend NotInheritable Class TaskColumnFormatter
             End If
         End If
 
-        ' Without tasks, grouping is forced to NoSort so bl builds groups from the memos and
+        ' Without tasks, grouping is forced to NoSort so GroupForExport builds groups from the memos and
         ' spreadsheets alone.
         If tasks Is Nothing OrElse tasks.Count() = 0 Then
             options.i = ePrint_Step3_GroupBy.NoSort
         End If
 
-        Dim grouped As ExportData = bl(options.i, tasks, memoGuids, spreadsheetGuids)
+        Dim grouped As ExportData = GroupForExport(options.i, tasks, memoGuids, spreadsheetGuids)
 
         ' Grouping can still yield no groups at all. In that case nothing is written and False is
         ' returned.
@@ -119,15 +119,15 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 
                 If DataModels.ModelTree.GetById(exportGroup.d(0).TreeGuid.Value).ManualSort = False Then Continue For
 
-                exportGroup.d.Sort(AddressOf abky)
+                exportGroup.d.Sort(AddressOf CompareByPosition)
             Next
         End If
 
         ' Any format other than CSV or HTML returns False without writing.
         If options.ac = eExportFormat.CSV Then
-            Return bi(options, grouped)
+            Return WriteCsv(options, grouped)
         ElseIf options.ac = eExportFormat.HTML Then
-            Return ax(options, grouped)
+            Return WriteHtml(options, grouped)
         End If
 
         Return False
@@ -144,10 +144,10 @@ Partial Friend NotInheritable Class TaskColumnFormatter
             filter = DbTable.CND.f(options.f.Value, options.g.Value, Columns.DueDate)
         End If
 
-        Dim queried As QueryResult(Of TaskItem2) = cj(treeGuids, ListHelpers.Adapt(Of Guid, Guid?)(options.FilterIDs), options.m, options.b, options.y, options.z, filter)
+        Dim queried As QueryResult(Of TaskItem2) = QueryVisibleTasks(treeGuids, ListHelpers.Adapt(Of Guid, Guid?)(options.FilterIDs), options.m, options.b, options.y, options.z, filter)
 
         ' Tasks are keyed by Guid so that each list row can be matched back to its task.
-        Dim tasksById As Dictionary(Of Guid, TaskItem2) = queried.ToDictionary(Of Guid)(AddressOf abkz)
+        Dim tasksById As Dictionary(Of Guid, TaskItem2) = queried.ToDictionary(Of Guid)(AddressOf GetTaskKey)
 
         Dim orderedTasks As New List(Of TaskItem2)(tasksById.Count)
 
@@ -183,7 +183,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 
                 For Each ids As IEnumerable(Of Guid) In idGroups
                     'insert the tasks in the list
-                    el(listView, ids, ListHelpers.Adapt(Of Guid, Guid?)(options.FilterIDs), options.m, options.b, Nothing, False, True,
+                    FillListView(listView, ids, ListHelpers.Adapt(Of Guid, Guid?)(options.FilterIDs), options.m, options.b, Nothing, False, True,
                        secondarySort, options.y, options.z, Nothing, filter, TaskVisualInfo)
 
                     ' The list view only gives the display order. Tasks are taken from tasksById,

@@ -1,14 +1,14 @@
 Imports VistaDB.Provider
 
 ''' <summary>
-''' The task editor's side of the task model: ip loads a task into the editor, ff stores what the
-''' user set there as one step of the undo list; ee shows a task's note in a notes editor.
+''' The task editor's side of the task model: LoadIntoEditor loads a task into the editor, SaveFromEditor stores what the
+''' user set there as one step of the undo list; ShowNoteInEditor shows a task's note in a notes editor.
 ''' </summary>
 Partial Friend NotInheritable Class TaskColumnFormatter
 	Inherits ColumnFormatterBase(Of TaskItem2)
 
 	''' <summary>Loads the task into the task editor (its fields, reminders, note and attachments).</summary>
-	Public Sub ip(ByVal task As TaskItem2, ByVal editor As TaskEditorForm)
+	Public Sub LoadIntoEditor(ByVal task As TaskItem2, ByVal editor As TaskEditorForm)
 		ArgumentGuard.c(task, NameOf(task))
 		ArgumentGuard.c(editor, NameOf(editor))
 		editor.LoadTask(task)
@@ -19,7 +19,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 	''' own list for Nothing; its subtasks go along), and its recurrence as one step of the undo
 	''' list; then its reminders and its assignee.
 	''' </summary>
-	Public Sub ff(ByVal editor As TaskEditorForm, ByVal treeId As Guid?)
+	Public Sub SaveFromEditor(ByVal editor As TaskEditorForm, ByVal treeId As Guid?)
 		ArgumentGuard.c(editor, NameOf(editor))
 		Dim task As TaskItem2 = editor.Task
 		If task Is Nothing Then Throw New InvalidOperationException("No task is loaded into the editor.")
@@ -28,7 +28,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 				editor.SaveTask(task)
 				Dim subtasks As IList(Of TaskItem2) = Nothing
 				If treeId.HasValue AndAlso Not Nullable.Equals(task.TreeGuid, treeId) Then
-					subtasks = Me.ch(task.TreeGuid, Nothing, Nothing, task.Guid, True, True)
+					subtasks = Me.TasksInTreeOrder(task.TreeGuid, Nothing, Nothing, task.Guid, True, True)
 					task.TreeGuid = treeId.Value
 					task.ParentGuid = Nothing
 					task.Position = Integer.MaxValue
@@ -52,7 +52,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 	''' <summary>
 	''' Shows the task's note in the notes editor; the user can write in it only when editable.
 	''' </summary>
-	Public Sub ee(ByVal taskGuid As Guid, ByVal helper As NotesHelper, ByVal editable As Boolean)
+	Public Sub ShowNoteInEditor(ByVal taskGuid As Guid, ByVal helper As NotesHelper, ByVal editable As Boolean)
 		ArgumentGuard.c(helper, NameOf(helper))
 		Dim task As TaskItem2 = Me.GetById(taskGuid)
 		helper.Load(taskGuid, If(task.Note.IsComplete, task.Note.Data, Nothing))

@@ -2,8 +2,8 @@ Imports Tellenia
 
 ''' <summary>
 ''' The export of tasks (ExportTasks) in the task model: the tasks, memos and spreadsheets chosen
-''' are grouped (bl) and written as a CSV file (bi) or an HTML page (ax, in
-''' TaskColumnFormatter.Html.vb); bx writes the time of a task's change in the XML export.
+''' are grouped (GroupForExport) and written as a CSV file (WriteCsv) or an HTML page (WriteHtml, in
+''' TaskColumnFormatter.Html.vb); FormatTimeOfDay writes the time of a task's change in the XML export.
 ''' </summary>
 Partial Friend NotInheritable Class TaskColumnFormatter
 	Inherits ColumnFormatterBase(Of TaskItem2)
@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 	''' appear among the tasks, then a group for each memo and each spreadsheet. No grouping choice
 	''' other than none exists, so groupBy gives the same groups for every value.
 	''' </summary>
-	Private Function bl(ByVal groupBy As ePrint_Step3_GroupBy, ByVal tasks As IEnumerable(Of TaskItem2), ByVal memoGuids As IEnumerable(Of Guid), ByVal spreadsheetGuids As IEnumerable(Of Guid)) As ExportData
+	Private Function GroupForExport(ByVal groupBy As ePrint_Step3_GroupBy, ByVal tasks As IEnumerable(Of TaskItem2), ByVal memoGuids As IEnumerable(Of Guid), ByVal spreadsheetGuids As IEnumerable(Of Guid)) As ExportData
 		Dim data As New ExportData()
 		Dim taskList As List(Of TaskItem2) = If(tasks, Enumerable.Empty(Of TaskItem2)()).ToList()
 
@@ -45,22 +45,22 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 	End Sub
 
 	''' <summary>Writes the groups to the CSV file options.ad names.</summary>
-	Private Function bi(ByVal options As ExportOptions, ByVal data As ExportData) As Boolean
+	Private Function WriteCsv(ByVal options As ExportOptions, ByVal data As ExportData) As Boolean
 		Return Me.WriteGroups(options, data)
 	End Function
 
 	''' <summary>The time of day of the moment, as hours, minutes and seconds.</summary>
-	Private Function bx(ByVal value As Date) As String
+	Private Function FormatTimeOfDay(ByVal value As Date) As String
 		Return value.ToString("HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
 	End Function
 
 	''' <summary>Orders two tasks of a list by their places in it (the list's manual order).</summary>
-	Private Function abky(ByVal x As TaskItem2, ByVal y As TaskItem2) As Integer
+	Private Function CompareByPosition(ByVal x As TaskItem2, ByVal y As TaskItem2) As Integer
 		Return x.GetValue(Of Integer)(ColumnCatalog.StandardColumns.Position).CompareTo(y.GetValue(Of Integer)(ColumnCatalog.StandardColumns.Position))
 	End Function
 
 	''' <summary>The task's key.</summary>
-	Private Function abkz(ByVal task As TaskItem2) As Guid
+	Private Function GetTaskKey(ByVal task As TaskItem2) As Guid
 		Return task.Guid
 	End Function
 

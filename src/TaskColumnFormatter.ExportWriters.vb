@@ -504,7 +504,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
                 WriteLine(StringTable.a(53360) & HtmlUtil.g(DataModels.ModelTree.GetById(listId).DisplayName) & StringTable.a(53352), 3)
                 WriteLine(StringTable.a(44195), 3)
 
-                For Each taskItem As TaskItem2 In DataModels.ModelTasks.ch(listId, Nothing, Nothing, Nothing, True, True)
+                For Each taskItem As TaskItem2 In DataModels.ModelTasks.TasksInTreeOrder(listId, Nothing, Nothing, Nothing, True, True)
 
                     ' Type and context are optional, so they are looked up only when set. Any
                     ' lookup that yields Nothing writes an empty name, because & treats Nothing as
@@ -576,7 +576,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
                     End If
 
                     WriteLine(StringTable.a(44798) & FormatDate(taskItem.CreationDate) & StringTable.a(44777), 5)
-                    WriteLine(StringTable.a(45337) & FormatDate(taskItem.ChangeDate) & StringTable.a(52852) & bx(taskItem.ChangeDate) & StringTable.a(45322), 5)
+                    WriteLine(StringTable.a(45337) & FormatDate(taskItem.ChangeDate) & StringTable.a(52852) & FormatTimeOfDay(taskItem.ChangeDate) & StringTable.a(45322), 5)
 
                     WriteLine(StringTable.a(45316) & DoneText(taskItem.Done) & StringTable.a(45375), 5)
                     WriteLine(StringTable.a(45367), 4)

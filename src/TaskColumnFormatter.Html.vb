@@ -2,7 +2,7 @@ Imports System.IO
 Imports Tellenia
 
 ''' <summary>
-''' The HTML page of an export of tasks (ax), built with the page parts of
+''' The HTML page of an export of tasks (WriteHtml), built with the page parts of
 ''' TaskColumnFormatter.DocumentExport.vb.
 ''' </summary>
 Partial Friend NotInheritable Class TaskColumnFormatter
@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 	''' as its text, a spreadsheet as a table, and tasks as a table of the columns chosen, with the
 	''' done mark, the notes and the attachments where options ask for them.
 	''' </summary>
-	Private Function ax(ByVal options As ExportOptions, ByVal data As ExportData) As Boolean
+	Private Function WriteHtml(ByVal options As ExportOptions, ByVal data As ExportData) As Boolean
 		Dim columns As List(Of TaskColumns.eColumns) = options.h.Select(Function(column) CType(column, TaskColumns.eColumns)).ToList()
 		Using writer As StreamWriter = File.CreateText(options.ad)
 			writer.WriteLine("<!DOCTYPE html>")

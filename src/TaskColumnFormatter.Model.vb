@@ -28,7 +28,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 #Region "Reading"
 
 	''' <summary>True when the task may be linked to (it is in the database and not in the trash).</summary>
-	Public Function hp(ByVal taskGuid As Guid) As Boolean
+	Public Function CanLinkTo(ByVal taskGuid As Guid) As Boolean
 		Return Me.HasTask(taskGuid)
 	End Function
 
@@ -48,7 +48,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 	''' done ones unless includeDone, and without subtasks unless includeSubtasks. orderBy
 	''' Descending gives the siblings in reverse order.
 	''' </summary>
-	Public Function ch(ByVal treeGuid As Guid?, ByVal where As IFilter(Of TaskItem2), ByVal orderBy As SortOrder?, ByVal parentGuid As Guid?, ByVal includeDone As Boolean, ByVal includeSubtasks As Boolean) As IList(Of TaskItem2)
+	Public Function TasksInTreeOrder(ByVal treeGuid As Guid?, ByVal where As IFilter(Of TaskItem2), ByVal orderBy As SortOrder?, ByVal parentGuid As Guid?, ByVal includeDone As Boolean, ByVal includeSubtasks As Boolean) As IList(Of TaskItem2)
 		Dim selected As New HashSet(Of Guid)(Me.Find(where).Ids)
 		Dim tasks As List(Of TaskItem2) = Me.ListTasks(treeGuid)
 		Dim children As ILookup(Of Guid?, TaskItem2) = tasks.ToLookup(Function(task As TaskItem2) task.ParentGuid)

@@ -13,12 +13,12 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 	''' The node a task stands under in a task query: its parent task, or its to-do list for a task
 	''' at the top of the list.
 	''' </summary>
-	Private Function abkx(ByVal task As TaskItem2) As Guid
+	Private Function ParentNodeKey(ByVal task As TaskItem2) As Guid
 		Return If(task.ParentGuid, task.TreeGuid).GetValueOrDefault()
 	End Function
 
 	''' <summary>Keeps the rows the query read until the returned object is disposed.</summary>
-	Private Function eb(Of F, E, C)(ByVal query As TaskQueryResult(Of Guid, TaskItem2, Guid, F, TaskSorter, E, C)) As IDisposable
+	Private Function BeginQueryBatch(Of F, E, C)(ByVal query As TaskQueryResult(Of Guid, TaskItem2, Guid, F, TaskSorter, E, C)) As IDisposable
 		ArgumentGuard.c(query, StringTable.a(7220))
 		Return query.BeginBatch()
 	End Function
@@ -27,7 +27,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 	''' The tasks, each followed by its subtasks in the query (only the direct ones with
 	''' directOnly), each task once.
 	''' </summary>
-	Private Function hx(Of F, E, C)(ByVal tasks As IEnumerable(Of TaskItem2), ByVal directOnly As Boolean, ByVal query As TaskQueryResult(Of Guid, TaskItem2, Guid, F, TaskSorter, E, C)) As IEnumerable(Of TaskItem2)
+	Private Function WithSubtasks(Of F, E, C)(ByVal tasks As IEnumerable(Of TaskItem2), ByVal directOnly As Boolean, ByVal query As TaskQueryResult(Of Guid, TaskItem2, Guid, F, TaskSorter, E, C)) As IEnumerable(Of TaskItem2)
 		ArgumentGuard.c(tasks, StringTable.a(52021))
 		ArgumentGuard.c(query, StringTable.a(7220))
 		Dim result As New List(Of TaskItem2)()
@@ -52,7 +52,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 	''' mode shows from the list given, each task before its subtasks, siblings by the sort
 	''' settings (a SortSpec) or by their places. Tasks outside those lists follow in their order.
 	''' </summary>
-	Private Function ek(ByVal treeGuid As Guid, ByVal tasks As IEnumerable(Of TaskItem2), ByVal viewMode As Object, ByVal sortSettings As Object) As IEnumerable(Of Guid)
+	Private Function InTaskListOrder(ByVal treeGuid As Guid, ByVal tasks As IEnumerable(Of TaskItem2), ByVal viewMode As Object, ByVal sortSettings As Object) As IEnumerable(Of Guid)
 		ArgumentGuard.c(tasks, StringTable.a(52021))
 		Dim given As List(Of Guid) = tasks.Select(Function(task As TaskItem2) task.Guid).Distinct().ToList()
 		Dim wanted As New HashSet(Of Guid)(given)
@@ -74,7 +74,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 	''' The tasks of the lists the view mode shows (see GatherVisible), as a query result, that the
 	''' condition and the saved filters (see WithSavedFilters) select.
 	''' </summary>
-	Friend Function cj(ByVal treeGuids As IEnumerable(Of Guid), ByVal filterIds As IList(Of Guid?), ByVal savedFilter As Object, ByVal viewMode As Object, ByVal showHidden As Boolean, ByVal filterSubtasks As Object, ByVal filter As IFilter(Of TaskItem2)) As QueryResult(Of TaskItem2)
+	Friend Function QueryVisibleTasks(ByVal treeGuids As IEnumerable(Of Guid), ByVal filterIds As IList(Of Guid?), ByVal savedFilter As Object, ByVal viewMode As Object, ByVal showHidden As Boolean, ByVal filterSubtasks As Object, ByVal filter As IFilter(Of TaskItem2)) As QueryResult(Of TaskItem2)
 		Return New QueryResult(Of TaskItem2)(Me.GatherVisible(treeGuids, viewMode, showHidden, filterSubtasks, Me.WithSavedFilters(filter, filterIds, savedFilter), Nothing, True, Nothing))
 	End Function
 
@@ -109,7 +109,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 	''' The condition and the saved filters (filterIds, savedFilter) select the tasks (see
 	''' WithSavedFilters).
 	''' </summary>
-	Private Sub el(ByVal listView As AttachmentListView, ByVal treeGuids As IEnumerable(Of Guid), ByVal filterIds As IList(Of Guid?), ByVal savedFilter As Object, ByVal viewMode As Object,
+	Private Sub FillListView(ByVal listView As AttachmentListView, ByVal treeGuids As IEnumerable(Of Guid), ByVal filterIds As IList(Of Guid?), ByVal savedFilter As Object, ByVal viewMode As Object,
 				   ByVal selectTaskIds As IEnumerable(Of Guid), ByVal append As Boolean, ByVal includeDone As Boolean, ByVal secondarySort As SortSpec?, ByVal showHidden As Boolean,
 				   ByVal filterSubtasks As Object, ByVal parentGuid As Guid?, ByVal filter As IFilter(Of TaskItem2), ByVal visualInfo As Func(Of TaskColumns.eColumns, TaskItem2, String))
 		ArgumentGuard.c(listView, StringTable.a(7220))

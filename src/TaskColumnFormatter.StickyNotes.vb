@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The sticky notes of the task model: one small window (NoteControl) per task on the desktop,
-''' kept in abjx, placed where no other note lies (FindFreeLocation), in the colour, transparency
+''' kept in _stickyNotes, placed where no other note lies (FindFreeLocation), in the colour, transparency
 ''' and stacking the sticky-note options give; the main window's sticky-note actions create,
 ''' close, hide, show and stack them.
 ''' </summary>
@@ -13,13 +13,13 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 	''' <summary>The open notes (the list made on first use).</summary>
 	Private ReadOnly Property StickyNotes As List(Of NoteControl)
 		Get
-			If Me.abjx Is Nothing Then Me.abjx = New List(Of NoteControl)()
-			Return Me.abjx
+			If Me._stickyNotes Is Nothing Then Me._stickyNotes = New List(Of NoteControl)()
+			Return Me._stickyNotes
 		End Get
 	End Property
 
 	''' <summary>True when the task has a sticky note open.</summary>
-	Public Function u(ByVal taskGuid As Guid) As Boolean
+	Public Function HasStickyNote(ByVal taskGuid As Guid) As Boolean
 		Return Me.FindStickyNote(taskGuid) IsNot Nothing
 	End Function
 

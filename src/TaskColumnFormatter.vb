@@ -4,12 +4,12 @@ Imports Tellenia.Stdlw.Attachments
 Partial Friend NotInheritable Class TaskColumnFormatter
 	Inherits ColumnFormatterBase(Of TaskItem2)
 
-	Private abjx As List(Of NoteControl)
+	Private _stickyNotes As List(Of NoteControl)
 
 #Region " AllowItemDragging "
 
 	Private Sub ResetControlColors(ByVal pe As Object, ByVal e As ValueChangedEventArgs(Of Boolean))
-		For Each fiv As NoteControl In Me.abjx
+		For Each fiv As NoteControl In Me._stickyNotes
 			' Assigning the value to itself re-runs the property setter on every note without
 			' changing the stored color.
 			fiv.ItemColorARGB = fiv.ItemColorARGB
@@ -61,7 +61,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 
 			Dim noCollisions As Boolean = True
 
-			For Each tn As NoteControl In Me.abjx
+			For Each tn As NoteControl In Me._stickyNotes
 				Dim b2 As Rectangle = tn.Bounds
 
 				If b2.IntersectsWith(b1) Then

@@ -3,7 +3,7 @@ Imports Tellenia.Stdlw.Reminders
 
 ''' <summary>
 ''' The editing of one task in the task editor: the task model loads a task into it
-''' (DataModels.ModelTasks.ip) and stores what the user set after OK (ff). The Task tab edits the
+''' (DataModels.ModelTasks.LoadIntoEditor) and stores what the user set after OK (SaveFromEditor). The Task tab edits the
 ''' task's fields (TaskEditor), the Reminders tab its reminders (ReminderStore records), the Notes
 ''' tab its note (NotesHelper) and the Attachments tab its attachments (AttachmentsHelper). OK + New
 ''' closes the editor with DialogResult.Retry, after which the caller opens the quick-add dialog.

@@ -28,7 +28,7 @@ Friend NotInheritable Class TaskPaneSource
 		Dim lists As Guid() = If(selected.HasValue, New Guid() {selected.Value}, New Guid() {})
 		Dim showHidden As Boolean = CBool(Me._view.ShowHiddenTasks)
 		Dim filterSubtasks As Boolean = CBool(Me._view.FilterSubtasks)
-		Return DataModels.ModelTasks.cj(lists, filterIds, Nothing, viewMode, showHidden, filterSubtasks, Nothing).GetEnumerator()
+		Return DataModels.ModelTasks.QueryVisibleTasks(lists, filterIds, Nothing, viewMode, showHidden, filterSubtasks, Nothing).GetEnumerator()
 	End Function
 
 	Private Function GetNonGenericEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator

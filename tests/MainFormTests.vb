@@ -217,7 +217,7 @@ Public Class MainFormTests
 	Public Sub StickyNotesOpenForTheSelectedTasksAndCloseForTheSelectedOne()
 		Dim tasks As List(Of TaskItem2) = Me.OpenWithTasks("write", "send")
 		Me.RunHandler("OnStickyNoteCreateClick")
-		Xunit.Assert.True(tasks.All(Function(task As TaskItem2) DataModels.ModelTasks.u(task.Guid)))
+		Xunit.Assert.True(tasks.All(Function(task As TaskItem2) DataModels.ModelTasks.HasStickyNote(task.Guid)))
 
 		Dim grid As ListView = Me._form.uiTaskPane.Grid
 		grid.Items(1).Selected = False
@@ -225,7 +225,7 @@ Public Class MainFormTests
 		Dim closed As Guid = Me._form.uiTaskPane.GetSelectedTasks().Single().Guid
 		Dim kept As Guid = tasks.Single(Function(task As TaskItem2) task.Guid <> closed).Guid
 		Me.RunHandler("OnStickyNoteCloseClick")
-		Xunit.Assert.Equal(New Guid() {kept}, tasks.Where(Function(task As TaskItem2) DataModels.ModelTasks.u(task.Guid)).Select(Function(task As TaskItem2) task.Guid).ToArray())
+		Xunit.Assert.Equal(New Guid() {kept}, tasks.Where(Function(task As TaskItem2) DataModels.ModelTasks.HasStickyNote(task.Guid)).Select(Function(task As TaskItem2) task.Guid).ToArray())
 		DataModels.ModelTasks.CloseAllStickyNotes()
 	End Sub
 
@@ -480,10 +480,10 @@ Public Class MainFormTests
 			contacts.Add(contact)
 		Next
 		Using editor As New TaskEditorForm()
-			DataModels.ModelTasks.ip(DataModels.ModelTasks.GetById(task.Guid), editor)
+			DataModels.ModelTasks.LoadIntoEditor(DataModels.ModelTasks.GetById(task.Guid), editor)
 			Dim choice As ComboBox = editor.uiTaskEditor.Controls(0).Controls.OfType(Of ComboBox)().Single(Function(list) list.Items.OfType(Of BarItemTag)().Any(Function(tag) Nullable.Equals(tag.Id, contacts(0).Guid)))
 			choice.SelectedItem = choice.Items.OfType(Of BarItemTag)().Single(Function(tag) Nullable.Equals(tag.Id, contacts(0).Guid))
-			DataModels.ModelTasks.ff(editor, editor.TreeId)
+			DataModels.ModelTasks.SaveFromEditor(editor, editor.TreeId)
 		End Using
 		' What the delete button of Manage Contacts does with the replacement chosen in its dialog.
 		DataModels.ModelContacts.DeleteItems({contacts(0).Guid}, contacts(1).Guid)

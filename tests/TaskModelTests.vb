@@ -23,7 +23,7 @@ Public Class TaskModelTests
 	End Sub
 
 	Private Function Names() As List(Of String)
-		Return DataModels.ModelTasks.ch(Me._list, Nothing, Nothing, Nothing, True, True).Select(Function(task) task.Name).ToList()
+		Return DataModels.ModelTasks.TasksInTreeOrder(Me._list, Nothing, Nothing, Nothing, True, True).Select(Function(task) task.Name).ToList()
 	End Function
 
 	<Fact>
@@ -97,9 +97,9 @@ Public Class TaskModelTests
 		task.SetField(ColumnFormatterBase(Of TaskItem2).Columns.HideUntil, hideUntil)
 		DataModels.ModelTasks.ApplyToItem(task, TaskStateFlags.None)
 		Using editor As New TaskEditorForm()
-			DataModels.ModelTasks.ip(DataModels.ModelTasks.GetById(task.Guid), editor)
+			DataModels.ModelTasks.LoadIntoEditor(DataModels.ModelTasks.GetById(task.Guid), editor)
 			editor.uiTaskEditor.Controls(0).Controls.OfType(Of Windows.Forms.TextBox)().First().Text = "plan B"
-			DataModels.ModelTasks.ff(editor, editor.TreeId)
+			DataModels.ModelTasks.SaveFromEditor(editor, editor.TreeId)
 		End Using
 		Dim path As String = DataAccess.DbManager.Handle.ConnectionInfo.DatabasePath
 		DataAccess.DbManager.Close()
@@ -129,10 +129,10 @@ Public Class TaskModelTests
 			DataModels.ModelTasks.ApplyToItem(task, TaskStateFlags.None)
 		Next
 		Using editor As New TaskEditorForm()
-			DataModels.ModelTasks.ip(DataModels.ModelTasks.GetById(moved.Guid), editor)
-			DataModels.ModelTasks.ff(editor, other.Guid)
+			DataModels.ModelTasks.LoadIntoEditor(DataModels.ModelTasks.GetById(moved.Guid), editor)
+			DataModels.ModelTasks.SaveFromEditor(editor, other.Guid)
 		End Using
-		Xunit.Assert.Equal({"first", "second", "move me", "and me"}, DataModels.ModelTasks.ch(other.Guid, Nothing, Nothing, Nothing, True, True).Select(Function(task) task.Name).ToArray())
+		Xunit.Assert.Equal({"first", "second", "move me", "and me"}, DataModels.ModelTasks.TasksInTreeOrder(other.Guid, Nothing, Nothing, Nothing, True, True).Select(Function(task) task.Name).ToArray())
 		Xunit.Assert.Equal(moved.Guid, DataModels.ModelTasks.GetById(subtask.Guid).ParentGuid)
 	End Sub
 

@@ -33,11 +33,11 @@ Public Class TaskRecurrenceTests
 	''' <summary>Loads the task into a task editor, lets the test set its recurrence, and stores it (OK).</summary>
 	Private Shared Function Edit(ByVal taskGuid As Guid, ByVal change As Action(Of RecurrenceEditor)) As RecurrenceFrequency?
 		Using editor As New TaskEditorForm()
-			DataModels.ModelTasks.ip(DataModels.ModelTasks.GetById(taskGuid), editor)
+			DataModels.ModelTasks.LoadIntoEditor(DataModels.ModelTasks.GetById(taskGuid), editor)
 			Dim recurrence As RecurrenceEditor = DirectCast(editor.Controls.Find("uiRecurrenceEditor", True)(0), RecurrenceEditor)
 			Dim shown As RecurrenceFrequency? = recurrence.Pattern
 			change(recurrence)
-			DataModels.ModelTasks.ff(editor, editor.TreeId)
+			DataModels.ModelTasks.SaveFromEditor(editor, editor.TreeId)
 			Return shown
 		End Using
 	End Function
