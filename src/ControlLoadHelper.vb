@@ -38,7 +38,7 @@ Friend Module ControlLoadHelper
 	''' Pauses (show False) or resumes (show True) the layout of a control while it is rebuilt;
 	''' on resume the control is laid out and, with refresh, redrawn with its children.
 	''' </summary>
-	Public Sub g(ByVal control As Control, ByVal show As Boolean, ByVal refresh As Boolean)
+	Public Sub SuspendOrResumeLayout(ByVal control As Control, ByVal show As Boolean, ByVal refresh As Boolean)
 		If control Is Nothing OrElse control.IsDisposed Then Return
 		If show Then
 			control.ResumeLayout(True)
@@ -48,9 +48,9 @@ Friend Module ControlLoadHelper
 		End If
 	End Sub
 
-	''' <summary>The same as <see cref="g"/>, for a panel whose content is rebuilt.</summary>
+	''' <summary>The same as <see cref="SuspendOrResumeLayout"/>, for a panel whose content is rebuilt.</summary>
 	Public Sub Animate(ByVal panel As Panel, ByVal show As Boolean, ByVal refresh As Boolean)
-		g(panel, show, refresh)
+		SuspendOrResumeLayout(panel, show, refresh)
 	End Sub
 
 	''' <summary>Shows a form again in its normal size if it is minimized or hidden.</summary>

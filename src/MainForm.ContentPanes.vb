@@ -692,7 +692,7 @@ Partial Friend Class MainForm
 
             ' This call is paired with the same call passing True once the notes or spreadsheet
             ' content is loaded.
-            ControlLoadHelper.g(pnlNotesOrSpreadsheet, False, True)
+            ControlLoadHelper.SuspendOrResumeLayout(pnlNotesOrSpreadsheet, False, True)
 
             If SelectedTreeGuid.HasValue Then
                 Dim selectedGuid As Guid = SelectedTreeGuid.Value
@@ -716,7 +716,7 @@ Partial Friend Class MainForm
                 Me.ClearItemContent()
             End If
 
-            ControlLoadHelper.g(pnlNotesOrSpreadsheet, True, True)
+            ControlLoadHelper.SuspendOrResumeLayout(pnlNotesOrSpreadsheet, True, True)
 
         End If
 

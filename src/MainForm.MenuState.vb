@@ -104,14 +104,14 @@ Partial Class MainForm
             If (onlyOneTaskSelected) Then
                 ' First() has exactly one row to read here, because onlyOneTaskSelected guarantees
                 ' Count = 1.
-                ActionsTaskMenu(eTasksMenuAction.StickyNoteClose).Enabled = DataModels.ModelTasks.HasStickyNote(TaskGuidSelector.a(Me.uiTaskPane.m()).First())
+                ActionsTaskMenu(eTasksMenuAction.StickyNoteClose).Enabled = DataModels.ModelTasks.HasStickyNote(TaskGuidSelector.GuidsOf(Me.uiTaskPane.m()).First())
 
                 Me.mnuStickyNoteClose.Caption = StringTable.a(165937)
             ElseIf (canEditOrViewTask) Then
                 Dim canCloseStickyNotes As Boolean = False
                 ' Closing is enabled if u returns True for any selected task. The search stops at
                 ' the first match.
-                For Each taskGuid As Guid In TaskGuidSelector.a(Me.uiTaskPane.m())
+                For Each taskGuid As Guid In TaskGuidSelector.GuidsOf(Me.uiTaskPane.m())
                     If (DataModels.ModelTasks.HasStickyNote(taskGuid)) Then
                         canCloseStickyNotes = True
                         Exit For

@@ -65,7 +65,7 @@ Partial Friend Class OptionsForm
     Private Sub ShowSelectedOptionPanel()
         Dim Item As BetterListViewItem
 
-        ControlLoadHelper.g(Me, False, True)
+        ControlLoadHelper.SuspendOrResumeLayout(Me, False, True)
         _optionsGroup.Visible = False
         Dim GpCurrentlySelectedOptionGroupBox As System.Windows.Forms.GroupBox = New GroupBox()
         ' This keeps the box shown so far, so it can be hidden after _optionsGroup is reassigned.
@@ -117,7 +117,7 @@ Partial Friend Class OptionsForm
             lvOptions.EndUpdate()
         End Try
 
-        ControlLoadHelper.g(Me, True, True)
+        ControlLoadHelper.SuspendOrResumeLayout(Me, True, True)
     End Sub
 
     Private Sub OnOptionItemSelected(sender As Object, e As BetterListViewItemSelectionChangedEventArgs) Handles lvOptions.ItemSelectionChanged

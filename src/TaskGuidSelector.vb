@@ -5,7 +5,7 @@ Friend NotInheritable Class TaskGuidSelector
 	End Sub
 
 	''' <summary>The id of each of the items, in their order.</summary>
-	Public Shared Iterator Function a(ByVal items As IEnumerable) As IEnumerable(Of Guid)
+	Public Shared Iterator Function GuidsOf(ByVal items As IEnumerable) As IEnumerable(Of Guid)
 		If items Is Nothing Then Return
 		For Each item As Object In items
 			Dim record As FilterRecord = TryCast(item, FilterRecord)

@@ -11,7 +11,7 @@ Friend NotInheritable Class TaskMoveRule
 
 	Public Function o() As Boolean
 		If Me._pane Is Nothing OrElse Not DataAccess.DbManager.IsRepositoryOpen Then Return False
-		Return DataModels.ModelTasks.CanMove(TaskGuidSelector.a(Me._pane.m()), Me._down)
+		Return DataModels.ModelTasks.CanMove(TaskGuidSelector.GuidsOf(Me._pane.m()), Me._down)
 	End Function
 
 End Class
@@ -27,7 +27,7 @@ Friend NotInheritable Class TaskLeftMoveRule
 
 	Public Function o() As Boolean
 		If Me._pane Is Nothing OrElse Not DataAccess.DbManager.IsRepositoryOpen Then Return False
-		Return DataModels.ModelTasks.CanOutdent(TaskGuidSelector.a(Me._pane.m()))
+		Return DataModels.ModelTasks.CanOutdent(TaskGuidSelector.GuidsOf(Me._pane.m()))
 	End Function
 
 End Class
@@ -43,7 +43,7 @@ Friend NotInheritable Class TaskRightMoveRule
 
 	Public Function o() As Boolean
 		If Me._pane Is Nothing OrElse Not DataAccess.DbManager.IsRepositoryOpen Then Return False
-		Return DataModels.ModelTasks.CanIndent(TaskGuidSelector.a(Me._pane.m()))
+		Return DataModels.ModelTasks.CanIndent(TaskGuidSelector.GuidsOf(Me._pane.m()))
 	End Function
 
 End Class
