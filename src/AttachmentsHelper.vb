@@ -331,9 +331,9 @@ Friend Class AttachmentsHelper
 			Case AttachmentType.Folder
 				EmailUtil.OpenUrl(attachment.FolderPath)
 			Case AttachmentType.Email
-				EmailUtil.OpenUrl(EmailUtil.k(attachment.Email, Nothing))
+				EmailUtil.OpenUrl(EmailUtil.MailtoLink(attachment.Email, Nothing))
 			Case AttachmentType.Url
-				EmailUtil.OpenUrl(EmailUtil.h(attachment.Url))
+				EmailUtil.OpenUrl(EmailUtil.ToHref(attachment.Url))
 			Case AttachmentType.EmbeddedFile
 				If Not attachment.AttachmentDataGuid.HasValue Then Return
 				Dim folder As String = Path.Combine(Path.GetTempPath(), "Attachments", attachment.Guid.ToString("N"))

@@ -32,14 +32,14 @@ Friend Module EmailUtil
 	End Sub
 
 	''' <summary>Returns the link to write as an href: a link without a scheme gets http://.</summary>
-	Public Function h(ByVal url As String) As String
+	Public Function ToHref(ByVal url As String) As String
 		If String.IsNullOrEmpty(url) Then Return ""
 		If url.Contains("://") OrElse url.StartsWith("mailto:", StringComparison.OrdinalIgnoreCase) Then Return url
 		Return "http://" & url
 	End Function
 
 	''' <summary>Returns the link as it is shown: without its scheme and without a trailing slash.</summary>
-	Public Function f(ByVal url As String) As String
+	Public Function ToDisplayUrl(ByVal url As String) As String
 		If String.IsNullOrEmpty(url) Then Return ""
 		Dim shown As String = url
 		Dim schemeEnd As Integer = shown.IndexOf("://", StringComparison.Ordinal)
@@ -48,7 +48,7 @@ Friend Module EmailUtil
 	End Function
 
 	''' <summary>Returns the mailto link of the address, with the subject when one is given.</summary>
-	Public Function k(ByVal address As String, ByVal subject As String) As String
+	Public Function MailtoLink(ByVal address As String, ByVal subject As String) As String
 		Dim link As String = "mailto:" & If(address, "")
 		If Not String.IsNullOrEmpty(subject) Then link &= "?subject=" & Uri.EscapeDataString(subject)
 		Return link

@@ -13,14 +13,14 @@ Friend Module HtmlUtil
 	End Function
 
 	''' <summary>Returns the text HTML-encoded; with lineBreaks each line break becomes a br tag.</summary>
-	Public Function h(ByVal text As String, ByVal lineBreaks As Boolean) As String
+	Public Function HtmlEncodeWithBreaks(ByVal text As String, ByVal lineBreaks As Boolean) As String
 		Dim encoded As String = WebUtility.HtmlEncode(If(text, ""))
 		If lineBreaks Then encoded = encoded.Replace(vbCrLf, vbLf).Replace(vbLf, "<br />")
 		Return encoded
 	End Function
 
 	''' <summary>Returns the text as the content of a quoted CSV cell: quotes are doubled, and without keepLineBreaks line breaks become spaces.</summary>
-	Public Function m(ByVal text As String, ByVal keepLineBreaks As Boolean) As String
+	Public Function EscapeCsvCell(ByVal text As String, ByVal keepLineBreaks As Boolean) As String
 		Dim cell As String = If(text, "").Replace("""", """""")
 		If Not keepLineBreaks Then cell = cell.Replace(vbCrLf, " ").Replace(vbCr, " ").Replace(vbLf, " ")
 		Return cell

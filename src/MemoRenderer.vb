@@ -10,7 +10,7 @@ Friend NotInheritable Class MemoRenderer
 	''' <summary>The document's text; with html True encoded for HTML, line breaks as br tags.</summary>
 	Public Shared Function a(ByVal data As Byte(), ByVal html As Boolean) As String
 		Dim text As String = TextOf(data)
-		If html Then Return HtmlUtil.h(text, True)
+		If html Then Return HtmlUtil.HtmlEncodeWithBreaks(text, True)
 		Return text
 	End Function
 

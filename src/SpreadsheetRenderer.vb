@@ -23,7 +23,7 @@ Friend NotInheritable Class SpreadsheetRenderer
 		For Each row As IList(Of String) In ReadRows(data)
 			body.Append("<tr>")
 			For Each cell As String In row
-				body.Append("<td>").Append(HtmlUtil.h(cell, True)).Append("</td>")
+				body.Append("<td>").Append(HtmlUtil.HtmlEncodeWithBreaks(cell, True)).Append("</td>")
 			Next
 			body.Append("</tr>")
 		Next

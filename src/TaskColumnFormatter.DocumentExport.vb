@@ -103,7 +103,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
         ' above.
         If options.n And options.p Then
             grouped.a(0).b = HtmlUtil.g(options.o)
-            grouped.a(0).c = HtmlUtil.m(options.o, False)
+            grouped.a(0).c = HtmlUtil.EscapeCsvCell(options.o, False)
         End If
 
         ' Restores the lists' manual order only when neither grouping nor sorting was chosen.
@@ -362,24 +362,24 @@ Partial Friend NotInheritable Class TaskColumnFormatter
                     ' Falls back to the full path when there is no short name.
                     If String.IsNullOrEmpty(fileName) Then fileName = attachment.FilePath
 
-                    writer.Write(HtmlUtil.h(fileName, True))
+                    writer.Write(HtmlUtil.HtmlEncodeWithBreaks(fileName, True))
                 Case eAttachmentType.Folder
                     ' Path.GetFileName returns an empty string when the path ends in a directory
                     ' separator. The full folder path is used in that case.
                     folderName = IO.Path.GetFileName(attachment.FolderPath)
                     If String.IsNullOrEmpty(folderName) Then folderName = attachment.FolderPath
-                    writer.Write(HtmlUtil.h(folderName, True) & StringTable.a(42717))
+                    writer.Write(HtmlUtil.HtmlEncodeWithBreaks(folderName, True) & StringTable.a(42717))
                 Case eAttachmentType.Link_Mail
-                    writer.Write(StringTable.a(42663) & EmailUtil.k(attachment.Email, Nothing) & StringTable.a(41857) & HtmlUtil.h(attachment.Email, True) & StringTable.a(42932))
+                    writer.Write(StringTable.a(42663) & EmailUtil.MailtoLink(attachment.Email, Nothing) & StringTable.a(41857) & HtmlUtil.HtmlEncodeWithBreaks(attachment.Email, True) & StringTable.a(42932))
                 Case eAttachmentType.Link_Web
                     prefix = String.Empty
 
                     ' A web link's name becomes a prefix only when it holds non-whitespace text.
                     If String.IsNullOrEmpty(attachment.Name) = False AndAlso attachment.Name.Trim <> "" Then
-                        prefix = HtmlUtil.h(attachment.Name, True) & StringTable.a(39131)
+                        prefix = HtmlUtil.HtmlEncodeWithBreaks(attachment.Name, True) & StringTable.a(39131)
                     End If
 
-                    writer.Write(prefix & StringTable.a(42663) & EmailUtil.h(attachment.Url) & StringTable.a(41857) & HtmlUtil.h(EmailUtil.f(attachment.Url), True) & StringTable.a(42932))
+                    writer.Write(prefix & StringTable.a(42663) & EmailUtil.ToHref(attachment.Url) & StringTable.a(41857) & HtmlUtil.HtmlEncodeWithBreaks(EmailUtil.ToDisplayUrl(attachment.Url), True) & StringTable.a(42932))
                 ' Subtask attachments add no text of their own.
                 Case eAttachmentType.Subtask
             End Select

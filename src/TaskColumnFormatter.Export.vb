@@ -37,7 +37,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 		For Each treeGuid As Guid In treeGuids
 			Dim name As String = DataModels.ModelTree.GetById(treeGuid).DisplayName
 			Dim group As ExportGroup = Me.CreateGroup(name)
-			group.b = HtmlUtil.h(name, True)
+			group.b = HtmlUtil.HtmlEncodeWithBreaks(name, True)
 			group.a = type
 			group.e = treeGuid
 			data.a.Add(group)

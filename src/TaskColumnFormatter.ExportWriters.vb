@@ -52,7 +52,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
             ' options.h is read by position here but walked with For Each in the rows, so the
             ' header order and the row order come from the same sequence.
             Dim isLast As Boolean = If(options.t OrElse columnIndex <> options.h.Count() - 1, False, True)
-            WriteCell(writer, HtmlUtil.m(DataModels.ModelColumns.d(options.h.ElementAtOrDefault(columnIndex)).DisplayName, isLast))
+            WriteCell(writer, HtmlUtil.EscapeCsvCell(DataModels.ModelColumns.d(options.h.ElementAtOrDefault(columnIndex)).DisplayName, isLast))
         Next
 
         ' The notes header closes the row only when no attachments column follows, matching how
@@ -80,7 +80,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
                 If options.i <> Tellenia.ePrint_Step3_GroupBy.None Then
                     ' The group name is repeated on every row, so each row carries its own group
                     ' when grouping is on.
-                    WriteCell(writer, HtmlUtil.m(currentGroup.c, False))
+                    WriteCell(writer, HtmlUtil.EscapeCsvCell(currentGroup.c, False))
                 End If
 
                 ' Print the checkbox header
@@ -94,20 +94,20 @@ Partial Friend NotInheritable Class TaskColumnFormatter
                     columnIndex += 1
 
                     ' Print the text of the memo
-                    Dim cellText As String = If(column = TaskColumns.eColumns.Name, HtmlUtil.m(DataModels.ModelTree.GetById(currentGroup.e).DisplayName, False), String.Empty)
-                    WriteCell(writer, HtmlUtil.m(cellText, False))
+                    Dim cellText As String = If(column = TaskColumns.eColumns.Name, HtmlUtil.EscapeCsvCell(DataModels.ModelTree.GetById(currentGroup.e).DisplayName, False), String.Empty)
+                    WriteCell(writer, HtmlUtil.EscapeCsvCell(cellText, False))
 
                     ' The memo text and attachments go after the last column only.
                     If columnIndex = options.h.Count() Then
                         If currentGroup.a = eGroupType.Memo Then
                             ' Add the note to the last column
                             Dim memoText As String = If(memoItem.Memo.IsComplete, memoItem.Memo.Text, String.Empty)
-                            WriteCell(writer, HtmlUtil.m(memoText, False), Not options.x)
+                            WriteCell(writer, HtmlUtil.EscapeCsvCell(memoText, False), Not options.x)
                         End If
 
                         If options.x AndAlso currentGroup.a = eGroupType.Memo Then
                             ' Attachments
-                            WriteCell(writer, HtmlUtil.m(BuildAttachmentText(currentGroup.e, AttachmentKind.b), False), True)
+                            WriteCell(writer, HtmlUtil.EscapeCsvCell(BuildAttachmentText(currentGroup.e, AttachmentKind.b), False), True)
                         End If
                     End If
 
@@ -123,7 +123,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 
                     ' Task group header
                     If options.i <> Tellenia.ePrint_Step3_GroupBy.None Then
-                        WriteCell(writer, HtmlUtil.m(currentGroup.c, False))
+                        WriteCell(writer, HtmlUtil.EscapeCsvCell(currentGroup.c, False))
                     End If
 
                     ' Print the checkbox column
@@ -167,13 +167,13 @@ Partial Friend NotInheritable Class TaskColumnFormatter
                         ' Determine if this is the last cell
                         If cellIndex <> options.h.Count() Then
                             ' We are not at the last cell in the list
-                            WriteCell(writer, HtmlUtil.m(text, False))
+                            WriteCell(writer, HtmlUtil.EscapeCsvCell(text, False))
                         Else
                             ' Last cell
 
                             ' Do notes or attachments follow the last cell?
                             If options.t Or options.x Then
-                                WriteCell(writer, HtmlUtil.m(text, False))
+                                WriteCell(writer, HtmlUtil.EscapeCsvCell(text, False))
 
                                 ' Print the note text
                                 If options.t Then
@@ -184,14 +184,14 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 
                                     ' Only a complete note is written, trimmed; otherwise the cell
                                     ' is still written empty so the columns stay aligned.
-                                    WriteCell(writer, HtmlUtil.m(noteText, True), Not options.x)
+                                    WriteCell(writer, HtmlUtil.EscapeCsvCell(noteText, True), Not options.x)
                                 End If
 
                                 If options.x Then
-                                    WriteCell(writer, HtmlUtil.m(BuildAttachmentText(taskItem.Guid, AttachmentKind.a), True), True)
+                                    WriteCell(writer, HtmlUtil.EscapeCsvCell(BuildAttachmentText(taskItem.Guid, AttachmentKind.a), True), True)
                                 End If
                             Else
-                                WriteCell(writer, HtmlUtil.m(text, False), True)
+                                WriteCell(writer, HtmlUtil.EscapeCsvCell(text, False), True)
 
                             End If
                         End If
@@ -357,7 +357,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 
         With group
             If (encodeName) Then
-                .b = HtmlUtil.h(groupName, True)
+                .b = HtmlUtil.HtmlEncodeWithBreaks(groupName, True)
             Else
                 .b = groupName
             End If
@@ -517,7 +517,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 
 
                     WriteLine(StringTable.a(44251) & resolver.c(taskItem.Guid, DataModels.ModelTasks.DbTable.Name) & StringTable.a(41857), 4)
-                    WriteLine(StringTable.a(44246) & HtmlUtil.h(taskItem.Name, True) & StringTable.a(44236), 5)
+                    WriteLine(StringTable.a(44246) & HtmlUtil.HtmlEncodeWithBreaks(taskItem.Name, True) & StringTable.a(44236), 5)
                     WriteLine(StringTable.a(44283) & resolver.c(taskItem.TypeGuid, DataModels.ModelTypes.DbTable.Name) & StringTable.a(41857) & If(taskType Is Nothing, Nothing, taskType.Name) & StringTable.a(44278), 5)
                     WriteLine(StringTable.a(44270) & resolver.c(taskItem.PriorityGuid, DataModels.ModelPriorities.DbTable.Name) & StringTable.a(41857) & If(priority Is Nothing, Nothing, priority.Name) & StringTable.a(44825), 5)
                     WriteLine(StringTable.a(44821) & resolver.c(taskItem.ContextGuid, DataModels.ModelContexts.DbTable.Name) & StringTable.a(41857) & If(context Is Nothing, Nothing, context.Name) & StringTable.a(44807), 5)

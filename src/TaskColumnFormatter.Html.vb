@@ -54,7 +54,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 			writer.Write("<tr class=""p" & task.PriorityGuid.ToString() & """>")
 			If options.u Then writer.Write("<td>" & If(task.Done, Me.GetCheckmarkText(eExportTextSizes.Medium), String.Empty) & "</td>")
 			For cellIndex As Integer = 0 To columns.Count - 1
-				Dim text As String = HtmlUtil.h(ColumnRenderer.au(columns(cellIndex), task, Nothing).a, True)
+				Dim text As String = HtmlUtil.HtmlEncodeWithBreaks(ColumnRenderer.au(columns(cellIndex), task, Nothing).a, True)
 				If cellIndex = 0 AndAlso group.f Then text = node.Address.a(1) & " " & text
 				If columns(cellIndex) = TaskColumns.eColumns.Name AndAlso node.Depth > 0 Then
 					writer.Write("<td style=""padding-left:" & (node.Depth * 16).ToString(Globalization.CultureInfo.InvariantCulture) & "px"">" & text & "</td>")
@@ -63,7 +63,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 				End If
 			Next
 			If options.t Then writer.Write("<td>" & If(task.Note.IsComplete, MemoRenderer.a(task.Note.Data, True), String.Empty) & "</td>")
-			If options.x Then writer.Write("<td>" & HtmlUtil.h(Me.BuildAttachmentText(task.Guid, AttachmentKind.a), True) & "</td>")
+			If options.x Then writer.Write("<td>" & HtmlUtil.HtmlEncodeWithBreaks(Me.BuildAttachmentText(task.Guid, AttachmentKind.a), True) & "</td>")
 			writer.WriteLine("</tr>")
 		Next
 		writer.WriteLine("</table>")
