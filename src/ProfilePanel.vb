@@ -19,8 +19,8 @@ Friend Class ProfilePanel
 			Return _namePlaceholder
 		End Get
 		Set(ByVal value As String)
-			value = TextHelper.c(value)
-			' Compared after TextHelper.c, so an equal value skips the redraw.
+			value = TextHelper.TrimmedOrEmpty(value)
+			' Compared after TextHelper.TrimmedOrEmpty, so an equal value skips the redraw.
 			If value = _namePlaceholder Then Return
 			_namePlaceholder = value
 
@@ -66,8 +66,8 @@ Friend Class ProfilePanel
       ' With no user, the title, description and Id keep their previous values, so changing
       ' NamePlaceholder or AllowLinks shows nothing until SetUser is called.
       If User Is Nothing Then Return
-      Dim name As String = TextHelper.c(UserAccount.a(User))
-      Dim mail As String = TextHelper.c(.Email)
+      Dim name As String = TextHelper.TrimmedOrEmpty(UserAccount.a(User))
+      Dim mail As String = TextHelper.TrimmedOrEmpty(.Email)
 
       ' The title falls back from the account name to NamePlaceholder, then to the e-mail. In that
       ' last case the description is cleared so the e-mail isn't shown twice.

@@ -23,12 +23,12 @@ Friend Module TextHelper
 	End Function
 
 	''' <summary>True when the text is Nothing or empty.</summary>
-	Public Function b(ByVal text As String) As Boolean
+	Public Function IsNothingOrEmpty(ByVal text As String) As Boolean
 		Return String.IsNullOrEmpty(text)
 	End Function
 
 	''' <summary>Returns the text without leading and trailing white space; Nothing gives "".</summary>
-	Public Function c(ByVal text As String) As String
+	Public Function TrimmedOrEmpty(ByVal text As String) As String
 		If text Is Nothing Then Return ""
 		Return text.Trim()
 	End Function
@@ -41,7 +41,7 @@ Friend Module TextHelper
 
 	''' <summary>Returns the text trimmed; Nothing gives "".</summary>
 	Public Function Sanitize(ByVal text As String) As String
-		Return c(text)
+		Return TrimmedOrEmpty(text)
 	End Function
 
 	''' <summary>Splits a list typed by the user at commas, semicolons and line breaks into its trimmed, non-empty entries.</summary>

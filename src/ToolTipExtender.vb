@@ -119,7 +119,7 @@ Friend Class ToolTipExtender
 
         ' Whether or not the entry is kept, the provider still receives tipText, so it always
         ' matches the latest call.
-        If (Not TextHelper.b(tipText)) Then
+        If (Not TextHelper.IsNothingOrEmpty(tipText)) Then
             Me.tooltips(ctrl) = tipText
         Else
             Me.tooltips.Remove(ctrl)
