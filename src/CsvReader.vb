@@ -103,17 +103,17 @@ Friend Class CsvReader
             ' This is the only failure that is also logged, and the log entry is written even when
             ' notifications are suppressed.
             Logger.o(StringTable.a(287837), Nothing)
-            If Not bIgnoreNotification Then MessageService.a(oCaller).j(AppServices.FeatureManager.j(True, False) & StringTable.a(287871), strFilePath, Nothing)
+            If Not bIgnoreNotification Then MessageService.a(oCaller).ShowErrorWithDetails(AppServices.FeatureManager.j(True, False) & StringTable.a(287871), strFilePath, Nothing)
             Return Nothing
         Catch ue As UnauthorizedAccessException
             ' Access denial and a security exception show the same message.
-            If Not bIgnoreNotification Then MessageService.a(oCaller).j(AppServices.FeatureManager.j(True, False) & StringTable.a(287855), strFilePath, Nothing)
+            If Not bIgnoreNotification Then MessageService.a(oCaller).ShowErrorWithDetails(AppServices.FeatureManager.j(True, False) & StringTable.a(287855), strFilePath, Nothing)
             Return Nothing
         Catch s As Security.SecurityException
-            If Not bIgnoreNotification Then MessageService.a(oCaller).j(AppServices.FeatureManager.j(True, False) & StringTable.a(287855), strFilePath, Nothing)
+            If Not bIgnoreNotification Then MessageService.a(oCaller).ShowErrorWithDetails(AppServices.FeatureManager.j(True, False) & StringTable.a(287855), strFilePath, Nothing)
             Return Nothing
         Catch fnf As FileNotFoundException
-            If Not bIgnoreNotification Then MessageService.a(oCaller).j(StringTable.a(287977), strFilePath, Nothing)
+            If Not bIgnoreNotification Then MessageService.a(oCaller).ShowErrorWithDetails(StringTable.a(287977), strFilePath, Nothing)
             Return Nothing
         End Try
     End Function

@@ -433,7 +433,7 @@ Partial Class LoadingDialog
             ' Assigned only after the form is visible.
             Me.Owner = _childOwner
             If (_childOwner IsNot Nothing) Then
-                MessageService.e(Me, ahy.e, _childOwner)
+                MessageService.SetOwnerWindow(Me, ahy.e, _childOwner)
                 _childOwner = Nothing
             End If
         End If

@@ -120,7 +120,7 @@ Partial Friend Class MainForm
 
             Else
 
-                MessageService.a(Me).f(StringTable.a(174728) & language & StringTable.a(174776), Nothing)
+                MessageService.a(Me).ShowExclamation(StringTable.a(174728) & language & StringTable.a(174776), Nothing)
                 language = "en-US"
                 ' The stored setting is reset so it no longer names a language whose files are
                 ' missing.
@@ -391,7 +391,7 @@ Partial Friend Class MainForm
         ' closed.
         tmrSaveWindowLocAndPos.Enabled = False
 
-        If IsClosing Or Not MessageService.d(Me) Then Return
+        If IsClosing Or Not MessageService.IsShownNormally(Me) Then Return
 
         AppContext.Settings.g.a(AppContext.Settings.aa.frmMain, Me)
 
@@ -580,7 +580,7 @@ Partial Friend Class MainForm
         ' When the editor is already on screen, nothing is loaded into it, and the message is
         ' shown over the editor.
         If OpenWindows.aewh IsNot Nothing AndAlso OpenWindows.aewh.Visible Then
-            MessageService.a(OpenWindows.aewh).f("The task cannot be saved because it's out of view.", Nothing)
+            MessageService.a(OpenWindows.aewh).ShowExclamation("The task cannot be saved because it's out of view.", Nothing)
             Return
         End If
 

@@ -51,7 +51,7 @@ Partial Friend Class MainForm
 		Dim target As String = Me.AskNewDatabasePath()
 		If target Is Nothing Then Return
 		If String.Equals(Path.GetFullPath(target), Path.GetFullPath(template), StringComparison.OrdinalIgnoreCase) Then
-			MessageService.a(Me).f("The new database must be another file than the template.", Nothing)
+			MessageService.a(Me).ShowExclamation("The new database must be another file than the template.", Nothing)
 			Return
 		End If
 
@@ -92,7 +92,7 @@ Partial Friend Class MainForm
 			If dialog.ShowDialog(Me) <> DialogResult.OK Then Return Nothing
 			Dim target As String = dialog.FileName
 			If DataAccess.DbManager.IsRepositoryOpen AndAlso String.Equals(Path.GetFullPath(target), Path.GetFullPath(DataAccess.DbManager.Handle.ConnectionInfo.DatabasePath), StringComparison.OrdinalIgnoreCase) Then
-				MessageService.a(Me).f("The database is open; choose another file.", Nothing)
+				MessageService.a(Me).ShowExclamation("The database is open; choose another file.", Nothing)
 				Return Nothing
 			End If
 			Return target
@@ -131,7 +131,7 @@ Partial Friend Class MainForm
 		End If
 		If String.IsNullOrEmpty(fileName) Then fileName = AppContext.Settings.General.LastDatabase
 		If String.IsNullOrEmpty(fileName) OrElse Not File.Exists(fileName) Then
-			MessageService.a(Me).f("The database file is not there: " & fileName, Nothing)
+			MessageService.a(Me).ShowExclamation("The database file is not there: " & fileName, Nothing)
 			Return
 		End If
 		Me.OpenDatabaseFile(fileName)
@@ -174,7 +174,7 @@ Partial Friend Class MainForm
 		Me.RunWithLoadingDialog(LoadingMode.WithTitle, True,
 			Sub(dialog) reached = SchemaUpgradeRunner.Upgrade(fileName, New MigrationLog(), dialog.Progress, dialog.CancelToken))
 		If reached >= SchemaUpgradeRunner.NewestVersion Then Return True
-		MessageService.a(Me).f("The upgrade was cancelled: the database stays at version " & reached.ToString() & " and was not opened.", Nothing)
+		MessageService.a(Me).ShowExclamation("The upgrade was cancelled: the database stays at version " & reached.ToString() & " and was not opened.", Nothing)
 		Return False
 	End Function
 
@@ -271,7 +271,7 @@ Partial Friend Class MainForm
 	''' <summary>The path of the open database; a message and Nothing when none is open.</summary>
 	Private Function OpenDatabasePath() As String
 		If Not DataAccess.DbManager.IsRepositoryOpen Then
-			MessageService.a(Me).f("No database is open.", Nothing)
+			MessageService.a(Me).ShowExclamation("No database is open.", Nothing)
 			Return Nothing
 		End If
 		Return DataAccess.DbManager.Handle.ConnectionInfo.DatabasePath
@@ -471,7 +471,7 @@ Partial Friend Class MainForm
 
 		Dim listGuid As Guid? = Me.TargetToDoList()
 		If Not listGuid.HasValue Then
-			MessageService.a(Me).f("There is no to-do list to import the tasks into.", Nothing)
+			MessageService.a(Me).ShowExclamation("There is no to-do list to import the tasks into.", Nothing)
 			Return
 		End If
 
@@ -489,7 +489,7 @@ Partial Friend Class MainForm
 			tasks.Add(task)
 		Next
 		If tasks.Count = 0 Then
-			MessageService.a(Me).f("The file holds no tasks.", Nothing)
+			MessageService.a(Me).ShowExclamation("The file holds no tasks.", Nothing)
 			Return
 		End If
 		Me.RunWithLoadingDialog(LoadingMode.Default2, False, Sub(dialog) DataModels.ModelManager.Run(New ModelOperation(Sub() DataModels.ModelTasks.ApplyToItems(tasks, TaskStateFlags.None))))
@@ -532,7 +532,7 @@ Partial Friend Class MainForm
 			If DataModels.ModelTasks.ExportToFile(dialog.FileName, Me) Then
 				EmailUtil.OpenUrl(dialog.FileName)
 			Else
-				MessageService.a(Me).f("The tree holds no to-do list to export.", Nothing)
+				MessageService.a(Me).ShowExclamation("The tree holds no to-do list to export.", Nothing)
 			End If
 		End Using
 	End Sub

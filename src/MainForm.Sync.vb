@@ -134,7 +134,7 @@ Partial Friend Class MainForm
 		Try
 			SyncJob.Run(DataAccess.DbManager.Handle)
 		Catch ex As Exception When TypeOf ex Is ServerRefusedException OrElse TypeOf ex Is WebException
-			MessageService.a(Me).c("The database could not be synced: " & ex.Message, Nothing)
+			MessageService.a(Me).ShowWarning("The database could not be synced: " & ex.Message, Nothing)
 		Finally
 			ListRefresher.DoNormalCursor()
 		End Try

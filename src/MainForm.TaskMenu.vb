@@ -121,12 +121,12 @@ Partial Friend Class MainForm
 	Private Sub AddTasks(ByVal dialog As TaskBatchForm, ByVal viaGlobalMenu As Boolean, ByVal parent As TaskItem2)
 		If Not DataAccess.DbManager.IsRepositoryOpen Then
 			dialog.Dispose()
-			MessageService.a(Me).f("No database is open.", Nothing)
+			MessageService.a(Me).ShowExclamation("No database is open.", Nothing)
 			Return
 		End If
 		If DataModels.ModelTree.ToDoListCount() = 0 Then
 			dialog.Dispose()
-			MessageService.a(Me).f("There is no to-do list to add tasks to.", Nothing)
+			MessageService.a(Me).ShowExclamation("There is no to-do list to add tasks to.", Nothing)
 			Return
 		End If
 
@@ -364,7 +364,7 @@ Partial Friend Class MainForm
 		If String.IsNullOrWhiteSpace(recipient) Then Return
 		recipient = recipient.Trim()
 		If Not EmailUtil.m(recipient) Then
-			MessageService.a(Me).f("This is not an e-mail address: " & recipient, Nothing)
+			MessageService.a(Me).ShowExclamation("This is not an e-mail address: " & recipient, Nothing)
 			Return
 		End If
 

@@ -32,12 +32,12 @@ Friend Module MessageService
 		End Sub
 
 		''' <summary>Shows a warning.</summary>
-		Public Sub c(ByVal text As String, ByVal caption As String)
+		Public Sub ShowWarning(ByVal text As String, ByVal caption As String)
 			Show(text, caption, MessageBoxIcon.Warning)
 		End Sub
 
 		''' <summary>Shows a warning.</summary>
-		Public Sub f(ByVal text As String, ByVal caption As String)
+		Public Sub ShowExclamation(ByVal text As String, ByVal caption As String)
 			Show(text, caption, MessageBoxIcon.Exclamation)
 		End Sub
 
@@ -53,7 +53,7 @@ Friend Module MessageService
 		End Sub
 
 		''' <summary>Shows an error with its details under the text; the help topic, when given, is opened afterwards.</summary>
-		Public Sub j(ByVal text As String, ByVal details As String, ByVal helpTopic As String)
+		Public Sub ShowErrorWithDetails(ByVal text As String, ByVal details As String, ByVal helpTopic As String)
 			g(text, details, helpTopic)
 		End Sub
 
@@ -78,7 +78,7 @@ Friend Module MessageService
 		End Sub
 
 		''' <summary>Opens a help or support page.</summary>
-		Public Sub b(ByVal topic As String)
+		Public Sub OpenTopic(ByVal topic As String)
 			ShowTopic(topic)
 		End Sub
 
@@ -90,7 +90,7 @@ Friend Module MessageService
 	End Function
 
 	''' <summary>Returns the help links opened for the given window.</summary>
-	Public Function b(ByVal owner As Object) As Notifier
+	Public Function HelpLinksFor(ByVal owner As Object) As Notifier
 		Return New Notifier(owner)
 	End Function
 
@@ -115,7 +115,7 @@ Friend Module MessageService
 	End Function
 
 	''' <summary>True when the window is shown in its normal state, so its place and size may be saved.</summary>
-	Public Function d(ByVal form As Form) As Boolean
+	Public Function IsShownNormally(ByVal form As Form) As Boolean
 		Return form IsNot Nothing AndAlso Not form.IsDisposed AndAlso form.Visible AndAlso form.WindowState = FormWindowState.Normal
 	End Function
 
@@ -127,7 +127,7 @@ Friend Module MessageService
 	End Function
 
 	''' <summary>Makes the owner window own the form, so the form stays above it; the window attribute index names the owner slot.</summary>
-	Public Sub e(ByVal form As Form, ByVal attribute As Integer, ByVal owner As Form)
+	Public Sub SetOwnerWindow(ByVal form As Form, ByVal attribute As Integer, ByVal owner As Form)
 		If form Is Nothing OrElse owner Is Nothing OrElse attribute <> ahy.e Then Return
 		If form.Owner IsNot owner Then form.Owner = owner
 	End Sub

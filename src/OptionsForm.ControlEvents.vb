@@ -197,7 +197,7 @@ Partial Friend Class OptionsForm
             ' Success
             Return True
         Catch ex As ArgumentException
-            MessageService.a(Me).f(StringTable.a(199629), Nothing)
+            MessageService.a(Me).ShowExclamation(StringTable.a(199629), Nothing)
             Return False
         End Try
     End Function
@@ -212,7 +212,7 @@ Partial Friend Class OptionsForm
         Try
             Return BuildFontDescription(fdFontDialog.Font.Name, fdFontDialog.Font.Size)
         Catch ex As ArgumentException
-            MessageService.a(Me).f(StringTable.a(199629), Nothing)
+            MessageService.a(Me).ShowExclamation(StringTable.a(199629), Nothing)
             Return StringTable.a(199229)
         End Try
     End Function

@@ -95,7 +95,7 @@ Partial Friend Class StorageSetupWizard
   End Sub
 
   Private Sub OnContactSupportClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles uiActionReadMore.LinkClicked
-    MessageService.b(Me).b(StringTable.a(172672))
+    MessageService.HelpLinksFor(Me).OpenTopic(StringTable.a(172672))
 
   End Sub
 
@@ -439,7 +439,7 @@ Partial Friend Class StorageSetupWizard
     ' Option 1 requires a storage to be chosen. Without one, the user is warned and StepHidden is
     ' not raised.
     If uiInputJoinMulti.SelectedIndex = 1 AndAlso uiJoinMultiStorages.SelectedItem Is Nothing Then
-      MessageService.a(Me).c(StringTable.a(234463), Nothing)
+      MessageService.a(Me).ShowWarning(StringTable.a(234463), Nothing)
       Return
     End If
     RaiseEvent StepHidden(Me, e)

@@ -192,7 +192,7 @@ Partial Friend Class StorageSetupWizard
 	''' <summary>Keeps the wizard on its page and tells the user why.</summary>
 	Private Sub RefuseStep(ByVal e As TransitionEventArgs, ByVal text As String)
 		e.Cancel = True
-		MessageService.a(Me).c(text, Nothing)
+		MessageService.a(Me).ShowWarning(text, Nothing)
 	End Sub
 
 	Private Sub StartVerificationPoll()

@@ -68,11 +68,11 @@ Partial Friend NotInheritable Class TaskColumnFormatter
             If memoGuids.Count = 0 AndAlso _
                    spreadsheetGuids.Count = 0 Then
                 If AppServices.FeatureManager.av(eFeature.TaskManagement) = False Then
-                    MessageService.a(AppContext2.frmMainInstance).f(_emptyMessage, Nothing)
+                    MessageService.a(AppContext2.frmMainInstance).ShowExclamation(_emptyMessage, Nothing)
                 ElseIf options.FilterUsed Then
-                    MessageService.a(AppContext2.frmMainInstance).f(StringTable.a(41340), Nothing)
+                    MessageService.a(AppContext2.frmMainInstance).ShowExclamation(StringTable.a(41340), Nothing)
                 Else
-                    MessageService.a(AppContext2.frmMainInstance).f(StringTable.a(41456), Nothing)
+                    MessageService.a(AppContext2.frmMainInstance).ShowExclamation(StringTable.a(41456), Nothing)
                 End If
 
                 Return False
@@ -91,9 +91,9 @@ Partial Friend NotInheritable Class TaskColumnFormatter
         ' returned.
         If grouped.a.Count = 0 Then
             If options.FilterUsed Then
-                MessageService.a(AppContext2.frmMainInstance).f(StringTable.a(41340), Nothing)
+                MessageService.a(AppContext2.frmMainInstance).ShowExclamation(StringTable.a(41340), Nothing)
             Else
-                MessageService.a(AppContext2.frmMainInstance).f(StringTable.a(41456), Nothing)
+                MessageService.a(AppContext2.frmMainInstance).ShowExclamation(StringTable.a(41456), Nothing)
             End If
 
             Return False

@@ -218,7 +218,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 
 				' With peakStartup set, a send failure is only logged and no dialog is shown.
 				If Not peakStartup Then
-					MessageService.a(parent).j(StringTable.a(39300) & ex.ToString & StringTable.a(39343) & AppServices.FeatureManager.j(True, False) & StringTable.a(38914), StringTable.a(38959) & AppServices.FeatureManager.j(True, False) & StringTable.a(38949), Nothing)
+					MessageService.a(parent).ShowErrorWithDetails(StringTable.a(39300) & ex.ToString & StringTable.a(39343) & AppServices.FeatureManager.j(True, False) & StringTable.a(38914), StringTable.a(38959) & AppServices.FeatureManager.j(True, False) & StringTable.a(38949), Nothing)
 				Else
 					Logger.o(StringTable.a(39030), Nothing)
 				End If
