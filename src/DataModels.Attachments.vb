@@ -22,7 +22,7 @@ End Class
 
 ''' <summary>
 ''' The attachments of the open database (DataModels.ModelAttachments): Store is its attachments
-''' table; l tells whether a task has attachments.
+''' table; HasAttachments tells whether a task has attachments.
 ''' </summary>
 Friend NotInheritable Class AttachmentModel
 
@@ -38,7 +38,7 @@ Friend NotInheritable Class AttachmentModel
 	End Property
 
 	''' <summary>True when the task has attachments (not in the trash).</summary>
-	Public Function l(ByVal taskGuid As Guid) As Boolean
+	Public Function HasAttachments(ByVal taskGuid As Guid) As Boolean
 		Return Me.Store.a(taskGuid).Count > 0
 	End Function
 
@@ -53,7 +53,7 @@ Friend NotInheritable Class AttachmentDataModel
 	End Sub
 
 	''' <summary>A stream that reads the content kept under the key.</summary>
-	Public Function a(ByVal dataGuid As Guid) As IO.Stream
+	Public Function OpenData(ByVal dataGuid As Guid) As IO.Stream
 		Return DataModels.ModelAttachments.Store.OpenData(dataGuid)
 	End Function
 

@@ -42,7 +42,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
                 ' The default text is kept unless the note is complete and actually holds data.
                 Dim buf As String = StringTable.a(39045)
                 If task.Note.IsComplete AndAlso task.Note.HasData Then buf = task.Note.Text
-                If DataModels.ModelAttachments.l(task.Guid) Then
+                If DataModels.ModelAttachments.HasAttachments(task.Guid) Then
                     Dim addr As String = DescribeAttachments(task)
                     ' The separator is added only when there is attachment text, so a task whose
                     ' attachments describe to nothing gets no trailing separator.

@@ -157,7 +157,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 
 						ElseIf att.Type = AttachmentType.EmbeddedFile Then
 							Try
-								Dim stream As IO.Stream = DataModels.ModelAttachmentData.a(att.AttachmentDataGuid.Value)
+								Dim stream As IO.Stream = DataModels.ModelAttachmentData.OpenData(att.AttachmentDataGuid.Value)
 								Dim fa As New Net.Mail.Attachment(stream, att.ShortFileName)
 								.Attachments.Add(fa)
 								streamList.Add(stream)
@@ -339,7 +339,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 								Else
 									server.n(StringTable.a(39045))
 								End If
-								If DataModels.ModelAttachments.l(task.Guid) Then
+								If DataModels.ModelAttachments.HasAttachments(task.Guid) Then
 									server.m(StringTable.a(60086) & Me.DescribeAttachments(task))
 								End If
 								' The note fields skip the generic ColumnText output below.
