@@ -182,10 +182,9 @@ Partial Class MainForm
 
     End Sub
 
-    Private Sub ShowNewScheduleDialog(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles uiActionGoToToday.ItemClick
+    Private Sub OnGoToTodayClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles uiActionGoToToday.ItemClick
 
-        Dim dialog As NewScheduleDialog = New NewScheduleDialog()
-        dialog.Open()
+        uiTaskPane.Scheduler.Start = Date.Today
 
     End Sub
 

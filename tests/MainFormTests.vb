@@ -240,7 +240,7 @@ Public Class MainFormTests
 	End Sub
 
 	<Fact>
-	Public Sub DayViewShowsTheTasksOfItsDayAndMovesOnADay()
+	Public Sub DayViewShowsTheTasksOfItsDayAndMovesOnADayAndBackToToday()
 		DataAccess.DbManager.Create(IO.Path.Combine(Me._folder, "main.vdb"))
 		Dim task As TaskItem2 = DataAccess.DbManager.Handle.Tasks.CreateItem()
 		task.TreeGuid = Me._form.SelectedTreeGuid
@@ -259,6 +259,9 @@ Public Class MainFormTests
 		Me.RunHandler("OnNavigateForwardClick")
 		Xunit.Assert.Equal(Date.Today.AddDays(1), calendar.GetVisibleDays().Item1)
 		Xunit.Assert.DoesNotContain(calendar.Items.Cast(Of ListViewItem)(), Function(row) row.Tag IsNot Nothing)
+
+		Me.RunHandler("OnGoToTodayClick")
+		Xunit.Assert.Equal(Date.Today, calendar.GetVisibleDays().Item1)
 	End Sub
 
 	<Fact>
