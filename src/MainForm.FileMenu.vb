@@ -41,7 +41,7 @@ Partial Friend Class MainForm
 	''' where the new one goes; the new file is a copy of the template, opened (and upgraded) as
 	''' any database.
 	''' </summary>
-	Private Sub ForwardTaskChanged(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub fileMenuNewSampleOrTemplateDatabaseClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Dim template As String
 		Using dialog As New OpenFileDialog() With {.Filter = DatabaseFileFilter, .CheckFileExists = True, .Title = "Choose the sample or template database"}
 			If dialog.ShowDialog(Me) <> DialogResult.OK Then Return
@@ -63,7 +63,7 @@ Partial Friend Class MainForm
 	End Sub
 
 	''' <summary>New blank database: a new file at the newest schema version where the user says, opened at once.</summary>
-	Private Sub ForwardTaskRemoved(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+	Private Sub fileMenuNewDatabaseClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
 		Dim target As String = Me.AskNewDatabasePath()
 		If target Is Nothing Then Return
 		Me.RunDatabaseCommand(Sub()
@@ -76,7 +76,7 @@ Partial Friend Class MainForm
 
 	''' <summary>The older no-database panel's New button: the same as the File menu's new database.</summary>
 	Private Sub OnNewDatabaseButtonClick(ByVal sender As Object, ByVal e As EventArgs) Handles _newDatabaseButton.Click
-		Me.ForwardTaskRemoved(sender, New ItemClickEventArgs(Nothing, Nothing))
+		Me.fileMenuNewDatabaseClick(sender, New ItemClickEventArgs(Nothing, Nothing))
 	End Sub
 
 	''' <summary>The older no-database panel's Open button: the same as the File menu's browse for a database.</summary>

@@ -31,8 +31,8 @@ Partial Friend Class MainForm
 
         '------------------------------------------------------------------------------------------------------------------------
 
-        AddHandler ActionsFileMenu(eFileMenuAction.NewSampleOrTemplateDatabase).Execute, AddressOf ForwardTaskChanged
-        AddHandler ActionsFileMenu(eFileMenuAction.NewDatabase).Execute, AddressOf ForwardTaskRemoved
+        AddHandler ActionsFileMenu(eFileMenuAction.NewSampleOrTemplateDatabase).Execute, AddressOf fileMenuNewSampleOrTemplateDatabaseClick
+        AddHandler ActionsFileMenu(eFileMenuAction.NewDatabase).Execute, AddressOf fileMenuNewDatabaseClick
         AddHandler ActionsFileMenu(eFileMenuAction.BackupDatabaseTo).Execute, AddressOf fileMenuBackupDatabaseToClick
         AddHandler ActionsFileMenu(eFileMenuAction.BrowseForDatabase).Execute, AddressOf fileMenuBrowseForDatabaseClick
         AddHandler ActionsFileMenu(eFileMenuAction.OpenCloudDatabase).Execute, AddressOf fileMenuOpenCloudDatabaseClick
