@@ -466,6 +466,7 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 
         ListRefresher.a(False)
 
+        Try
         Using waitForm As ArchiveWaitForm = New ArchiveWaitForm
 
             waitForm.c(ArchiveWaitForm.eWaitTypes.GeneratingExport, owner)
@@ -507,8 +508,8 @@ Partial Friend NotInheritable Class TaskColumnFormatter
                 For Each taskItem As TaskItem2 In DataModels.ModelTasks.TasksInTreeOrder(listId, Nothing, Nothing, Nothing, True, True)
 
                     ' Type and context are optional, so they are looked up only when set. Any
-                    ' lookup that yields Nothing writes an empty name, because & treats Nothing as
-                    ' an empty string.
+                    ' lookup that yields Nothing writes an empty name, because HtmlUtil.g encodes
+                    ' Nothing as an empty string.
                     Dim taskType As TypeInfo = If(taskItem.TypeGuid Is Nothing, Nothing, DataModels.ModelTypes.GetById(taskItem.TypeGuid.Value))
                     Dim priority As PriorityInfo = DataModels.ModelPriorities.GetById(taskItem.PriorityGuid)
                     Dim status As StatusInfo = DataModels.ModelStatuses.GetById(taskItem.StatusGuid)
@@ -518,9 +519,9 @@ Partial Friend NotInheritable Class TaskColumnFormatter
 
                     WriteLine(StringTable.a(44251) & resolver.c(taskItem.Guid, DataModels.ModelTasks.DbTable.Name) & StringTable.a(41857), 4)
                     WriteLine(StringTable.a(44246) & HtmlUtil.HtmlEncodeWithBreaks(taskItem.Name, True) & StringTable.a(44236), 5)
-                    WriteLine(StringTable.a(44283) & resolver.c(taskItem.TypeGuid, DataModels.ModelTypes.DbTable.Name) & StringTable.a(41857) & If(taskType Is Nothing, Nothing, taskType.Name) & StringTable.a(44278), 5)
-                    WriteLine(StringTable.a(44270) & resolver.c(taskItem.PriorityGuid, DataModels.ModelPriorities.DbTable.Name) & StringTable.a(41857) & If(priority Is Nothing, Nothing, priority.Name) & StringTable.a(44825), 5)
-                    WriteLine(StringTable.a(44821) & resolver.c(taskItem.ContextGuid, DataModels.ModelContexts.DbTable.Name) & StringTable.a(41857) & If(context Is Nothing, Nothing, context.Name) & StringTable.a(44807), 5)
+                    WriteLine(StringTable.a(44283) & resolver.c(taskItem.TypeGuid, DataModels.ModelTypes.DbTable.Name) & StringTable.a(41857) & HtmlUtil.g(If(taskType Is Nothing, Nothing, taskType.Name)) & StringTable.a(44278), 5)
+                    WriteLine(StringTable.a(44270) & resolver.c(taskItem.PriorityGuid, DataModels.ModelPriorities.DbTable.Name) & StringTable.a(41857) & HtmlUtil.g(If(priority Is Nothing, Nothing, priority.Name)) & StringTable.a(44825), 5)
+                    WriteLine(StringTable.a(44821) & resolver.c(taskItem.ContextGuid, DataModels.ModelContexts.DbTable.Name) & StringTable.a(41857) & HtmlUtil.g(If(context Is Nothing, Nothing, context.Name)) & StringTable.a(44807), 5)
 
                     ' Only the first contact is written. A task with no contact gets the
                     ' placeholder name and no id.
@@ -529,11 +530,11 @@ Partial Friend NotInheritable Class TaskColumnFormatter
                     Else
                         Dim contact As ContactInfo = contacts.First()
 
-                        WriteLine(StringTable.a(44880) & resolver.c(contact.Guid, DataModels.ModelContacts.DbTable.Name) & StringTable.a(41857) & contact.Name & StringTable.a(44838), 5)
+                        WriteLine(StringTable.a(44880) & resolver.c(contact.Guid, DataModels.ModelContacts.DbTable.Name) & StringTable.a(41857) & HtmlUtil.g(contact.Name) & StringTable.a(44838), 5)
                     End If
 
                     WriteLine(StringTable.a(44865) & taskItem.PercentDone & StringTable.a(44915), 5)
-                    WriteLine(StringTable.a(44898) & resolver.c(taskItem.StatusGuid, DataModels.ModelStatuses.DbTable.Name) & StringTable.a(41857) & If(status Is Nothing, Nothing, status.Name) & StringTable.a(44959), 5)
+                    WriteLine(StringTable.a(44898) & resolver.c(taskItem.StatusGuid, DataModels.ModelStatuses.DbTable.Name) & StringTable.a(41857) & HtmlUtil.g(If(status Is Nothing, Nothing, status.Name)) & StringTable.a(44959), 5)
 
 
                     Dim spent As TimeSpan = taskItem.TimeSpent
@@ -596,13 +597,14 @@ Partial Friend NotInheritable Class TaskColumnFormatter
             ' file has been written.
             _outputWriter.Close()
 
-            ListRefresher.c()
-
             waitForm.Close()
 
             succeeded = True
 
         End Using
+        Finally
+            ListRefresher.c()
+        End Try
 
         Return succeeded
 

@@ -1,7 +1,8 @@
 ''' <summary>
 ''' The task model of an open database: the batch dialog adds one task per line that is not blank
 ''' (whatever ends the line), moving or indenting a task keeps the order of the list's tree, the
-''' export writes each task once in tree order, a task edited in the task editor keeps its fields
+''' export writes each task once in tree order with its names encoded (and with no list, ends its
+''' wait cursor all the same), a task edited in the task editor keeps its fields
 ''' after a reload, and one moved to another list there goes to its end with its subtasks.
 ''' </summary>
 Public Class TaskModelTests
@@ -72,14 +73,31 @@ Public Class TaskModelTests
 		Dim first As TaskItem2 = Me.AddTask("export-first", Nothing)
 		Me.AddTask("export-third", Nothing)
 		Me.AddTask("export-second", first)
+		Dim context As ContextInfo = DataAccess.DbManager.Handle.Contexts.CreateItem()
+		context.Name = "R&D <lab>"
+		DataModels.ModelContexts.ApplyToItem(context, TaskStateFlags.None)
+		first = DataModels.ModelTasks.GetById(first.Guid)
+		first.ContextGuid = context.Guid
+		DataModels.ModelTasks.ApplyToItem(first, TaskStateFlags.None)
 		Dim file As String = IO.Path.Combine(Me._folder, "export.xml")
 		Xunit.Assert.True(DataModels.ModelTasks.ExportToFile(file, Nothing))
 		Dim text As String = IO.File.ReadAllText(file)
+		Xunit.Assert.Contains("R&amp;D &lt;lab&gt;", text)
+		Xunit.Assert.DoesNotContain("<lab>", text)
 		Dim names As String() = {"export-first", "export-second", "export-third"}
 		For Each name As String In names
 			Xunit.Assert.Equal(1, System.Text.RegularExpressions.Regex.Matches(text, name).Count)
 		Next
 		Xunit.Assert.Equal(names, names.OrderBy(Function(name) text.IndexOf(name)).ToArray())
+	End Sub
+
+	<Fact>
+	Public Sub ExportWithNoListsEndsItsWaitCursor()
+		DataModels.ModelTree.DeleteItems({Me._list}, Nothing)
+		Xunit.Assert.False(DataModels.ModelTasks.ExportToFile(IO.Path.Combine(Me._folder, "empty.xml"), Nothing))
+		ListRefresher.DoWaitCursor(False)
+		ListRefresher.DoNormalCursor()
+		Xunit.Assert.Same(Windows.Forms.Cursors.Default, Windows.Forms.Cursor.Current)
 	End Sub
 
 	<Fact>
